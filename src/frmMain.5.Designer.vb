@@ -1,0 +1,51 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuLoadFromDatabase As ToolStripMenuItem
+    Friend WithEvents mnuPhotoNavigatorSelection As ContextMenuStrip
+    Friend WithEvents mnuCloseSelectedPhotos As ToolStripMenuItem
+    Friend WithEvents mnuCalculateDistanceDifference As ToolStripMenuItem
+    Friend WithEvents mnuCalculateTimeSpan As ToolStripMenuItem
+    Friend WithEvents mnuRemoveTemperatureCache As ToolStripMenuItem
+    Friend WithEvents cmdZoomToSelected As ToolStripMenuItem
+    Friend WithEvents mnuDirectionContext As ContextMenuStrip
+    Friend WithEvents mnuHideDirection As ToolStripMenuItem
+    Friend WithEvents dlgSave As SaveFileDialog
+    Friend WithEvents lblKeyNotification As ToolStripStatusLabel
+    Friend WithEvents bgImageLoader As System.ComponentModel.BackgroundWorker
+    Friend WithEvents mnuStatistics As ToolStripMenuItem
+    Friend WithEvents mnuAltitudeGraph As ToolStripMenuItem
+    Friend WithEvents mnuShowElevationPlot As ToolStripMenuItem
+    Friend WithEvents mnuPopup As ToolStripMenuItem
+    Friend WithEvents mnuExportKMZ As ToolStripMenuItem
+    Friend WithEvents mnuPrivacy As ToolStripMenuItem
+    Friend WithEvents mnuCopyLocation As ToolStripMenuItem
+    Friend WithEvents lblPhotoCount As ToolStripStatusLabel
+    Friend WithEvents tmrListSelectionActions As System.Windows.Forms.Timer
+    Friend WithEvents tmrStopLocator As System.Windows.Forms.Timer
+    Friend WithEvents ToolStripSeparator51 As ToolStripSeparator
+    Friend WithEvents mnuOpenAllFilesFromFolder As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator53 As ToolStripSeparator
+    Friend WithEvents mnuCopyFilename As ToolStripMenuItem
+    Friend WithEvents mnuNavigateToBrowser As ToolStripMenuItem
+    Friend WithEvents mnuOpenInBrowser As ToolStripMenuItem
+    Friend WithEvents mnuOpenLocationInGoogleMaps As ToolStripMenuItem
+    Friend WithEvents mnuNavigateToCoordinates As ToolStripMenuItem
+    Friend WithEvents mnuPreviewPopup As ContextMenuStrip
+    Friend WithEvents mnuContextDatabaseSeparator As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator44 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator37 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator11 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents GMapControl1 As GMap.NET.WindowsForms.GMapControl
+    Friend WithEvents mnuSetAsHome As ToolStripMenuItem
+    Friend WithEvents conMapOptions As ContextMenuStrip
+    Friend WithEvents mnuCopyCoordinatesFromMap As ToolStripMenuItem
+    Friend WithEvents mnuOpenPhotoDatabase As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As ToolStripSeparator
+    Friend WithEvents mnuExitContextMenu As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As ToolStripSeparator
+    Friend WithEvents mnuDeleteTracks As ToolStripMenuItem
+    Friend WithEvents mnuLoadDirectory As ToolStripMenuItem
+End Class

@@ -1,0 +1,49 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuGoogle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuGoogleAsMap As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuGoogleAsSatellite As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuGoogleAsHybrid As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMeasurements As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFullScreenViewer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHistoryViewer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents nuGotoHome As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNavigateToPlaces As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuCopyMapCenterCoordinates As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuZoomHere As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents dragDropDelayer As System.Windows.Forms.Timer
+    Friend WithEvents mnuSaveToGoogleEarth As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents tabSearchDB As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuSearchSameSpot As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPhotoStatistics As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tabOpenPhoto As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tabOpenDirectory As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tabBatchExtractor As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tabFullScreen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tabHistory As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents inpFindCity As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tabFind As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuUpdatesAreAvailable As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents bgUpdateChecker As System.ComponentModel.BackgroundWorker
+    Friend WithEvents mnuGoTodownloadPage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tabHome As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator32 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSetAsHomeLocation As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuActivatePolygonSearch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tabPolygon As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator34 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSelectByPolygon As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tabPolygonSelection As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuOldDatabaseSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuOldDatabase As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tabSelectionMode As ToolStripButton
+End Class

@@ -1,0 +1,51 @@
+Partial Class frmTrackDatabase
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lstTracks As System.Windows.Forms.ListView
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents bgDatabaseSearcher As System.ComponentModel.BackgroundWorker
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents lblStatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents conOptions As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuOpenPhotos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CloseWindowToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dlgOpenFile As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents mnuSearchSimilar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents tabSearch As System.Windows.Forms.TabPage
+    Friend WithEvents tabTrackType As System.Windows.Forms.TabPage
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lstFilterOptions As System.Windows.Forms.CheckedListBox
+    Friend WithEvents tabTrackLength As System.Windows.Forms.TabPage
+    Friend WithEvents tabTrackDate As System.Windows.Forms.TabPage
+    Friend WithEvents tabTrackName As System.Windows.Forms.TabPage
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents rbSelectWholeRoute As System.Windows.Forms.RadioButton
+    Friend WithEvents rbStraightLine As System.Windows.Forms.RadioButton
+    Friend WithEvents rbLoop As System.Windows.Forms.RadioButton
+    Friend WithEvents lblTrackType As System.Windows.Forms.Label
+    Friend WithEvents lblDistanceUnit As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents inpMaxLength As System.Windows.Forms.TextBox
+    Friend WithEvents inpMinLength As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents inpMaxDate As System.Windows.Forms.TextBox
+    Friend WithEvents inpMinDate As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents inpTrackName As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents rbSelectEndPoint As System.Windows.Forms.RadioButton
+    Friend WithEvents rbSelectStartPoint As System.Windows.Forms.RadioButton
+    Friend WithEvents cmdSearch As System.Windows.Forms.Button
+    Friend WithEvents EP As System.Windows.Forms.ErrorProvider
+    Friend WithEvents rbAny As System.Windows.Forms.RadioButton
+    Friend WithEvents mnuSearchSameDay As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FilterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuClearFilters As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+End Class
