@@ -1,44 +1,101 @@
 Imports System.Threading
 Imports System.IO
+Imports System.ComponentModel
 
-Public Class BatchExtractor
+Public Class BatchExtractorEngine
     'flag to indicated as worker
-    Public Property isWorking As Boolean
+    Public Property isBusy As Boolean
     Public Property baseDirectory As String
     Public Property useGeoDecoder As Boolean
     Public Property searchSubFolders As Boolean
     Public Property cancelRequested As Boolean = False
+    ''' <summary>
+    ''' True: the entries of the list are files only, folders in it are skipped. False: folders are
+    ''' expanded with all their subfolders.
+    ''' </summary>
+    Public Property fileListMode As Boolean = False
+    ''' <summary>
+    ''' True: every photo read goes to filesCompleted. False: only photos with a location do, the
+    ''' others go to filesWithoutCoordinates.
+    ''' </summary>
+    Public Property singleResultMode As Boolean = False
 
-    Public Event list_generated(filenames As List(Of String))
-    Public Event result_received(index As Integer, photo As PhotoInfo)
-    Public Event worker_completed(photos As List(Of PhotoInfo), duration As Long, errors As System.Exception)
-    Public Event update_percentage(percentage As Integer)
-    Public Event update_status(message As String)
-    Public Event worker_cancelled()
-    Public Event worker_error(ex As System.Exception)
+    ''' <summary>
+    ''' A negative percentage means the file list is still being made (marquee).
+    ''' </summary>
+    Public Event percentage_changed(percentage As Integer, message As String)
+    Public Event process_completed(filesCompleted As List(Of PhotoInfo), filesError As List(Of String), filesWithoutCoordinates As List(Of PhotoInfo))
+    Public Event process_cancelled()
+    Public Event process_major_error(ex As System.Exception)
 
-    Private mainWorker As Thread
+    ' Created on the caller's (UI) thread in startExtraction, so all events reach the form on its
+    ' own thread.
+    Private WithEvents mainWorker As BackgroundWorker
 
-    Public Sub cancel()
+    Public Sub New(folder As String, includeSubFolders As Boolean)
+        Me.baseDirectory = folder
+        Me.searchSubFolders = includeSubFolders
+    End Sub
+
+    Public Sub New(files As List(Of String))
+        Me.fileFolderList = files
+        ' Folders in the list are read with all their subfolders.
+        Me.searchSubFolders = True
+    End Sub
+
+    Public Sub cancelExtraction()
         ' Threads check this only between files, so files already being read still finish and are
         ' pushed.
         cancelRequested = True
     End Sub
 
-    Public Sub execute()
+    Public Sub startExtraction()
         'ensure we didnt already start
-        If isWorking Then Throw New Exception("The worker is already active")
+        If isBusy Then Throw New Exception("The worker is already active")
         'reset cancel
         durationTimer.Restart()
         ' The flag is set before the thread starts, so a second call made straight away throws.
-        isWorking = True
+        isBusy = True
         cancelRequested = False
 
         'we are ok to start
-        mainWorker = New Thread(AddressOf bgProcessor)
-        ' As a background thread it will not keep the process alive when the application exits.
-        mainWorker.IsBackground = True
-        mainWorker.Start()
+        mainWorker = New BackgroundWorker
+        mainWorker.WorkerReportsProgress = True
+        mainWorker.RunWorkerAsync()
+    End Sub
+
+    Private Sub mainWorker_ProgressChanged(sender As Object, e As ProgressChangedEventArgs) Handles mainWorker.ProgressChanged
+        RaiseEvent percentage_changed(CInt(e.UserState(0)), CStr(e.UserState(1)))
+    End Sub
+
+    Private Sub update_status(percentage As Integer, message As String)
+        mainWorker.ReportProgress(0, New Object() {percentage, message})
+    End Sub
+
+    Private Sub mainWorker_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles mainWorker.RunWorkerCompleted
+        isBusy = False
+        If e.Error IsNot Nothing Then
+            RaiseEvent process_major_error(e.Error)
+        ElseIf cancelRequested Then
+            RaiseEvent process_cancelled()
+        Else
+            Dim filesCompleted As New List(Of PhotoInfo)
+            Dim filesError As New List(Of String)
+            Dim filesWithoutCoordinates As New List(Of PhotoInfo)
+            ' Slot i holds the result for myFiles(i), so the input order is kept. An unreadable
+            ' file leaves its slot empty.
+            Dim photos As List(Of PhotoInfo) = getList()
+            For i As Integer = 0 To photos.Count - 1
+                If photos(i) Is Nothing Then
+                    filesError.Add(myFiles(i))
+                ElseIf singleResultMode OrElse photos(i).hasLocation Then
+                    filesCompleted.Add(photos(i))
+                Else
+                    filesWithoutCoordinates.Add(photos(i))
+                End If
+            Next
+            RaiseEvent process_completed(filesCompleted, filesError, filesWithoutCoordinates)
+        End If
     End Sub
 
     ' turns fileinfo list into list of filenames (strings)
@@ -51,27 +108,13 @@ Public Class BatchExtractor
         If IsNothing(fileList) = False Then
 
             For Each fi In fileList
-                ' A separator is added only when the directory name lacks one, so a drive root
-                ' such as "C:\" does not get a second backslash.
-                temp = fi.DirectoryName & IIf(Right(fi.DirectoryName, 1) <> "\", "\", String.Empty) & fi.ToString()
-                ' "*.JP*G" also matches other extensions. Only ".jpg" and ".jpeg", in any case,
-                ' are kept.
-                If Path.GetExtension(temp).ToLower = ".jpg" Or Path.GetExtension(temp).ToLower = ".jpeg" Then
+                temp = Path.Combine(fi.DirectoryName, fi.Name)
+                ' The listing holds every file. Only the allowed extensions, in any case, are kept.
+                If Tools.isValidImageFile(temp) Then
                     filenames.Add(temp)
                 End If
             Next
         End If
-        Return filenames
-    End Function
-
-    Private Function doDir(files As List(Of String)) As List(Of String)
-        Dim filenames As List(Of String) = New List(Of String)
-
-        For Each f In files
-            ' Dir returns just the file name, so this list only lines up with myFiles by position.
-            filenames.Add(Dir(f, FileAttribute.Normal))
-        Next
-
         Return filenames
     End Function
 
@@ -91,7 +134,7 @@ Public Class BatchExtractor
                 result.Add(New FileInfo(s))
             End If
             'then it must be a directory
-            If Directory.Exists(s) Then
+            If Not fileListMode AndAlso Directory.Exists(s) Then
                 filelist = readDirectory(s)
                 For Each f As FileInfo In filelist
                     result.Add(f)
@@ -114,18 +157,16 @@ Public Class BatchExtractor
     'contains the batch background worker
     '==========================
     Private durationTimer As System.Diagnostics.Stopwatch = New System.Diagnostics.Stopwatch
-    Private Sub bgProcessor()
-        ' This local stopwatch drives both the statistics and the reported duration.
+    Private Sub bgProcessor(sender As Object, e As DoWorkEventArgs) Handles mainWorker.DoWork
+        ' This local stopwatch drives the statistics.
         Dim durationTimer As System.Diagnostics.Stopwatch = New System.Diagnostics.Stopwatch
         Dim fileInformation As FileInfo()
-        Dim photos As List(Of PhotoInfo)
         Dim nFiles As Integer
-        Dim returnList As List(Of String)
 
         Try
             durationTimer.Start()
 
-            RaiseEvent update_status("Getting list with all files")
+            update_status(-1, "Getting list with all files")
 
             'get files from given folders and obtain details
             'if fileFolderList = nothing then use base folder
@@ -140,11 +181,6 @@ Public Class BatchExtractor
             'get list with all files
             myFiles = getList(fileInformation)
 
-            'get list with all files
-            returnList = doDir(myFiles)
-
-            RaiseEvent list_generated(returnList)
-
             nFiles = myFiles.Count
 
             'prepare the resultset
@@ -152,9 +188,10 @@ Public Class BatchExtractor
             'prepare the array of background workers
             ReDim bgWorkers(MAX_THREADS - 1)
 
-            RaiseEvent update_status("Processing files")
+            update_status(0, "Processing files")
             'setup the start condition for the subsequent threads
             totalItems = myFiles.Count
+            processedItems = 0
             ' Starting at -1 makes the first getNextPointer call return index 0.
             pointerValue = -1
             ' Each worker adds one to this when it exits, and the wait loop below ends only when
@@ -175,20 +212,10 @@ Public Class BatchExtractor
                 'show statistics in the event log
                 showStatistics(durationTimer, nFiles)
             Loop
-
-            isWorking = False
-
-            If cancelRequested Then
-                RaiseEvent worker_cancelled()
-            Else
-                ' Slot i holds the result for myFiles(i), in the same order as list_generated and
-                ' result_received.
-                RaiseEvent worker_completed(getList(), durationTimer.ElapsedMilliseconds, Nothing)
-            End If
         Catch ex As Exception
-            isWorking = False
             Debug.print("exception passed", Nothing)
-            RaiseEvent worker_error(ex)
+            ' Rethrown, the exception ends the worker and reaches RunWorkerCompleted as e.Error.
+            Throw
         End Try
     End Sub
 
@@ -221,7 +248,7 @@ Public Class BatchExtractor
         eta = (secondsElapsed / processed) * toProcess
 
         temp = String.Format("Processing {0:0.0} files/second. Remaining: {1} ({2})", newSpeed, toProcess, secondsToHH_MM_SS(CInt(eta)))
-        RaiseEvent update_status(temp)
+        update_status(percentageDone(), temp)
     End Sub
 
     Private Function getList() As List(Of PhotoInfo)
@@ -269,6 +296,12 @@ Public Class BatchExtractor
     Private lockedGeocoder As New Object
     Private results As PhotoInfo()
     Private totalItems As Integer
+    Private processedItems As Integer = 0
+    Private Function percentageDone() As Integer
+        ' Counts finished files, so it runs from 0 to 100.
+        If totalItems = 0 Then Return 100
+        Return CInt(100 * processedItems / totalItems)
+    End Function
     Private terminateCounter As Integer = 0
     '============================================================
     'after processing the fileinfo some post-processing is getting done here
@@ -279,14 +312,11 @@ Public Class BatchExtractor
                 Return
             End If
             results(index) = result
+            processedItems += 1
 
-            ' Handlers run on this worker thread while lockedResult is held, so a slow handler
-            ' stalls every other thread's push. Forms handlers must marshal to the UI thread
-            ' themselves.
-            RaiseEvent result_received(index, result)
-            ' Progress comes from the shared counter, not from completed results. With 50 of 200
-            ' handed out this reports 25.
-            RaiseEvent update_percentage(100 * pointerValue / totalItems)
+            ' ReportProgress hands the progress over to the UI thread. With 50 of 200 files done
+            ' this reports 25.
+            update_status(percentageDone(), String.Format("Processing files ({0}/{1})", processedItems, totalItems))
         End SyncLock
     End Sub
 
@@ -359,9 +389,9 @@ Public Class BatchExtractor
         Dim dlist As System.IO.FileInfo()
 
         If searchSubFolders Then
-            dlist = dd.GetFiles("*.JP*G", SearchOption.AllDirectories)
+            dlist = dd.GetFiles("*", SearchOption.AllDirectories)
         Else
-            dlist = dd.GetFiles("*.JP*G", SearchOption.TopDirectoryOnly)
+            dlist = dd.GetFiles("*", SearchOption.TopDirectoryOnly)
         End If
 
         Debug.print("count= " & dlist.Count, Nothing)
@@ -380,9 +410,9 @@ Public Class BatchExtractor
         Dim dlist As System.IO.FileInfo()
 
         If searchSubFolders Then
-            dlist = dd.GetFiles("*.JP*G", SearchOption.AllDirectories)
+            dlist = dd.GetFiles("*", SearchOption.AllDirectories)
         Else
-            dlist = dd.GetFiles("*.JP*G", SearchOption.TopDirectoryOnly)
+            dlist = dd.GetFiles("*", SearchOption.TopDirectoryOnly)
         End If
 
         Debug.print("count= " & dlist.Count, Nothing)

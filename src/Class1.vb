@@ -523,3 +523,49 @@ Public Class copyrightType
     End Property
 
 End Class
+
+''' <summary>
+''' A link to an external resource; href is an attribute, text and type are optional elements.
+''' </summary>
+<Serializable(), _
+ System.CodeDom.Compiler.GeneratedCode("xsd", "4.0.30319.1"), _
+ System.Diagnostics.DebuggerStepThrough(), _
+ System.ComponentModel.DesignerCategory("code"), _
+ System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.topografix.com/GPX/1/1")> _
+Public Class linkType
+
+    Private textField As String
+
+    Private typeField As String
+
+    Private hrefField As String
+
+    Public Property text() As String
+        Get
+            Return Me.textField
+        End Get
+        Set(value As String)
+            Me.textField = value
+        End Set
+    End Property
+
+    Public Property type() As String
+        Get
+            Return Me.typeField
+        End Get
+        Set(value As String)
+            Me.typeField = value
+        End Set
+    End Property
+
+    <System.Xml.Serialization.XmlAttributeAttribute(DataType:="anyURI")> _
+    Public Property href() As String
+        Get
+            Return Me.hrefField
+        End Get
+        Set(value As String)
+            Me.hrefField = value
+        End Set
+    End Property
+
+End Class

@@ -41,7 +41,7 @@ Public Class ExifTool
     Public Shared Function isInstalled() As Boolean
         ' Upper-cased so the checks ignore case; the setting must name an existing .exe whose file
         ' name contains EXIFTOOL.
-        Dim ExifTool As String = My.Settings.ExifTools.ToUpper
+        Dim ExifTool As String = My.Settings.exifTool_executable.ToUpper
 
         If System.IO.File.Exists(ExifTool) Then
             Debug.print("isInstalled returned " & (Path.GetFileName(ExifTool).Contains("EXIFTOOL") And Path.GetExtension(ExifTool).ToUpper = ".EXE"))
@@ -165,7 +165,7 @@ Public Class ExifTool
 
                 Try
 
-                    ExifToolExeFn_ = My.Settings.ExifTools
+                    ExifToolExeFn_ = My.Settings.exifTool_executable
                     CreatedTempExe = False
                     ' Setup for using stdin (instead of a file).
                     ExifToolCmdFn_ = StdInpFileName

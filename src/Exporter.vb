@@ -264,6 +264,7 @@ Public Class Exporter
         Using frm As New frmBatchOptions(frmBatchOptions.currentMode.MODE_KMZ)
             If frm.ShowDialog = DialogResult.OK Then
                 Using frm2 As New frmExportKMZ(filename, loadedList)
+                    frm2.includeTimeStamp = frm.includeTimeStamp
                     frm2.ShowDialog()
                 End Using
             End If
@@ -777,8 +778,8 @@ Public Class Exporter
         End If
     End Function
 
-    Public Function exportToKMZ(filename As String) As Boolean
-        Return writeKMLFile(filename, True, True)
+    Public Function exportToKMZ(filename As String, includeTimeStamp As Boolean) As Boolean
+        Return writeKMLFile(filename, includeTimeStamp, True)
     End Function
 
     Private Function getCounterValue(currentSequenceNumber As Integer) As String
@@ -944,7 +945,7 @@ Public Class Exporter
                         ' $FILE, and $LATITUDE before $LAT.
                         item = item.Replace("$FILE_ABSOLUTE", convertToLowerCase(absPathLink))
                         item = item.Replace("$FILE_RELATIVE", Dir(convertToLowerCase(photo.FileName)))
-                        item = item.Replace("$FILE", convertToLowerCase(absPathLink))
+                        item = item.Replace("$FILE", convertToLowerCase(photoFilename))
                         item = item.Replace("$LATITUDE", photo.getFormattedLatitude(My.Settings.GPS_Format, False))
                         item = item.Replace("$LONGITUDE", photo.getFormattedLongitude(My.Settings.GPS_Format, False))
                         item = item.Replace("$LAT", photo.internalLatitude)
@@ -983,7 +984,7 @@ Public Class Exporter
                         ' "Name of place" style
                         displayTitle = displayTitle.Replace("$FILE_ABSOLUTE", convertToLowerCase(absPathLink))
                         displayTitle = displayTitle.Replace("$FILE_RELATIVE", Dir(convertToLowerCase(photo.FileName)))
-                        displayTitle = displayTitle.Replace("$FILE", convertToLowerCase(absPathLink))
+                        displayTitle = displayTitle.Replace("$FILE", convertToLowerCase(photoFilename))
                         displayTitle = displayTitle.Replace("$LATITUDE", photo.getFormattedLatitude(My.Settings.GPS_Format, False))
                         displayTitle = displayTitle.Replace("$LONGITUDE", photo.getFormattedLongitude(My.Settings.GPS_Format, False))
                         displayTitle = displayTitle.Replace("$LAT", photo.internalLatitude)

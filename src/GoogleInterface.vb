@@ -214,7 +214,7 @@ Public Class GoogleInterface
         End If
 
         ' The script expects this flag as 1 or 0, not as a Boolean.
-        If My.Settings.autoshowFOV Then
+        If My.Settings.FOV_auto_show Then
             useAutoFov = 1
         Else
             useAutoFov = 0

@@ -6,8 +6,6 @@ Imports GMap.NET
 Imports GMap.NET.MapProviders
 Imports GMap.NET.WindowsForms
 Imports GMap.NET.WindowsForms.Markers
-Imports PGE.dbGPXData
-Imports PGE.PhotoInfoTableAdapters
 
 ''' <summary>
 ''' Wraps a GMapControl handed in through initialize. Until then myMap is Nothing and every member

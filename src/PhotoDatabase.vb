@@ -479,9 +479,9 @@ Public Class PhotoDatabase
         While directoryStack.Count > 0
             Dim dirName As String = directoryStack.Pop()
             Try
-                ' The pattern is case-insensitive on Windows. A three-letter extension pattern
-                ' also matches longer extensions that begin with "jpg".
-                result.AddRange(Directory.GetFiles(dirName, "*.jpg"))
+                ' The extension is compared case-insensitively, as the pattern "*.jpg" does on
+                ' Windows; like that pattern it also takes longer extensions that begin with "jpg".
+                result.AddRange(Directory.GetFiles(dirName).Where(Function(f) Path.GetExtension(f).StartsWith(".jpg", StringComparison.OrdinalIgnoreCase)))
                 For Each newDirectory As String In Directory.GetDirectories(dirName)
                     directoryStack.Push(newDirectory)
                     ' On cancellation an empty list is returned. The caller then checks
@@ -673,7 +673,7 @@ Public Class PhotoDatabase
     End Function
 
     Private Function getIgnoreFile() As String
-        Return String.Format("{0}\milabex.be\Photo GPS Extract\{1}", Tools.getAppDataFolder, IGNORE_DATABASE)
+        Return Path.Combine(Tools.getAppDataFolder, "milabex.be", "Photo GPS Extract", IGNORE_DATABASE)
     End Function
     ''' <summary>
     ''' makes sure the system directory is ready for use
@@ -682,7 +682,7 @@ Public Class PhotoDatabase
         Dim result As Boolean
         Try
             ' This folder must stay the same as the one used in getDataFile and getIgnoreFile.
-            Directory.CreateDirectory(String.Format("{0}\milabex.be\Photo GPS Extract", Tools.getAppDataFolder))
+            Directory.CreateDirectory(Path.Combine(Tools.getAppDataFolder, "milabex.be", "Photo GPS Extract"))
             result = True
         Catch ex As Exception
             result = False  'not able to create
@@ -691,7 +691,7 @@ Public Class PhotoDatabase
     End Function
 
     Public Function getDataFile() As String
-        Return String.Format("{0}\milabex.be\Photo GPS Extract\{1}", Tools.getAppDataFolder, PHOTO_DATAFILE)
+        Return Path.Combine(Tools.getAppDataFolder, "milabex.be", "Photo GPS Extract", PHOTO_DATAFILE)
     End Function
 
 End Class

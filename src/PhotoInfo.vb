@@ -6,6 +6,7 @@ Public Class PhotoInfo
     Public Property FileName() As String
     Public Property guid() As String
     Public Property comment() As String
+    Public Property address() As String
 
     Public Property height() As Integer
     Public Property width() As Integer
@@ -670,7 +671,7 @@ Public Class PhotoInfo
         Return New Byte(0) {}
     End Function
 
-    Public Shared Function readFromFile(ByVal fileToRead As String, ByVal exceptionMode As exceptionHandler, Optional fastMode As Boolean = False) As PhotoInfo
+    Public Shared Function readFromFile(ByVal fileToRead As String, Optional ByVal exceptionMode As exceptionHandler = exceptionHandler.IGNORE, Optional fastMode As Boolean = False) As PhotoInfo
 
         Dim photoExif As PhotoInfo = New PhotoInfo
         Try

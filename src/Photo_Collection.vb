@@ -423,6 +423,7 @@ Public Class Photo_Collection
     End Sub
 
     Public Sub closeAll(Optional skip As Boolean = False)
+        If Not skip AndAlso mapData.Count > 0 Then call_allClosed()
         mapData.Clear()
 
         RaiseEvent photo_collection_changed()
@@ -494,6 +495,7 @@ Public Class Photo_Collection
 
         If idx > -1 Then
             mapData.RemoveAt(idx)
+            If Not skip Then call_photoClosed(idx, photo)
         End If
 
         ' This fires even when no photo was removed.

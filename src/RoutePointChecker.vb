@@ -1,5 +1,4 @@
 Imports System.Threading
-Imports PGE.PhotoBase.JSON
 
 Public Class RoutePointChecker
     Private queueList As List(Of SearchResult)

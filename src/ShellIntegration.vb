@@ -33,7 +33,7 @@ Public Class ShellIntegration
     Private Function encodeExtensions() As String
         Dim sb As New StringBuilder
 
-        For Each str In lstExtensions
+        For Each str As String In lstExtensions
             sb.Append(str)
             sb.Append("|")
         Next

@@ -391,10 +391,8 @@ Public Class Tools
             Dim gpxFileName As String = String.Empty
 
             If My.Settings.gpx_track_in_picture_directory Then
-                ' Directory and naming pattern are joined without a separator and GetDirectoryName
-                ' returns none at the end, so trackNaming must begin with one for the
-                ' picture-folder case.
-                gpxFileName = Path.GetDirectoryName(picturePath) & My.Settings.trackNaming
+                ' GetDirectoryName returns no separator at the end, so Combine adds one.
+                gpxFileName = Path.Combine(Path.GetDirectoryName(picturePath), My.Settings.trackNaming)
             Else
                 gpxFileName = My.Settings.gpx_track_directory & My.Settings.trackNaming
             End If
@@ -468,9 +466,10 @@ Public Class Tools
     Public Shared Function getFileDialogExtensions() As String
         Dim shExtensions As String = ""
         For Each extension As String In getAllowedExtensions()
-            shExtensions &= ";*" & extension
+            shExtensions &= ";*" & extension & ";*" & extension.ToLower
         Next
-        ' This drops the leading ';', so ".JPG|.PNG" becomes "*.JPG;*.PNG".
+        ' This drops the leading ';', so ".JPG|.PNG" becomes "*.JPG;*.jpg;*.PNG;*.png" (the lower-case
+        ' masks for file systems that match case).
         Return shExtensions.Substring(1)
     End Function
 

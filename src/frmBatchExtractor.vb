@@ -326,6 +326,7 @@ Public Class frmBatchExtractor
                 Exit Sub
             End If
         End If
+        frmMain.feedFromBatchExtractor(New List(Of PhotoInfo)(Me.loadedPhotos))
         hasExported = True
     End Sub
 
@@ -413,7 +414,7 @@ Public Class frmBatchExtractor
             reader.Close()
             Return results
         Catch ex As Exception
-            MsgBox("Error! Unable to parse the map file: " & ex.Message, MsgBoxStyle.Critical, ".PGE7 Parsing error")
+            MsgBox("Error! Unable to parse the map file: " & ex.Message, MsgBoxStyle.Critical, ".PGE9 Parsing error")
             ' Nothing tells the caller that parsing failed. cmdMap_Click then treats the result as
             ' an empty file.
             Return Nothing

@@ -55,9 +55,9 @@ Public Class frmCities
     End Sub
 
     Private Function bearingIsVisible(bearing As Double) As Boolean
-        ' Both bounds are inclusive and the bearing is compared as given, so a city passes only
-        ' when FovStart <= bearing <= FovEnd.
-        Return bearing >= Me.FovStart AndAlso bearing <= Me.FovEnd
+        ' Both bounds are inclusive; the bearing is taken from FovStart round the compass, so a
+        ' field of view across north (e.g. -20° to 40°) also passes 350°.
+        Return ((bearing - Me.FovStart) Mod 360 + 360) Mod 360 <= Me.FovEnd - Me.FovStart
     End Function
 
     ''' <summary>

@@ -33,7 +33,7 @@ Public Class frmCopyFiles
     End Sub
 
     Private Function getDestFileName(filename As String) As String
-        Dim destfilename As String = String.Format("{0}\{1}", destFolder, System.IO.Path.GetFileName(filename))
+        Dim destfilename As String = IO.Path.Combine(destFolder, System.IO.Path.GetFileName(filename))
 
         ' Renaming starts only when the plain name is taken. For example, "a.jpg" becomes "a -
         ' duplicate (1).jpg", then "(2)", and so on up to the first free number.
@@ -41,11 +41,10 @@ Public Class frmCopyFiles
             ' create a new name, to avoid duplicates.
             Dim cnt As Integer = 1
             Do
-                destfilename = String.Format("{0}\{1} - duplicate ({2}){3}", _
-                                              destFolder, _
+                destfilename = IO.Path.Combine(destFolder, String.Format("{0} - duplicate ({1}){2}", _
                                               System.IO.Path.GetFileNameWithoutExtension(filename), _
                                               cnt, _
-                                              System.IO.Path.GetExtension(filename))
+                                              System.IO.Path.GetExtension(filename)))
 
                 If Not IO.File.Exists(destfilename) Then
                     Exit Do
@@ -139,6 +138,11 @@ Public Class frmCopyFiles
     End Sub
 
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
+        ' While copying, the worker stops after the current photo and RunWorkerCompleted closes the dialog.
+        If bgCopier.IsBusy Then
+            bgCopier.CancelAsync()
+            Return
+        End If
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 

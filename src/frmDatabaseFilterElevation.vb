@@ -108,8 +108,9 @@ Public Class frmDatabaseFilterElevation
 
     Private Sub cmdOk_Click(sender As Object, e As EventArgs) Handles cmdOk.Click
         If inputsAreValid() Then
-            minElevation = Double.Parse(inpMinElevation.Text)
-            maxElevation = Double.Parse(inpMaxElevation.Text)
+            ' handed back in meters, the unit the constructor takes
+            minElevation = getMetricValue(Double.Parse(inpMinElevation.Text))
+            maxElevation = getMetricValue(Double.Parse(inpMaxElevation.Text))
             useElevation = chkUseElevation.Checked
 
             ' Setting DialogResult closes the modal dialog, and invalid input leaves it open.

@@ -249,7 +249,7 @@ Public Class frmDatabaseImporter
         For Each dbr As dbEntry In completeFeedback
 
             If Me.chkAdded.Checked Then
-                If dbr.ScanResultType = dbEntry.scanResults.FILE_READ Then
+                If dbr.ScanResultType = dbEntry.scanResults.FILE_ADDED Then
                     filteredMasterResultData.Add(dbr)
                 End If
             End If
@@ -261,7 +261,7 @@ Public Class frmDatabaseImporter
             End If
 
             If Me.chkFailed.Checked Then
-                If dbr.ScanResultType = dbEntry.scanResults.FILE_SKIPPED_NO_GPS Then
+                If dbr.ScanResultType = dbEntry.scanResults.FILE_SKIPPED_NO_GPS OrElse dbr.ScanResultType = dbEntry.scanResults.FILE_SKIPPED_NO_DATE Then
                     filteredMasterResultData.Add(dbr)
                 End If
             End If

@@ -156,7 +156,8 @@ Public Class frmDatabaseViewer
             If mCount = visibleRows Then
                 'let's display the first visible rows while we reach the others...
 
-                bgSearcher.ReportProgress(0, mList)
+                ' a copy, because this worker goes on appending to mList while the list shows it
+                bgSearcher.ReportProgress(0, New List(Of dbEntry)(mList))
 
             End If
 

@@ -4,6 +4,8 @@ Imports System.IO.Compression
 Public Class frmExportKMZ
     Private filename As String
     Private photoData As List(Of PhotoInfo)
+    ' The timestamp choice of the KMZ options dialog, handed on to the KML inside.
+    Public Property includeTimeStamp As Boolean = True
 
     Const TXT_CANCEL As String = "&Cancel"
     Const TXT_CLOSE As String = "&Close"
@@ -48,7 +50,7 @@ Public Class frmExportKMZ
     End Sub
 
     Private Function getDirectory() As String
-        Dim path As String = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\PGE8\KMZ"
+        Dim path As String = System.IO.Path.Combine(System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "PGE8", "KMZ")
         If (Not System.IO.Directory.Exists(path)) Then
             System.IO.Directory.CreateDirectory(path)
         Else
@@ -104,7 +106,7 @@ Public Class frmExportKMZ
                 If File.Exists(photo.FileName) Then
                     Using baseimage As Image = Image.FromFile(photo.FileName)
                         Using img As Image = iMageTools.ResizeImage(baseimage, thumbnailSize, True)
-                            img.Save(exportDir & "\" & photo.guid & ".jpg")
+                            img.Save(Path.Combine(exportDir, photo.guid & ".jpg"), Imaging.ImageFormat.Jpeg)
                             Me.appendMessage(" > OK")
                         End Using
                     End Using
@@ -131,7 +133,7 @@ Public Class frmExportKMZ
             Try
                 Me.appendMessage("Generating internal KML File ...")
                 Dim kmzExporter As New Exporter(Me.photoData)
-                kmzExporter.exportToKMZ(exportDir & "\doc.kml")
+                kmzExporter.exportToKMZ(Path.Combine(exportDir, "doc.kml"), includeTimeStamp)
                 Me.appendMessage(" > OK")
             Catch ex As Exception
                 Me.appendFailMessage(ex)

@@ -145,7 +145,8 @@ Public Class frmExtractorEngine
 
                 If filesCompleted.Count > 0 Then
 
-                    Me.launchImportProcess(filesCompleted)
+                    ' Photos already on the map are not loaded twice.
+                    Me.launchImportProcess(filesCompleted.FindAll(Function(photo) Not Me.ignoreFileNamesList.Contains(photo.FileName)))
 
                 Else
                     Me.DialogResult = Windows.Forms.DialogResult.Cancel

@@ -47,7 +47,7 @@ Public Class frmFindCity
 
     Public Function SearchAddressWithNominatim(query As String) As List(Of geoResult)
         Dim results As New List(Of geoResult)
-        Dim baseUrl As String = "https://nominatim.openstreetmap.org/search?format=json&q="
+        Dim baseUrl As String = My.Settings.nominatimSearchUrl
 
         Using wc As New Net.WebClient()
             wc.Encoding = System.Text.Encoding.UTF8

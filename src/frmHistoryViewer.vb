@@ -102,7 +102,7 @@ Public Class frmHistoryViewer
     Private Sub initializeYearButtons()
         Dim yearRange = getDatabaseMinMaxYear()
         'Create checkboxes starting with the oldest year up to the current year
-        For year = yearRange.Item1 To yearRange.Item2
+        For year As Integer = yearRange.Item1 To yearRange.Item2
             Dim yearBtn As New CheckBox
             yearBtn.Appearance = Appearance.Button
             yearBtn.Checked = False
@@ -171,7 +171,7 @@ Public Class frmHistoryViewer
 
     Private Sub initializeMonthButtons()
         'Create checkboxes for the individual monts
-        For Each month In {"Jan", "Feb", "Mar", "Apr", "May", "Jun", "Jul", "Aug", "Sep", "Oct", "Nov", "Dec"}
+        For Each month As String In {"Jan", "Feb", "Mar", "Apr", "May", "Jun", "Jul", "Aug", "Sep", "Oct", "Nov", "Dec"}
             Dim onButton As New CheckBox
             onButton.Appearance = Appearance.Button
             onButton.Checked = True

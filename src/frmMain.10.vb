@@ -2,7 +2,6 @@ Imports System.Threading.CancellationTokenSource
 Imports System.Windows.Forms.LinkLabel
 Imports System.Math
 Imports System.IO.Compression
-Imports MapControl
 Imports System.Xml.XPath
 Imports System.Net.Sockets
 Imports System.Web.Script.Serialization
@@ -13,8 +12,6 @@ Imports GMap.NET, GMap.NET.MapProviders, GMap.NET.WindowsForms
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
-
-    Private Property OSM As MapControl
 
     ''' <summary>
     ''' Returns two coordinate values as a value tuple; caller and implementer must agree on which

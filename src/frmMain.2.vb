@@ -7,7 +7,6 @@ Imports GMap.NET.WindowsForms
 Imports GMap.NET.WindowsForms.Markers
 Imports System.Runtime.InteropServices
 Imports System.Runtime.CompilerServices
-Imports PGE.OSMPolygonProvider
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
@@ -20,7 +19,6 @@ Partial Public Class frmMain
     Private Property currentVersion As Date = New DateTime(2024, 4, 1)
     Private WithEvents OSM As New MapControl 'online map control
     Private Property tmpStopTriggeringListSelectionActions As Boolean = False 'helper variable to ignore processing of item selection events
-    Private Property showTemperatureDialog As Boolean
     Private boxPreviewDimensions As New Size(0, 0) 'the size of the preview image
     Private Property formWasMaximized As Boolean
 
@@ -109,7 +107,7 @@ Partial Public Class frmMain
     Private Sub initShell()
         'initialize the shell integration
         Dim SH As New ShellIntegration("PGE")
-        SH.extensions = "JPG|JPEG|Folder"
+        SH.extensions = getShellExtensions()
         ' Extensions are always disabled first and re-enabled only when the setting is on.
         If My.Settings.general_use_shell_context Then
             SH.disableAllShellExtensions()
@@ -421,6 +419,7 @@ Partial Public Class frmMain
             Using frm As New frmEnterCoordinates(False)
                 frm.defaultText = cmdLine.ToUpper
                 frm.ShowDialog()
+                If frm.selectedLocation IsNot Nothing Then navigateToCoordinates(frm.selectedLocation, True)
             End Using
         End If
 
@@ -443,7 +442,7 @@ Partial Public Class frmMain
             If File.Exists(cmdLine) Then
                 ' A project file replaces everything already open, so all datasets are closed
                 ' before loading. The batch loader only runs when loadMapXML returns a list.
-                If Path.GetExtension(cmdLine.ToUpper.Trim) = ".PGE6" Then
+                If Path.GetExtension(cmdLine.ToUpper.Trim) = ".PGE9" Then
                     'load project file from disk
                     'open the project
                     closeAllOpenFiles(False) ''close all GPS datasets
@@ -477,6 +476,7 @@ Partial Public Class frmMain
                 ' The folder is stored before the dialog opens.
                 batchExtractorFolder = cmdLineArg
                 Using FRMbatchExtractor As New frmBatchExtractor
+                    FRMbatchExtractor.defaultDirectory = batchExtractorFolder
                     FRMbatchExtractor.ShowDialog()
                 End Using
             End If
@@ -704,7 +704,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Requires mapData.currentPhoto to be set. Clipboard.SetText throws on an empty string.
     ''' </summary>
-    Private Sub cmdCopyLatitude_Click(sender As Object, e As EventArgs) Handles mnuCopyLatitude.Click
+    Private Sub cmdCopyLatitude_Click(sender As Object, e As EventArgs) Handles mnuCopyLatitude.Click, MnuCopyLatitude2.Click
         'place the formatted latitude coordinates on the clipboard as text
         My.Computer.Clipboard.SetText(mapData.currentPhoto.getFormattedLatitude(My.Settings.GPS_Format, False))
     End Sub
@@ -712,7 +712,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Requires mapData.currentPhoto to be set. Clipboard.SetText throws on an empty string.
     ''' </summary>
-    Private Sub cmdCopyLongitude_Click(sender As Object, e As EventArgs) Handles cmdCopyLongitude.Click
+    Private Sub cmdCopyLongitude_Click(sender As Object, e As EventArgs) Handles cmdCopyLongitude.Click, mnuCopyLongitude.Click
         'place the formatted longitude coordinates on the clipboard as text
         My.Computer.Clipboard.SetText(mapData.currentPhoto.getFormattedLongitude(My.Settings.GPS_Format, False))
     End Sub

@@ -43,6 +43,9 @@ Partial Public Class frmMain
                 newBatchExtractor.canUseRenamer = True
                 newBatchExtractor.canExportMainScreen = True
                 AddHandler newBatchExtractor.loadPhotoLoader, AddressOf add_photo_to_map
+                AddHandler newBatchExtractor.quickLoaderRequest, Sub(enabled As Boolean)
+                                                                     quickLoaderEnabled = enabled
+                                                                 End Sub
                 ' The lambda reads mapLoaderIsAvaiable each time it is called, not once when it is
                 ' assigned.
                 newBatchExtractor.MapCanLoadItems = Function() mapLoaderIsAvaiable
@@ -433,7 +436,7 @@ Partial Public Class frmMain
 
     Private Sub openTrackLog(photo As PhotoInfo)
         If photo IsNot Nothing AndAlso IO.File.Exists(photo.FileName) Then
-            Dim trackFile As String = Tools.getGpxFilename(mapData.currentPhoto.FileName, mapData.currentPhoto.exifDate, True)
+            Dim trackFile As String = Tools.getGpxFilename(photo.FileName, photo.exifDate, True)
             ' Nothing means no track log was found, and in that case nothing is opened.
             If trackFile IsNot Nothing Then
                 Utilities.openFileWithDefaultApplication(trackFile)

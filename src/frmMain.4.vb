@@ -66,6 +66,7 @@ Partial Public Class frmMain
                 Using frm As New frmEnterCoordinates(False)
                     frm.defaultText = commandLineParameters
                     frm.ShowDialog()
+                    If frm.selectedLocation IsNot Nothing Then navigateToCoordinates(frm.selectedLocation, True)
                 End Using
             Else
                 activateMainForm()
@@ -147,7 +148,7 @@ Partial Public Class frmMain
                     .CheckPathExists = True
                     .OverwritePrompt = True
                     .Title = "Select a file to save your map to"
-                    .Filter = "Photo GPS Extract Maps (*.PGE6)|*.PGE6"
+                    .Filter = Tools.PGE_Filter
                     If .ShowDialog = Windows.Forms.DialogResult.OK Then
                         Dim reader As New StreamWriter(.FileName)
                         ' The serializer is built from the runtime type of getPhotos. loadMapXML
@@ -183,7 +184,7 @@ Partial Public Class frmMain
             xmlreader.Close()
             photoList = loadedPhotoList
         Catch ex As Exception
-            MsgBox("Error! Unable to parse the .PGE6 map file: " & ex.Message, MsgBoxStyle.Critical, ".PGE6 Parsing error")
+            MsgBox("Error! Unable to parse the .PGE9 map file: " & ex.Message, MsgBoxStyle.Critical, ".PGE9 Parsing error")
             photoList = Nothing
         End Try
 
@@ -213,13 +214,31 @@ Partial Public Class frmMain
         End If
     End Sub
 
+    Private Sub bgListLoader_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgListLoader.DoWork
+        ' Each photo is handed to the UI thread, which adds it to the map. Photos without a
+        ' location cannot be shown on the map and are left out.
+        For Each photo As PhotoInfo In loadedPhotoList
+            If photo.hasLocation Then bgListLoader.ReportProgress(0, photo)
+        Next
+    End Sub
+
+    Private Sub bgListLoader_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs) Handles bgListLoader.ProgressChanged
+        add_photo_to_map(CType(e.UserState, PhotoInfo))
+    End Sub
+
+    Private Sub bgListLoader_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgListLoader.RunWorkerCompleted
+        Windows.Forms.Application.UseWaitCursor = False
+        longOperationStarted(False)
+        updatePhotoExplorerLimits()
+    End Sub
+
     Private Sub cmdLoadMap_Click(sender As System.Object, e As System.EventArgs) Handles cmdLoadMap.Click
         Using dlg = New OpenFileDialog
             With dlg
                 .FileName = String.Empty
                 .CheckFileExists = True
                 .Title = "Select a file to load your map from"
-                .Filter = "Photo GPS Extract Maps (*.PGE6)|*.PGE6"
+                .Filter = Tools.PGE_Filter
                 If .ShowDialog = Windows.Forms.DialogResult.OK Then
                     If (mapData.count > 0) Then
                         If MsgBox("There are currently some photos loaded. You need to unload them first. Do you want to do this now?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton3, "Unload photos?") <> MsgBoxResult.Yes Then
@@ -482,7 +501,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub mnuCenterOnAllMarkers_Click(sender As System.Object, e As System.EventArgs) Handles mnuCenterOnAllMarkers.Click
-
+        OSM.zoomAndCenterToMarkers()
     End Sub
 
     Private Sub con_ShowExif_Click(sender As System.Object, e As System.EventArgs) Handles con_ShowExif.Click
@@ -643,7 +662,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' WithEvents is required for the Handles clauses on the extractor events below.
     ''' </summary>
-    Private WithEvents bgSinglefileReader As SingleFileExtractor
+    Private WithEvents bgSinglefileReader As New SingleFileExtractor
 
     Private Sub loadSingleFile(filename As String)
         If File.Exists(filename) = False Then
@@ -739,7 +758,7 @@ Partial Public Class frmMain
                     If disableRecentlyFileAdding Then
                         disableRecentlyFileAdding = False
                     Else
-                        If File.Exists(mPhoto.FileName) Then
+                        If My.Settings.gui_keep_recent_files AndAlso File.Exists(mPhoto.FileName) Then
                             recentlyUsedFiles.addFile(mPhoto.FileName)
                         End If
                         fillRecentlyFilesMenu()

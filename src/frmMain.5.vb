@@ -16,7 +16,6 @@ Partial Public Class frmMain
     ''' </summary>
     Private Property showTemperatureDialog As Boolean
     ' to measure height within a photo
-    Private Property fovGUID As String
 
 #End Region
 
@@ -706,11 +705,11 @@ Partial Public Class frmMain
                     bgTrackLoader.RunWorkerAsync(arguments)
                 Else
                     Dim tz As TimeZoneInfo
-                    tz = TimeService.getTimeZone(mapData.currentPhoto.exifDate)
+                    tz = TimeService.getTimeZone(selectedPhoto.exifDate)
                     ' Without a time zone the worker is not started and no message is shown.
                     If Not tz Is Nothing Then
                         Dim exifDate As Date
-                        exifDate = mapData.currentPhoto.exifDate
+                        exifDate = selectedPhoto.exifDate
 
                         gpxTrackUtcTime = convertToUTC(exifDate, tz)
 

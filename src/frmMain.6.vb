@@ -1,7 +1,5 @@
 Imports System.IO
-Imports PFE
 Imports PGE.Debug
-Imports PGE.Log
 Imports PGE.Utilities
 
 Partial Public Class frmMain

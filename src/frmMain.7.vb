@@ -416,7 +416,12 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub mnuOpenInBrowser_Click(sender As Object, e As EventArgs) Handles mnuOpenInBrowser.Click, mnuNavigateToBrowser.Click
-        Tools.showCoordinatesInGoogleMaps(OSM.getCenterPosition())
+        ' The status bar's item shows the current photo, the map menu's the map centre.
+        If sender Is mnuOpenInBrowser AndAlso mapData.currentPhoto IsNot Nothing Then
+            Tools.showCoordinatesInGoogleMaps(mapData.currentPhoto.getLocation)
+        Else
+            Tools.showCoordinatesInGoogleMaps(OSM.getCenterPosition())
+        End If
     End Sub
 
     Private Sub mnuOpenLocationInGoogleMaps_Click(sender As Object, e As EventArgs) Handles mnuOpenLocationInGoogleMaps.Click
@@ -525,6 +530,13 @@ Partial Public Class frmMain
         p1.Fill = New SolidBrush(Color.FromArgb(50, Color.Red))
         p1.Stroke = New Pen(Color.Red, 1)
         Return p1
+    End Function
+
+    ''' <summary>
+    ''' The bearing in degrees (0..360, clockwise from north) from one map point to another.
+    ''' </summary>
+    Private Function GetHeadingFromTo(fromPoint As PointLatLng, toPoint As PointLatLng) As Double
+        Return coordinate.fromGmapCoordinats(fromPoint).calcBearingWith(coordinate.fromGmapCoordinats(toPoint))
     End Function
 
     Private Sub OSM_markerLeftClicked(guid As String, e As MouseEventArgs) Handles OSM.markerLeftClicked

@@ -15,8 +15,9 @@ Partial Public Class frmMain
 
     Public Sub activateMeasuringTool(ByVal desiredDistance As Double)
         Using myPhysicalMeasuring As New frmPhysicalmeasuring()
-            myPhysicalMeasuring.filename = mapData.currentFile
+            myPhysicalMeasuring.filename = mapData.getPhotoByGUID(currentMeasuringGUID).FileName
             myPhysicalMeasuring.distance = desiredDistance
+            myPhysicalMeasuring.mPhotoDatabase = mPhotoDatabase
             myPhysicalMeasuring.ShowDialog()
             ' Once the dialog closes, the flag call is made with Nothing for both points, the same
             ' call closeMeasuringForm makes.
@@ -29,10 +30,16 @@ Partial Public Class frmMain
         End If
         polygonReset()
     End Sub
+    Private Sub polygonFormClosed(sender As Object, e As FormClosingEventArgs)
+        polygonReset()
+    End Sub
     Private Sub closeMeasuringForm()
         If (myMeasuringForm IsNot Nothing AndAlso (Not myMeasuringForm.IsDisposed)) Then
             myMeasuringForm.Close()
         End If
+        OSM.addMeasuringFlag(Nothing, Nothing)
+    End Sub
+    Private Sub measuringFormClosed(sender As Object, e As FormClosingEventArgs)
         OSM.addMeasuringFlag(Nothing, Nothing)
     End Sub
     Private Sub openMeasuringForm(ByVal baseLocation As coordinate, ByVal flagCoordinate As coordinate)
@@ -68,6 +75,7 @@ Partial Public Class frmMain
             ' recorded direction.
             Dim measuringCoordinates As coordinate = selectedPhoto.getCoordinates().calculateOffset(100, selectedPhoto.getDirection())
             OSM.addMeasuringFlag(selectedPhoto.getCoordinates(), measuringCoordinates)
+            currentMeasuringGUID = selectedPhoto.guid
             openMeasuringForm(selectedPhoto.getLocation(), measuringCoordinates)
         End If
     End Sub
@@ -222,6 +230,9 @@ Partial Public Class frmMain
                 myBatchExtractor.canUseRenamer = True
                 myBatchExtractor.canExportMainScreen = True
                 AddHandler myBatchExtractor.loadPhotoLoader, AddressOf add_photo_to_map
+                AddHandler myBatchExtractor.quickLoaderRequest, Sub(enabled As Boolean)
+                                                                    quickLoaderEnabled = enabled
+                                                                End Sub
                 myBatchExtractor.MapCanLoadItems = Function() mapLoaderIsAvaiable
                 myBatchExtractor.ShowDialog()
             End Using
@@ -366,7 +377,7 @@ Partial Public Class frmMain
         Dim latestVersion As String = ""
         Try
             Using wClient As New System.Net.WebClient()
-                latestVersion = wClient.DownloadString("https://pge.updates.example/interface/pge9_last_update.txt")
+                latestVersion = wClient.DownloadString(My.Settings.updateCheckUrl)
             End Using
         Catch
             Debug.print("Error while downloading the latest version!")
@@ -388,7 +399,7 @@ Partial Public Class frmMain
     End Function
 
     Private Sub mnuGoTodownloadPage_Click(sender As Object, e As EventArgs) Handles mnuGoTodownloadPage.Click
-        openURL("https://pge.updates.example/pge9.php")
+        openURL(My.Settings.updateDownloadUrl)
     End Sub
     Private Sub mnuSetAsHomeLocation_Click(sender As Object, e As EventArgs) Handles mnuSetAsHomeLocation.Click
         Dim centerCoordinates = getCoordinateFromObject(conMapOptions.Tag)
@@ -407,7 +418,7 @@ Partial Public Class frmMain
                 mnuUpdatesAreAvailable.Visible = True
                 Dim answer = askYesNoQuestion("There is a new version of the program available. Do you want to visit the website now?", "New version available")
                 If (answer) Then
-                    openURL("https://pge.updates.example/pge9.php")
+                    openURL(My.Settings.updateDownloadUrl)
                 ElseIf (askYesNoQuestion("Do you want to disable the update checker?", "Disable update checker")) Then
                     My.Settings.autoUpdates = False
                 End If

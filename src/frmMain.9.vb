@@ -1,10 +1,8 @@
 Imports System.IO
 Imports System.ComponentModel
 Imports GMap.NET
-Imports GMap.NET.Internals
 Imports GMap.NET.WindowsForms
 Imports GMap.NET.WindowsForms.Markers
-Imports GMap.NET.WindowsForms.ToolTips
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
@@ -12,7 +10,6 @@ Partial Public Class frmMain
     'Required by the Windows Form Designer
 
 #Region "OSM"
-    Private WithEvents mPhotoDatabase As PhotoDatabase
 
     Private Sub mnuExactSpot_Click(sender As Object, e As EventArgs) Handles mnuExactSpot.Click
         If Not isDatabaseEnabled() Then Exit Sub
@@ -176,7 +173,7 @@ Partial Public Class frmMain
         ' Skips the empty check because the importer is what fills an empty database.
         If Not trackDatabaseIsActive(True) Then Exit Sub
 
-        Dim dir As String = My.Settings.gpx_track_directory
+        Dim dir As String = My.Settings.baseGpxFolderDatabase
 
         ' Check if the directory exists
         If Directory.Exists(dir) Then

@@ -104,7 +104,7 @@ Partial Public Class frmMain
     Dim oldwidth As Integer
     Dim newwidth As Integer
     Dim temperatureFinderPosition As coordinate
-    Dim mapLoaderIsAvaiable As Boolean
+    Dim mapLoaderIsAvaiable As Boolean = True
     Dim TrackSelectionMode As Boolean
     Dim currentPhotoGUID As String
     Dim temperatureIsAvailable As Boolean
@@ -127,7 +127,7 @@ Partial Public Class frmMain
     Dim myMeasuringForm As frmMeasuring
     Dim frmHistory As frmHistoryViewer
     Dim filesOrPaths As List(Of String)
-    Dim myPolygon As List(Of coordinate)
+    Dim myPolygon As New List(Of coordinate)
     ''' <summary>
     ''' The designer adds components that need disposal, such as timers and image lists, to this
     ''' container.

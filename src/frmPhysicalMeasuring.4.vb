@@ -619,12 +619,12 @@ Partial Public Class frmPhysicalmeasuring
     End Sub
 
     Private Sub mnuReadSensorDatabase_Click(sender As Object, e As EventArgs) Handles mnuReadSensorDatabase.Click
-        calculateInitialFovFromPhoto()
+        calculateInitialFovFromPhoto(True)
     End Sub
 
     Private Sub mnuSettings_Click(sender As Object, e As EventArgs) Handles mnuSettings.Click
         Using optionsForm As New frmSettings
-            optionsForm.initialTab = "Camera Database"
+            optionsForm.initialTab = "Field-Of-View"
             optionsForm.mPhotoDatabase = mPhotoDatabase
             If optionsForm.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 ' This only ever raises the flag; it is never cleared here.

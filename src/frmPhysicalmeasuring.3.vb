@@ -504,7 +504,7 @@ Partial Public Class frmPhysicalmeasuring
                 End If
                 Dim file As String = referenceObjects(index).filename
                 Try
-                    file = IO.Path.GetFullPath(file)
+                    file = IO.Path.GetFullPath(IO.Path.Combine(Tools.getAppPath(), file))
                     imgReference.Load(file)
 
                     imgReference.BackColor = Color.Transparent

@@ -24,8 +24,6 @@ Partial Public Class frmPhysicalmeasuring
         ' Horizon
         HORIZON = 4
     End Enum
-    Public Property filename As String
-    Public Property distance As Double
 
     Private Sub mnuMoveLinePercentage_Click(sender As Object, e As EventArgs) Handles mnuMoveLinePercentage.Click
         ' The menu's Tag must hold the MeasuringLine it was opened on. DirectCast throws for any
@@ -227,7 +225,7 @@ Partial Public Class frmPhysicalmeasuring
                         Case "km/h"
                             activeCalculationSpeed = newValueDouble
                         Case "mph"
-                            activeCalculationSpeed = newValueDouble * 0.621371
+                            activeCalculationSpeed = newValueDouble * 1.609344
                     End Select
                     lblSpeedCalculations.Text = String.Empty
                     lblSpeedCalculations.Visible = True
@@ -278,7 +276,7 @@ Partial Public Class frmPhysicalmeasuring
                     .photo = currentPhoto
                     .showHorizon = mnuShowHorizon.Checked
                     ' Set FOV and direction
-                    .updateParameters(Double.Parse(inpHorizontalFOV.Text), Double.Parse(inpDirection.Text))
+                    .updateParameters(getValue(inpHorizontalFOV), getValue(inpDirection))
                     .Show(Me)
                 End With
             Else

@@ -463,6 +463,7 @@ Partial Public Class frmSettings
         ' Both values are read from settings before any loader runs, so they hold the values as
         ' they were when the dialog opened.
         initialFovSetting = My.Settings.FOV_calculation_method
+        initialMapType = My.Settings.selectedMapType
 
         doTabLayout()
 
@@ -507,7 +508,6 @@ Partial Public Class frmSettings
 
     Private formIsLoaded As Boolean = False
 
-    Dim fovSettingsWereChanged As Boolean = False
     Dim fovSettingChangedetected As Boolean = False
 
     Dim ERROR_COLOR As Color = Color.Orange

@@ -170,7 +170,7 @@ Partial Public Class frmSettings
                 End If
 
                 ' This only informs the user; the settings are saved either way.
-                If .googleMaps_selected_map_type <> initialMapType Then Tools.showMessage("You have changed your default map type. This setting won't take effect before you close all opened photos")
+                If .selectedMapType <> initialMapType Then Tools.showMessage("You have changed your default map type. This setting won't take effect before you close all opened photos")
                 ' Remembers the option page that was selected when the dialog was closed with OK.
                 previousSetting = lstOptions.Text
                 .Save()
@@ -271,9 +271,9 @@ Partial Public Class frmSettings
             If .ShowDialog <> Windows.Forms.DialogResult.Cancel Then
                 If System.IO.Directory.Exists(.SelectedPath) Then
                     inpBaseTrackFolder.Text = .SelectedPath
-                    ' The trailing backslash is needed because doSimulation joins the folder and
-                    ' the naming pattern without a separator.
-                    If Microsoft.VisualBasic.Right(inpBaseTrackFolder.Text, 1) <> "\" Then inpBaseTrackFolder.Text = inpBaseTrackFolder.Text & "\"
+                    ' The trailing separator is needed because doSimulation joins the folder and
+                    ' the naming pattern without one.
+                    If Microsoft.VisualBasic.Right(inpBaseTrackFolder.Text, 1) <> IO.Path.DirectorySeparatorChar Then inpBaseTrackFolder.Text = inpBaseTrackFolder.Text & IO.Path.DirectorySeparatorChar
                     doSimulation()
                 Else
                     Debug.addLine("Invalid path checked")
@@ -711,7 +711,7 @@ Partial Public Class frmSettings
     End Sub
 
     Private Sub cmdUpdateGpxDatabase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUpdateGpxDatabase.Click
-        Dim folder As String = inpBaseTrackFolder.Text.Trim
+        Dim folder As String = inpBaseTrackFolderForDatabase.Text.Trim
 
         If IO.Directory.Exists(folder) Then
             Using frm As New frmGpxImporter(folder, chkIncludeSubDirectories.Checked)

@@ -37,7 +37,7 @@ Public Class frmShapes
         ' unselected.
         lblUnselectedPhotos.Text = String.Format("Unselected photos: {0}", mapData.count - 0)
 
-        loadWebPage(String.Format("http://maps.example/interface/shapes20150824.htm?ne_lat={0}&ne_lng={1}&sw_lat={2}&sw_lng={3}", defaultArea.NE.latitude, defaultArea.NE.longitude, defaultArea.SW.latitude, defaultArea.SW.longitude))
+        loadWebPage(String.Format("http://maps.example/interface/shapes20150824.htm?ne_lat={0}&ne_lng={1}&sw_lat={2}&sw_lng={3}", defaultArea.getNE.latitude, defaultArea.getNE.longitude, defaultArea.getSW.latitude, defaultArea.getSW.longitude))
 
     End Sub
 
@@ -74,7 +74,7 @@ Public Class frmShapes
                     GoogleMaps.setZoom(defaultLatitude, defaultLongitude, defaultZoom)
                 End If
             Else
-                GoogleMaps.setZoomToArea(defaultArea.NE.latitude, defaultArea.NE.longitude, defaultArea.SW.latitude, defaultArea.SW.longitude)
+                GoogleMaps.setZoomToArea(defaultArea.getNE.latitude, defaultArea.getNE.longitude, defaultArea.getSW.latitude, defaultArea.getSW.longitude)
             End If
             lblStrip.Text = String.Format("{0} selections on the map", shapeCount)
             processShapes()

@@ -12,9 +12,9 @@ Partial Public Class frmTrackDatabase
     ''' </summary>
     Private Property allowInputEvents As Boolean
     ''' <summary>
-    ''' This starts as Nothing, not as an empty list, until it is assigned.
+    ''' This starts as an empty list until a search assigns it.
     ''' </summary>
-    Private Property currentSearchResults As List(Of SearchResult)
+    Private Property currentSearchResults As List(Of SearchResult) = New List(Of SearchResult)
     ''' <summary>
     ''' This starts at 0 until it is assigned.
     ''' </summary>

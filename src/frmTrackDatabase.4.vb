@@ -5,7 +5,7 @@ Partial Public Class frmTrackDatabase
 
     Private Property settingFilterCheckboxFromCode As Boolean
     Private Property lastTrackPointModification As Date
-    Private Property TabPageNames As String()
+    Private Property TabPageNames As String() = {"Search Area", "Track Type", "Track Length", "Track Date", "Track Speed", "Track Name", "Track Points"}
 
     Private Sub setLabelsToCurrentUnit()
         If isUsingMetricUnit Then
@@ -359,10 +359,11 @@ Partial Public Class frmTrackDatabase
             Dim trackName As String = result.trackName
             Dim trackData As List(Of coordinate) = calcTrackData(filename, trackName)
 
-            Dim startDate As Date = selectedEntry.trackStartDate
+            ' Track dates are UTC, photo dates local.
+            Dim startDate As Date = selectedEntry.trackStartDate.ToLocalTime
 
             'First get all files from the same date
-            Dim fileListReducedByDate As List(Of dbEntry) = pdb.getEntries.Where(Function(c) c.Date.Value.Date = startDate.Date).ToList
+            Dim fileListReducedByDate As List(Of dbEntry) = pdb.getEntries.Where(Function(c) c.exifDate.Date = startDate.Date).ToList
 
             'Check the route start and end location
             Dim filesList As New List(Of String)
@@ -759,7 +760,12 @@ Partial Public Class frmTrackDatabase
     End Sub
 
     Private Sub cmdSearch_Click(sender As Object, e As EventArgs) Handles cmdSearch.Click
-        runSearchNow()
+        ' While a search runs the button reads "Cancel Search ...".
+        If bgDatabaseSearcher.IsBusy Then
+            bgDatabaseSearcher.CancelAsync()
+        Else
+            runSearchNow()
+        End If
     End Sub
 
 

@@ -32,9 +32,6 @@ Partial Public Class frmTrackDatabase
     Public Delegate Sub zoomToAreaEventHandler(NE As coordinate, SW As coordinate)
     Public Delegate Sub zoomToEventHandler(location As coordinate)
 
-    Private Property currentFilename As String
-    Private Property currentSearchResults As List(Of SearchResult)
-    Private Property isUsingMetricUnit As Boolean
 
 
     ''' <summary>

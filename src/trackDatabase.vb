@@ -85,12 +85,13 @@ Public Class TrackDatabase
 
             If options.checkTrackName Then
                 If options.invertTrackName Then
-                    ' trackname is used as a LIKE pattern, so % and _ act as wildcards.
+                    ' trackname is used as a LIKE pattern inside %, so the name only has to contain
+                    ' it, and % and _ in it act as wildcards.
                     sqSelect.Append(" AND NOT (T.NAME LIKE @NAME) ")
-                    sqCmd.Parameters.AddWithValue("@NAME", options.trackname)
+                    sqCmd.Parameters.AddWithValue("@NAME", "%" & options.trackname & "%")
                 Else
                     sqSelect.Append(" AND (T.NAME LIKE @NAME) ")
-                    sqCmd.Parameters.AddWithValue("@NAME", options.trackname)
+                    sqCmd.Parameters.AddWithValue("@NAME", "%" & options.trackname & "%")
                 End If
             End If
 
@@ -299,7 +300,7 @@ Public Class TrackDatabase
                 ' The shortest possible track is the gap between the edges of the two furthest
                 ' circles. For example, centres 5 distance units apart give 5000, and a radius of
                 ' 100 leaves 4800.
-                maxExpectedCircleDistance = calculateLargestDistanceBetweenCircles(points, options.pointRadius)
+                maxExpectedCircleDistance = calculateLargestDistanceBetweenCircles(points, options.pointTolerance)
             End If
 
             Debug.print($"Max distance between two points is {maxExpectedCircleDistance}. So our tracks can never be shorter than this")
@@ -316,11 +317,11 @@ Public Class TrackDatabase
                 Dim areaOfTrack As Area = curResult._trackArea.clone
                 ' The track box grows by twice the point radius, so a route point that lies just
                 ' outside the box but within its radius still counts.
-                areaOfTrack.increase(2 * options.pointRadius)
+                areaOfTrack.increase(2 * options.pointTolerance)
                 ' useNoAlgorithms skips only the area test. The start-point test and the length
                 ' test still apply.
                 If (bUseNoAlgorithms OrElse (areaOfTrack.containsArea(searchArea))) Then
-                    If (options.firstPointAlsoStartPoint = False OrElse (curResult._startPoint.distanceTo(points.Item(0)) < options.pointTolerance)) Then    'check if startPoint of route is at first point 
+                    If (options.firstPointAlsoStartPoint = False OrElse (curResult._startPoint.distanceTo(points.Item(0)) * 1000 < options.pointTolerance)) Then    'check if startPoint of route is at first point 
                         Dim curTrackLength As Double = curResult.distance * 1000
 
                         ' Track distance is scaled by 1000 so it matches the scale of

@@ -34,9 +34,9 @@ Namespace My
             If previous = False Then
                 Dim P As String = getCommandLine.Trim
 
-                ' When no such file exists, startup continues and the main form opens without a
-                ' photo.
-                If IO.File.Exists(P) Then
+                ' When no such photo exists (a folder, a map file), startup continues and the main
+                ' form opens without a photo.
+                If IO.File.Exists(P) AndAlso Tools.isValidImageFile(P) Then
                     'load photo
                     Dim pnf As PhotoInfo = PhotoInfo.readFromFile(P, PhotoInfo.exceptionHandler.INTERNAL_MESSAGE, False)
                     If pnf IsNot Nothing Then

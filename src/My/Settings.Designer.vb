@@ -701,6 +701,42 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property useGeoCache() As Boolean
+            Get
+                Return CType(Me("useGeoCache"),Boolean)
+            End Get
+            Set
+                Me("useGeoCache") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property geocacheFile() As String
+            Get
+                Return CType(Me("geocacheFile"),String)
+            End Get
+            Set
+                Me("geocacheFile") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property useStreetViewMode() As Boolean
+            Get
+                Return CType(Me("useStreetViewMode"),Boolean)
+            End Get
+            Set
+                Me("useStreetViewMode") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
         Public Property exportGPXasWayPoints() As Boolean
             Get
@@ -760,6 +796,30 @@ Namespace My
             End Get
             Set
                 Me("lastUpdateCheck") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://pge.updates.example/interface/pge9_last_update.txt")>  _
+        Public Property updateCheckUrl() As String
+            Get
+                Return CType(Me("updateCheckUrl"),String)
+            End Get
+            Set
+                Me("updateCheckUrl") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://pge.updates.example/pge9.php")>  _
+        Public Property updateDownloadUrl() As String
+            Get
+                Return CType(Me("updateDownloadUrl"),String)
+            End Get
+            Set
+                Me("updateDownloadUrl") = value
             End Set
         End Property
         
@@ -1672,6 +1732,18 @@ Namespace My
             End Get
             Set
                 Me("frmFindAutoSelect") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://nominatim.openstreetmap.org/search?format=json&q=")>  _
+        Public Property nominatimSearchUrl() As String
+            Get
+                Return CType(Me("nominatimSearchUrl"),String)
+            End Get
+            Set
+                Me("nominatimSearchUrl") = value
             End Set
         End Property
         

@@ -1,0 +1,226 @@
+Imports System.IO.Compression
+Imports System.Text.RegularExpressions
+Imports System.Xml.Linq
+
+''' <summary>
+''' The exports of Exporter on photos made here, each written file read back. Dialogs the export
+''' opens are answered by a timer, as a user would.
+''' </summary>
+Public Class ExportTests
+    Implements IDisposable
+
+    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "pge-export-" & Guid.NewGuid.ToString("N"))
+    Private Shared ReadOnly kml As XNamespace = "http://earth.google.com/kml/2.0"
+    Private Shared ReadOnly gpx As XNamespace = "http://www.topografix.com/GPX/1/1"
+
+    Public Sub New()
+        Directory.CreateDirectory(dir)
+        My.Settings.useTime = False
+        My.Settings.kmlBugFix = False
+        My.Settings.useBatchDirection = False
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(dir, True)
+    End Sub
+
+    ' a small real JPEG in the test folder, with the location and time set on the PhotoInfo
+    Private Function photo(name As String, lat As Double?, lng As Double?, Optional taken As Date = Nothing) As PhotoInfo
+        Dim file As String = Path.Combine(dir, name)
+        Directory.CreateDirectory(Path.GetDirectoryName(file))
+        Using bmp As New Bitmap(64, 48)
+            bmp.Save(file, Imaging.ImageFormat.Jpeg)
+        End Using
+        Return New PhotoInfo With {.FileName = file, .latitude = lat, .longitude = lng, .exifDate = taken,
+                                   .guid = Guid.NewGuid.ToString, .width = 64, .height = 48}
+    End Function
+
+    ' Runs the export while a timer hands every open form (dialogs and message boxes) to answer
+    ' until it returns True for that form; after 60 s every form is closed and the test fails.
+    Private Sub drive(answer As Func(Of Form, Boolean), run As Action)
+        Dim handled As New HashSet(Of Form)
+        Dim started As Date = Now
+        Dim timedOut As Boolean = False
+        Using tmr As New Timer With {.Interval = 100}
+            AddHandler tmr.Tick,
+                Sub()
+                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                        If Now - started > TimeSpan.FromSeconds(60) Then
+                            timedOut = True
+                            f.Close()
+                        ElseIf f.Visible AndAlso Not handled.Contains(f) AndAlso answer(f) Then
+                            handled.Add(f)
+                        End If
+                    Next
+                End Sub
+            tmr.Start()
+            run()
+        End Using
+        Assert.False(timedOut, "a dialog stayed open")
+    End Sub
+
+    <Fact>
+    Public Sub Csv_OneRowPerPhotoWithItsCoordinates()
+        My.Settings.csvMaxCompatible = True
+        My.Settings.csvIncludeHeaders = True
+        My.Settings.csvUsesRelativePaths = True
+        My.Settings.GPS_Format = 0
+        For Each field In frmCSVfields.getMap().Values
+            My.Settings.Item(field) = (field = "csvField_Latitude" OrElse field = "csvField_Longitude")
+        Next
+        Dim photos As New List(Of PhotoInfo) From {photo("a,b.jpg", 50.8503, 4.3517), photo("c.jpg", -33.8688, -70.5), photo("none.jpg", Nothing, Nothing)}
+        Dim file As String = Path.Combine(dir, "out.csv")
+
+        Assert.True(New Exporter(photos).exportToCSV(file))
+
+        ' a field holding the separator is quoted; photos without a location keep their row
+        Dim lines = IO.File.ReadAllLines(file)
+        Assert.Equal({"Filename,Latitude,Longitude", """a,b.jpg"",50.8503,4.3517", "c.jpg,-33.8688,-70.5", "none.jpg,,"}, lines)
+    End Sub
+
+    <Fact>
+    Public Sub Kml_PlacemarkPerLocatedPhoto_TitleFromTheLinkOptions()
+        My.Settings.googleEarth_placemark_title = "$FILE"
+        My.Settings.googleEarth_placemark_icon = "http://maps.google.com/mapfiles/kml/pushpin/ylw-pushpin.png"
+        My.Settings.googleEarth_placemark_text = "<p>$FILE_ABSOLUTE</p>"
+        My.Settings.kmlFilesOnLocalComputer = True
+        My.Settings.kmlUsesRelativePaths = True
+        My.Settings.chkExcludeExtension = True
+        My.Settings.useWindowsTimeZone = False
+        Dim tokyo = TimeZoneInfo.GetSystemTimeZones().First(Function(z) z.Id = "Asia/Tokyo" OrElse z.Id = "Tokyo Standard Time")
+        My.Settings.selectedTimeZone = tokyo.DisplayName
+        Dim photos As New List(Of PhotoInfo) From {photo("first.jpg", 50.8503, 4.3517, #6/15/2023 2:30:00 PM#), photo("none.jpg", Nothing, Nothing), photo("second.jpg", -22.9068, -43.1729, #6/16/2023 9:15:00 AM#)}
+        Dim file As String = Path.Combine(dir, "out.kml")
+        Dim result As Boolean
+
+        ' the options dialog with the timestamp ticked, then the time zone dialog: OK on both
+        drive(Function(f)
+                  If TypeOf f Is frmBatchOptions Then
+                      DirectCast(f, frmBatchOptions).chkUseTime.Checked = True
+                      DirectCast(f, frmBatchOptions).cmdOk.PerformClick()
+                      Return True
+                  ElseIf TypeOf f Is frmSetTimeZone Then
+                      DirectCast(f, frmSetTimeZone).cmdOk.PerformClick()
+                      Return True
+                  End If
+                  Return False
+              End Function,
+              Sub() result = New Exporter(photos).exportToKML(file))
+
+        Assert.True(result)
+        Dim marks = XDocument.Load(file).Descendants(kml + "Placemark").ToList
+        Assert.Equal({"first", "second"}, marks.Select(Function(m) m.Element(kml + "name").Value))
+        Assert.Equal({"4.3517,50.8503,0", "-43.1729,-22.9068,0"}, marks.Select(Function(m) m.Descendants(kml + "coordinates").Single.Value))
+        ' capture times read in the chosen zone (UTC+9), written in UTC
+        Assert.Equal({"2023-06-15T05:30:00Z", "2023-06-16T00:15:00Z"}, marks.Select(Function(m) m.Descendants(kml + "when").Single.Value))
+    End Sub
+
+    <Fact>
+    Public Sub Kmz_ZipHoldsDocKmlAndAThumbnailPerPhoto_TimestampsFollowTheirCheckbox()
+        My.Settings.googleEarth_placemark_icon = "http://maps.google.com/mapfiles/kml/pushpin/ylw-pushpin.png"
+        My.Settings.kmzPlacemarkText = "$KMZ_IMAGE"
+        My.Settings.googleEarth_placemark_title = "$FILE_RELATIVE"
+        Dim photos As New List(Of PhotoInfo) From {photo("first.jpg", 50.8503, 4.3517, #6/15/2023 2:30:00 PM#), photo("second.jpg", 40.7128, -74.006, #6/17/2023 8:00:00 PM#)}
+        Dim file As String = Path.Combine(dir, "out.kmz")
+
+        ' options dialog with the timestamp unticked; no to opening the file, then close
+        drive(Function(f)
+                  If TypeOf f Is frmBatchOptions Then
+                      DirectCast(f, frmBatchOptions).chkUseTime.Checked = False
+                      DirectCast(f, frmBatchOptions).cmdOk.PerformClick()
+                      Return True
+                  ElseIf f.Text = "Open file?" Then
+                      f.DialogResult = DialogResult.No
+                      Return True
+                  ElseIf TypeOf f Is frmExportKMZ AndAlso DirectCast(f, frmExportKMZ).cmdCancel.Text = "&Close" Then
+                      DirectCast(f, frmExportKMZ).cmdCancel.PerformClick()
+                      Return True
+                  End If
+                  Return False
+              End Function,
+              Sub() New Exporter(photos).exportToKMZ_(file))
+
+        Using zip = ZipFile.OpenRead(file)
+            Dim names = zip.Entries.Select(Function(e) e.FullName).OrderBy(Function(n) n).ToList
+            Assert.Equal({"doc.kml", photos(0).guid & ".jpg", photos(1).guid & ".jpg"}.OrderBy(Function(n) n), names)
+            Using thumb = New Bitmap(zip.GetEntry(photos(0).guid & ".jpg").Open())
+                Assert.Equal(Imaging.ImageFormat.Jpeg.Guid, thumb.RawFormat.Guid)
+            End Using
+            Dim doc = XDocument.Load(zip.GetEntry("doc.kml").Open())
+            Dim marks = doc.Descendants(kml + "Placemark").ToList
+            Assert.Equal({"first.jpg", "second.jpg"}, marks.Select(Function(m) m.Element(kml + "name").Value))
+            Assert.Equal({"4.3517,50.8503,0", "-74.006,40.7128,0"}, marks.Select(Function(m) m.Descendants(kml + "coordinates").Single.Value))
+            Assert.Contains(String.Format("<img src='{0}.jpg' />", photos(1).guid), marks(1).Element(kml + "description").Value)
+            Assert.Empty(doc.Descendants(kml + "TimeStamp"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Gpx_WaypointsOrTrackWithUtcTimes()
+        My.Settings.useTime = True
+        My.Settings.useWindowsTimeZone = False
+        My.Settings.encodingGpx = "UTF-8"
+        Dim tokyo = TimeZoneInfo.GetSystemTimeZones().First(Function(z) z.Id = "Asia/Tokyo" OrElse z.Id = "Tokyo Standard Time")
+        My.Settings.selectedTimeZone = tokyo.DisplayName
+        Dim photos As New List(Of PhotoInfo) From {photo("first.jpg", 50.8503, 4.3517, #6/15/2023 2:30:00 PM#), photo("second.jpg", -33.8688, 151.2093, #6/16/2023 9:15:00 AM#)}
+        Dim file As String = Path.Combine(dir, "out.gpx")
+
+        For Each wayPoints In {True, False}
+            My.Settings.exportGPXasWayPoints = wayPoints
+            Assert.True(New Exporter(photos).exportToGPX(file))
+
+            Dim doc = XDocument.Load(file)
+            Assert.Equal("1.1", doc.Root.Attribute("version").Value)
+            Dim points = If(wayPoints, doc.Root.Elements(gpx + "wpt"), doc.Root.Element(gpx + "trk").Element(gpx + "trkseg").Elements(gpx + "trkpt")).ToList
+            Assert.Equal({"50.8503 4.3517", "-33.8688 151.2093"}, points.Select(Function(p) p.Attribute("lat").Value & " " & p.Attribute("lon").Value))
+            Assert.Equal({"first.jpg", "second.jpg"}, points.Select(Function(p) p.Element(gpx + "name").Value))
+            Assert.Equal({"2023-06-15T05:30:00Z", "2023-06-16T00:15:00Z"}, points.Select(Function(p) p.Element(gpx + "time").Value))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Html_OneMarkerPerPhotoFromTheTemplate()
+        My.Settings.useInternalHtmlTemplate = True
+        Dim photos As New List(Of PhotoInfo) From {photo("first.jpg", 50.8503, 4.3517), photo("it's.jpg", -33.8688, 151.2093)}
+        Dim file As String = Path.Combine(dir, "out.html")
+
+        Assert.True(New Exporter(photos).exportToHTML(file))
+
+        Dim page = IO.File.ReadAllText(file)
+        Assert.DoesNotContain("{MARKERS}", page)
+        Dim markers = Regex.Matches(page, "L\.marker\(\[([-0-9.]+), ([-0-9.]+)\]\)[^;]*\.bindTooltip\('([^']*)'\)").Cast(Of Match).ToList
+        Assert.Equal({"50.8503 4.3517 first.jpg", "-33.8688 151.2093 it\u0026#39;s.jpg"}, markers.Select(Function(m) m.Groups(1).Value & " " & m.Groups(2).Value & " " & m.Groups(3).Value))
+        ' the page fits the map to the markers after adding them
+        Assert.True(page.IndexOf("map.fitBounds(bounds") > page.LastIndexOf("bounds.push("))
+    End Sub
+
+    <Fact>
+    Public Sub CopyToFolder_CopiesIntoTheFolder_SameNamesGetASuffix_ErrorsListed()
+        Dim dest As String = Path.Combine(dir, "out")
+        Directory.CreateDirectory(dest)
+        Dim missing = photo("gone.jpg", 1, 1)
+        IO.File.Delete(missing.FileName)
+        Dim photos As New List(Of PhotoInfo) From {photo("a.jpg", 1, 1), photo(Path.Combine("sub", "a.jpg"), 2, 2), missing}
+        Dim shown As List(Of ImportResult) = Nothing
+
+        Using frm As New frmCopyFiles With {.fileList = photos, .destFolder = dest}
+            drive(Function(f)
+                      If f.Text = "Errors while copying" Then
+                          f.DialogResult = DialogResult.Yes
+                          Return True
+                      ElseIf TypeOf f Is frmResults Then
+                          shown = DirectCast(f, frmResults).results
+                          f.Close()
+                          Return True
+                      End If
+                      Return False
+                  End Function,
+                  Sub() Assert.Equal(DialogResult.OK, frm.ShowDialog()))
+            Assert.True(frm.someFilesCopied)
+        End Using
+
+        Assert.Equal({"a - duplicate (1).jpg", "a.jpg"}, Directory.GetFiles(dest).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(n) n))
+        Assert.Equal({missing.FileName}, shown.Select(Function(r) r.filename))
+    End Sub
+
+End Class

@@ -1,0 +1,113 @@
+Imports System.ComponentModel
+
+''' <summary>
+''' A folder of three GPX files written here (a loop, a 5 km line east and, in a subfolder, a 12 km
+''' line north, each on another day), indexed by frmGpxImporter as Tracks > Update GPX Track
+''' Database does, then searched with TrackDatabase.executeSearch.
+''' </summary>
+Public Class TrackDatabaseTests
+    Implements IClassFixture(Of TrackDatabaseTests.IndexedFolder)
+
+    Public Class IndexedFolder
+        Implements IDisposable
+
+        Public ReadOnly folder As String = Path.Combine(Path.GetTempPath(), "pge-tracks-" & Guid.NewGuid.ToString("N"))
+        Public Shared ReadOnly start As New coordinate(50.0, 5.0)
+        Public ReadOnly indexedBefore As Date = Now
+
+        Public Sub New()
+            write(Path.Combine(folder, "2021.05.01.gpx"), circle("Morning Loop", start, 500, 37, New Date(2021, 5, 1, 8, 0, 0), 30))
+            write(Path.Combine(folder, "2021.05.02.gpx"), line("Straight Line", start, 90, 250, 21, New Date(2021, 5, 2, 10, 0, 0), 30))
+            write(Path.Combine(folder, "2021", "2021.06.10.gpx"), line("Long Line North", start, 0, 500, 25, New Date(2021, 6, 10, 7, 0, 0), 60))
+            gpxDatabase.clearDatabase()
+            runImporter(folder)
+        End Sub
+
+        ' Shows the importer and clicks its button once it reads "Close" (60 s at most).
+        Public Shared Sub runImporter(folder As String)
+            Using frm As New frmGpxImporter(folder, True)
+                Dim started As Date = Now
+                Using tmr As New Timer With {.Interval = 100}
+                    AddHandler tmr.Tick, Sub()
+                                             If frm.cmdClose.Text = "Close" OrElse Now - started > TimeSpan.FromSeconds(60) Then frm.Close()
+                                         End Sub
+                    tmr.Start()
+                    frm.ShowDialog()
+                End Using
+            End Using
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Directory.Delete(folder, True)
+        End Sub
+    End Class
+
+    Private ReadOnly data As IndexedFolder
+
+    Public Sub New(data As IndexedFolder)
+        Me.data = data
+    End Sub
+
+    Private Function search(options As SearchParameters) As String()
+        Dim db As New TrackDatabase With {.bgWorker = New BackgroundWorker}
+        Return db.executeSearch(options).Select(Function(r) r.trackName).OrderBy(Function(n) n).ToArray
+    End Function
+
+    <Fact>
+    Public Sub ImporterIndexesTheFolderAndTheFiguresReadBack()
+        Assert.Equal(3, gpxDatabase.GetDistinctFilenameCount())
+        Assert.True(Global.PGE.My.Settings.lastGpxDatabaseUpdate >= data.indexedBefore.AddSeconds(-1))
+
+        Dim line As SearchResult = New TrackDatabase().executeSearch(New SearchParameters).Single(Function(r) r.trackName = "Straight Line")
+        Assert.Equal(Path.Combine(data.folder, "2021.05.02.gpx"), line.filename)
+        Assert.Equal(New Date(2021, 5, 2, 10, 0, 0), line.trackStartDate)
+        Assert.Equal(600, line.duration_Seconds)
+        Assert.Equal(30, line.loggingInterval)
+        Assert.Equal(5.0, line.distance, 1)
+        Assert.Equal(30.0, line.speed_Avg, 0)
+        Assert.Equal(20.0, line.ascent)
+        Assert.False(line.isLoop)
+        Assert.Equal(90.0, line.angle, 0)
+    End Sub
+
+    <Fact>
+    Public Sub LengthFilterKeepsTracksInTheRange()
+        Assert.Equal({"Straight Line"}, search(New SearchParameters With {.checkDistance = True, .minDistance = 4, .maxDistance = 6}))
+        Assert.Equal({"Long Line North", "Straight Line"}, search(New SearchParameters With {.checkDistance = True, .minDistance = 4, .maxDistance = 20}))
+    End Sub
+
+    <Fact>
+    Public Sub DateFilterKeepsTracksOfThePeriod()
+        Dim day As New Date(2021, 5, 2)
+        Assert.Equal({"Straight Line"}, search(New SearchParameters With {.searchDatePeriod = True, .date1 = day, .date2 = Tools.setToLastMillisecondOfDay(day)}))
+        Assert.Equal({"Morning Loop", "Straight Line"}, search(New SearchParameters With {.searchDatePeriod = True, .date1 = day.AddDays(-1), .date2 = Tools.setToLastMillisecondOfDay(day)}))
+    End Sub
+
+    <Fact>
+    Public Sub RouteTypeFilterSeparatesLoopsFromLines()
+        Assert.Equal({"Morning Loop"}, search(New SearchParameters With {.checkRouteType = True, .routeType = SearchParameters.RouteTypes.LOOPER}))
+        Assert.Equal({"Long Line North", "Straight Line"}, search(New SearchParameters With {.checkRouteType = True, .routeType = SearchParameters.RouteTypes.STRAIGHT_LINE}))
+    End Sub
+
+    <Fact>
+    Public Sub NameFilterFindsNamesContainingTheText()
+        Assert.Equal({"Long Line North", "Straight Line"}, search(New SearchParameters With {.checkTrackName = True, .trackname = "line"}))
+        Assert.Equal({"Morning Loop"}, search(New SearchParameters With {.checkTrackName = True, .trackname = "line", .invertTrackName = True}))
+    End Sub
+
+    <Fact>
+    Public Sub RoutePointsKeepTracksPassingThem()
+        ' 2.5 km east of the start lies on the straight line only
+        Dim onLine As New SearchParameters With {.checkRoutePoints = True, .routePoints = {IndexedFolder.start.calculateOffset(2500, 90)}.ToList,
+                                                 .pointTolerance = 100, .customScanningInterval = 10}
+        Assert.Equal({"Straight Line"}, search(onLine))
+        ' the start is the first point of both lines, not of the loop
+        Dim fromStart As New SearchParameters With {.checkRoutePoints = True, .routePoints = {IndexedFolder.start}.ToList,
+                                                    .pointTolerance = 100, .customScanningInterval = 10, .firstPointAlsoStartPoint = True}
+        Assert.Equal({"Long Line North", "Straight Line"}, search(fromStart))
+        ' 250 m south of the start (the centre of the loop) no track passes
+        onLine.routePoints = {IndexedFolder.start.calculateOffset(250, 180)}.ToList
+        Assert.Empty(search(onLine))
+    End Sub
+
+End Class
