@@ -237,9 +237,9 @@ Public Class GpxReader
     End Sub
 
     ''' <summary>
-    ''' The figures of one track: UTC start and end, distance (km), area, ascent and descent (m),
-    ''' top speed and moving time (km/h, s), direction from start to end (degrees), loop, and the
-    ''' most common step between two points (s).
+    ''' The figures of one track: UTC start and end, distance (km, two decimals), area, ascent and
+    ''' descent (m), top speed and moving time (km/h, s), direction from start to end (degrees),
+    ''' loop, and the most common step between two points (s).
     ''' </summary>
     Friend Shared Function calculateTrackFigures(name As String, points As List(Of wptType)) As GpxResult
         Dim track As New GpxResult With {.name = name}
@@ -253,7 +253,7 @@ Public Class GpxReader
         track.endTimeUTC = points.Last.time
         track.startTime = track.startTimeUTC
         track.endtime = track.endTimeUTC
-        track.distance = New gpxTrack(name, path).length
+        track.distance = Math.Round(New gpxTrack(name, path).length, 2)
 
         Dim steps As New List(Of Integer)
         For i As Integer = 1 To points.Count - 1

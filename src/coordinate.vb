@@ -624,11 +624,12 @@ Public Class coordinate
     ''' <summary>
     ''' Trimming lets the ^...$ anchors tolerate surrounding blanks, and uppercasing lets lower-case
     ''' compass letters match. Tabs become spaces because the patterns only allow literal spaces.
-    ''' Commas become dots, so a comma decimal such as "52,5" reads as 52.5.
+    ''' Commas followed by a digit become dots, so a comma decimal such as "52,5" reads as 52.5,
+    ''' while "52.5, 4.8" keeps its comma as the separator between the values.
     ''' </summary>
     Private Shared Sub cleanValueReference(ByRef value As String)
         value = value.Trim().ToUpper()
-        value = value.Replace(",", ".")
+        value = Regex.Replace(value, ",(?=[0-9])", ".")
         value = value.Replace(vbTab, " ")
     End Sub
 

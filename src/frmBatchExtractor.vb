@@ -438,7 +438,6 @@ Public Class frmBatchExtractor
                         Exit Sub
                     End If
                 End If
-                Me.lstResults.Items.Clear()
                 Me.loadedPhotos.Clear()
                 Me.Cursor = Cursors.WaitCursor
                 ' The list is already cleared at this point. A file that fails to parse leaves an

@@ -87,7 +87,9 @@ Public Class frmDatabaseViewer
                 Try
                     ' Index 0 is always the placeholder, so a new thumbnail's index is Count - 1:
                     ' with the placeholder and three thumbnails loaded, the next one gets index 4.
-                    thumbnailList.Images.Add(mImage)
+                    ' A copy goes in: Mono's image list keeps the object it is given, and mImage
+                    ' is disposed below.
+                    thumbnailList.Images.Add(New Bitmap(mImage))
                     currentSearchResultsImageMapper(itemIndex) = thumbnailList.Images.Count - 1
                 Catch ex As Exception
                     Debug.print("Exception while adding to the imageList: " & ex.Message)

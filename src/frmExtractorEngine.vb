@@ -122,6 +122,9 @@ Public Class frmExtractorEngine
         Select Case Me.currentOperatingMode
             Case operatingModes.MAP_LOADER
 
+                ' The caller can read the files without coordinates through getErrorResults.
+                Me.errorFiles = filesWithoutCoordinates
+
                 If filesCompleted.Count = 0 Then
 
                     showMessage("There are no files with valid coordinates found!")
@@ -131,8 +134,6 @@ Public Class frmExtractorEngine
                     Me.prgbar.Style = ProgressBarStyle.Blocks
 
                     Me.DialogResult = Windows.Forms.DialogResult.Cancel
-                    ' The caller can read the files without coordinates through getErrorResults.
-                    Me.errorFiles = filesWithoutCoordinates
                     Return
                 End If
 
@@ -196,9 +197,9 @@ Public Class frmExtractorEngine
 
     Private Sub frmBatchExtractor2_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
 
-        ' Only a close started by the user asks for confirmation. Closes from code skip the
-        ' question.
-        If e.CloseReason = CloseReason.UserClosing Then
+        ' Only a close started by the user while work still runs asks for confirmation. Closes
+        ' from code skip the question (Mono reports them as UserClosing too).
+        If e.CloseReason = CloseReason.UserClosing AndAlso ((Me.engine IsNot Nothing AndAlso Me.engine.isBusy()) OrElse Me.importTimer.Enabled) Then
 
             If userWantsToQuit() = False Then
                 e.Cancel = True

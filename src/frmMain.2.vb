@@ -101,7 +101,6 @@ Partial Public Class frmMain
         My.Settings.applicationIsMaximized = (Me.WindowState = FormWindowState.Maximized)
         My.Settings.Save()
         closeGMap()
-        Application.Exit()
     End Sub
 
     Private Sub initShell()

@@ -499,9 +499,9 @@ Partial Public Class frmMain
             julianday = mySunCalc.toJulian(utcTime)
             ' A missing latitude or longitude is taken as 0.
             mySunCalc.getPosition(julianday, selectedPhoto.latitude.GetValueOrDefault(), selectedPhoto.longitude.GetValueOrDefault(), azimuth, altitude)
-            ' getPosition returns radians; they are converted to degrees for display and for the
-            ' beam.
-            azimuth = azimuth*180/Math.PI
+            ' getPosition returns radians, the azimuth counted from the south; they are converted
+            ' to degrees, the azimuth to a compass bearing, for display and for the beam.
+            azimuth = azimuth*180/Math.PI + 180
             altitude = altitude*180/Math.PI
             ' Any altitude below -10° takes this branch, before dawn as well as after dusk.
             ' Altitudes from 0 down to -10° still draw the beam.

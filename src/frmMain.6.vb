@@ -432,7 +432,9 @@ Partial Public Class frmMain
         End If
         If Not mImage Is Nothing Then
             Try
-                photoExplorerImages.Images.Add(mImage)
+                ' A copy goes in: Mono's image list keeps the object it is given, and the reader's
+                ' bitmap is disposed below.
+                photoExplorerImages.Images.Add(New Bitmap(mImage))
                 ' After Add, the new image is the last one, so Count - 1 is its index. The guid
                 ' keeps that index for later RetrieveVirtualItem calls.
                 activeThumbnails.Add(guid, photoExplorerImages.Images.Count - 1)

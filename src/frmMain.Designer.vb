@@ -1832,6 +1832,7 @@ Partial Class frmMain
         '
         'inpFindCity
         '
+        Me.inpFindCity.AutoSize = False
         Me.inpFindCity.Font = New System.Drawing.Font("Segoe UI", 9.0!)
         Me.inpFindCity.Name = "inpFindCity"
         Me.inpFindCity.Size = New System.Drawing.Size(180, 25)

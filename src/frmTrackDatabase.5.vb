@@ -172,7 +172,8 @@ Partial Public Class frmTrackDatabase
     End Sub
 
     Private Sub clearErrorsForTab(ByVal tabIndex As Integer)
-        For Each ctrl As Control In TabControl1.TabPages(tabIndex).Controls
+        ' A copy of the list: Mono's ErrorProvider adds its icon to the same page while it runs.
+        For Each ctrl As Control In TabControl1.TabPages(tabIndex).Controls.Cast(Of Control).ToList
             EP.SetError(ctrl, Nothing)
         Next
     End Sub

@@ -34,47 +34,57 @@ Public Class BatchExtractionTests
     End Class
 
     ''' <summary>
-    ''' Runs the engine as the forms do: started on a UI thread whose message loop delivers the
-    ''' events.
+    ''' A message loop of its own: posts are queued and run by the thread that pumps them, as a
+    ''' form's message loop does.
+    ''' </summary>
+    Private Class LoopContext
+        Inherits SynchronizationContext
+        Public ReadOnly queue As New System.Collections.Concurrent.BlockingCollection(Of Action)
+        Public Overrides Sub Post(d As SendOrPostCallback, state As Object)
+            queue.Add(Sub() d(state))
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' Runs the engine as the forms do: started on the thread whose message loop then delivers
+    ''' the events.
     ''' </summary>
     Private Shared Function runEngine(engine As BatchExtractorEngine) As Outcome
         Dim result As New Outcome
         Dim failure As Exception = Nothing
-        Dim ui As New Thread(Sub()
-                                 Try
-                                     SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
-                                     Dim uiThread As Integer = Thread.CurrentThread.ManagedThreadId
-                                     Dim finished As Boolean = False
-                                     AddHandler engine.percentage_changed, Sub(percentage As Integer, message As String)
-                                                                               result.percentages.Add(percentage)
-                                                                               If Thread.CurrentThread.ManagedThreadId <> uiThread Then result.eventsOffUiThread = True
-                                                                           End Sub
-                                     AddHandler engine.process_completed, Sub(completed As List(Of PhotoInfo), errors As List(Of String), withoutCoordinates As List(Of PhotoInfo))
-                                                                              result.completed = completed
-                                                                              result.errors = errors
-                                                                              result.withoutCoordinates = withoutCoordinates
-                                                                              If Thread.CurrentThread.ManagedThreadId <> uiThread Then result.eventsOffUiThread = True
-                                                                              finished = True
-                                                                          End Sub
-                                     AddHandler engine.process_major_error, Sub(ex As Exception)
-                                                                                failure = ex
-                                                                                finished = True
-                                                                            End Sub
-                                     engine.startExtraction()
-                                     Dim deadline As Date = Date.Now.AddSeconds(60)
-                                     Do Until finished OrElse Date.Now > deadline
-                                         Application.DoEvents()
-                                         Thread.Sleep(10)
-                                     Loop
-                                 Catch ex As Exception
-                                     failure = ex
-                                 End Try
-                             End Sub)
-        ui.SetApartmentState(ApartmentState.STA)
-        ui.Start()
-        ui.Join()
+        Dim finished As Boolean = False
+        Dim uiThread As Integer = Thread.CurrentThread.ManagedThreadId
+        Dim previous = SynchronizationContext.Current
+        Dim context As New LoopContext
+        AddHandler engine.percentage_changed, Sub(percentage As Integer, message As String)
+                                                  result.percentages.Add(percentage)
+                                                  If Thread.CurrentThread.ManagedThreadId <> uiThread Then result.eventsOffUiThread = True
+                                              End Sub
+        AddHandler engine.process_completed, Sub(completed As List(Of PhotoInfo), errors As List(Of String), withoutCoordinates As List(Of PhotoInfo))
+                                                 result.completed = completed
+                                                 result.errors = errors
+                                                 result.withoutCoordinates = withoutCoordinates
+                                                 If Thread.CurrentThread.ManagedThreadId <> uiThread Then result.eventsOffUiThread = True
+                                                 finished = True
+                                             End Sub
+        AddHandler engine.process_major_error, Sub(ex As Exception)
+                                                   failure = ex
+                                                   finished = True
+                                               End Sub
+        SynchronizationContext.SetSynchronizationContext(context)
+        Try
+            engine.startExtraction()
+            ' nothing may arrive before the loop runs
+            Assert.Empty(result.percentages)
+            Dim work As Action = Nothing
+            Do Until finished OrElse Not context.queue.TryTake(work, 60000)
+                work()
+            Loop
+        Finally
+            SynchronizationContext.SetSynchronizationContext(previous)
+        End Try
         If failure IsNot Nothing Then Throw New Exception("engine failed", failure)
-        Assert.NotNull(result.completed)
+        Assert.True(finished, "the engine did not finish")
         Return result
     End Function
 

@@ -12,12 +12,13 @@ Public Class ExportTests
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "pge-export-" & Guid.NewGuid.ToString("N"))
     Private Shared ReadOnly kml As XNamespace = "http://earth.google.com/kml/2.0"
     Private Shared ReadOnly gpx As XNamespace = "http://www.topografix.com/GPX/1/1"
+    Private Shared ReadOnly settings As PGE.My.MySettings = PGE.My.MySettingsProperty.Settings
 
     Public Sub New()
         Directory.CreateDirectory(dir)
-        My.Settings.useTime = False
-        My.Settings.kmlBugFix = False
-        My.Settings.useBatchDirection = False
+        settings.useTime = False
+        settings.kmlBugFix = False
+        settings.useBatchDirection = False
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -61,12 +62,12 @@ Public Class ExportTests
 
     <Fact>
     Public Sub Csv_OneRowPerPhotoWithItsCoordinates()
-        My.Settings.csvMaxCompatible = True
-        My.Settings.csvIncludeHeaders = True
-        My.Settings.csvUsesRelativePaths = True
-        My.Settings.GPS_Format = 0
+        settings.csvMaxCompatible = True
+        settings.csvIncludeHeaders = True
+        settings.csvUsesRelativePaths = True
+        settings.GPS_Format = 0
         For Each field In frmCSVfields.getMap().Values
-            My.Settings.Item(field) = (field = "csvField_Latitude" OrElse field = "csvField_Longitude")
+            settings.Item(field) = (field = "csvField_Latitude" OrElse field = "csvField_Longitude")
         Next
         Dim photos As New List(Of PhotoInfo) From {photo("a,b.jpg", 50.8503, 4.3517), photo("c.jpg", -33.8688, -70.5), photo("none.jpg", Nothing, Nothing)}
         Dim file As String = Path.Combine(dir, "out.csv")
@@ -80,15 +81,15 @@ Public Class ExportTests
 
     <Fact>
     Public Sub Kml_PlacemarkPerLocatedPhoto_TitleFromTheLinkOptions()
-        My.Settings.googleEarth_placemark_title = "$FILE"
-        My.Settings.googleEarth_placemark_icon = "http://maps.google.com/mapfiles/kml/pushpin/ylw-pushpin.png"
-        My.Settings.googleEarth_placemark_text = "<p>$FILE_ABSOLUTE</p>"
-        My.Settings.kmlFilesOnLocalComputer = True
-        My.Settings.kmlUsesRelativePaths = True
-        My.Settings.chkExcludeExtension = True
-        My.Settings.useWindowsTimeZone = False
+        settings.googleEarth_placemark_title = "$FILE"
+        settings.googleEarth_placemark_icon = "http://maps.google.com/mapfiles/kml/pushpin/ylw-pushpin.png"
+        settings.googleEarth_placemark_text = "<p>$FILE_ABSOLUTE</p>"
+        settings.kmlFilesOnLocalComputer = True
+        settings.kmlUsesRelativePaths = True
+        settings.chkExcludeExtension = True
+        settings.useWindowsTimeZone = False
         Dim tokyo = TimeZoneInfo.GetSystemTimeZones().First(Function(z) z.Id = "Asia/Tokyo" OrElse z.Id = "Tokyo Standard Time")
-        My.Settings.selectedTimeZone = tokyo.DisplayName
+        settings.selectedTimeZone = tokyo.DisplayName
         Dim photos As New List(Of PhotoInfo) From {photo("first.jpg", 50.8503, 4.3517, #6/15/2023 2:30:00 PM#), photo("none.jpg", Nothing, Nothing), photo("second.jpg", -22.9068, -43.1729, #6/16/2023 9:15:00 AM#)}
         Dim file As String = Path.Combine(dir, "out.kml")
         Dim result As Boolean
@@ -117,9 +118,9 @@ Public Class ExportTests
 
     <Fact>
     Public Sub Kmz_ZipHoldsDocKmlAndAThumbnailPerPhoto_TimestampsFollowTheirCheckbox()
-        My.Settings.googleEarth_placemark_icon = "http://maps.google.com/mapfiles/kml/pushpin/ylw-pushpin.png"
-        My.Settings.kmzPlacemarkText = "$KMZ_IMAGE"
-        My.Settings.googleEarth_placemark_title = "$FILE_RELATIVE"
+        settings.googleEarth_placemark_icon = "http://maps.google.com/mapfiles/kml/pushpin/ylw-pushpin.png"
+        settings.kmzPlacemarkText = "$KMZ_IMAGE"
+        settings.googleEarth_placemark_title = "$FILE_RELATIVE"
         Dim photos As New List(Of PhotoInfo) From {photo("first.jpg", 50.8503, 4.3517, #6/15/2023 2:30:00 PM#), photo("second.jpg", 40.7128, -74.006, #6/17/2023 8:00:00 PM#)}
         Dim file As String = Path.Combine(dir, "out.kmz")
 
@@ -138,7 +139,7 @@ Public Class ExportTests
                   End If
                   Return False
               End Function,
-              Sub() New Exporter(photos).exportToKMZ_(file))
+              Sub() Call New Exporter(photos).exportToKMZ_(file))
 
         Using zip = ZipFile.OpenRead(file)
             Dim names = zip.Entries.Select(Function(e) e.FullName).OrderBy(Function(n) n).ToList
@@ -157,16 +158,16 @@ Public Class ExportTests
 
     <Fact>
     Public Sub Gpx_WaypointsOrTrackWithUtcTimes()
-        My.Settings.useTime = True
-        My.Settings.useWindowsTimeZone = False
-        My.Settings.encodingGpx = "UTF-8"
+        settings.useTime = True
+        settings.useWindowsTimeZone = False
+        settings.encodingGpx = "UTF-8"
         Dim tokyo = TimeZoneInfo.GetSystemTimeZones().First(Function(z) z.Id = "Asia/Tokyo" OrElse z.Id = "Tokyo Standard Time")
-        My.Settings.selectedTimeZone = tokyo.DisplayName
+        settings.selectedTimeZone = tokyo.DisplayName
         Dim photos As New List(Of PhotoInfo) From {photo("first.jpg", 50.8503, 4.3517, #6/15/2023 2:30:00 PM#), photo("second.jpg", -33.8688, 151.2093, #6/16/2023 9:15:00 AM#)}
         Dim file As String = Path.Combine(dir, "out.gpx")
 
         For Each wayPoints In {True, False}
-            My.Settings.exportGPXasWayPoints = wayPoints
+            settings.exportGPXasWayPoints = wayPoints
             Assert.True(New Exporter(photos).exportToGPX(file))
 
             Dim doc = XDocument.Load(file)
@@ -180,7 +181,7 @@ Public Class ExportTests
 
     <Fact>
     Public Sub Html_OneMarkerPerPhotoFromTheTemplate()
-        My.Settings.useInternalHtmlTemplate = True
+        settings.useInternalHtmlTemplate = True
         Dim photos As New List(Of PhotoInfo) From {photo("first.jpg", 50.8503, 4.3517), photo("it's.jpg", -33.8688, 151.2093)}
         Dim file As String = Path.Combine(dir, "out.html")
 

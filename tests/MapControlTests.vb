@@ -18,7 +18,7 @@ Public Class MapControlTests
         End Sub
     End Class
 
-    Private ReadOnly map As New ClickableMap With {.Size = New Size(600, 400)}
+    Private ReadOnly map As New ClickableMap With {.Size = New Size(800, 600)}
     Private ReadOnly osm As New MapControl
 
     Public Sub New()
@@ -27,8 +27,8 @@ Public Class MapControlTests
 
     <Fact>
     Public Sub ZoomToCoordinatesCentresTheBoxAtTheDeepestZoomThatShowsIt()
-        ' 0.2° of longitude is 0.2 / 360 × 256 × 2^12 ≈ 583 px at zoom 12 and twice that at 13, so
-        ' the 600 px wide map takes zoom 12; the 0.1° of latitude (about 295 px at 12) fits either way.
+        ' At zoom 12 the box is about 583 × 474 px (0.2° of longitude, 0.1° of latitude at 52° N);
+        ' at zoom 13 twice that no longer fits the 800 × 600 map.
         osm.ZoomToCoordinates(New List(Of coordinate) From {New coordinate(52.1, 4.3), New coordinate(52.0, 4.5)})
 
         Assert.Equal(12.0, map.Zoom)
@@ -39,8 +39,8 @@ Public Class MapControlTests
             Assert.InRange(p.X, 0, map.Width)
             Assert.InRange(p.Y, 0, map.Height)
         Next
-        ' The visible width follows the zoom: 600 px of about 23.5 m at 52° N.
-        Assert.Equal(14.1, osm.getMapWidth, 1)
+        ' The visible width follows the zoom: 800 px of about 23.5 m at 52° N.
+        Assert.Equal(18.8, osm.getMapWidth, 1)
     End Sub
 
     <Fact>

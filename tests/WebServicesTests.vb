@@ -1,5 +1,6 @@
 Imports System.ComponentModel
 Imports System.Reflection
+Imports WebServices
 
 ''' <summary>
 ''' Find Place and the update check against the stand-in of their web services (stubs/WebServices),
@@ -25,8 +26,8 @@ Public Class WebServicesTests
         server = New WebServer(port, Path.Combine(dir, "www"), Path.Combine(dir, "places.txt"))
         server.Start()
         baseUrl = "http://127.0.0.1:" & port & "/"
-        My.Settings.nominatimSearchUrl = baseUrl & "search?format=json&q="
-        My.Settings.updateCheckUrl = baseUrl & "interface/pge9_last_update.txt"
+        PGE.My.Settings("nominatimSearchUrl") = baseUrl & "search?format=json&q="
+        PGE.My.Settings("updateCheckUrl") = baseUrl & "interface/pge9_last_update.txt"
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -799,28 +799,22 @@ Namespace My
             End Set
         End Property
         
-        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("https://pge.updates.example/interface/pge9_last_update.txt")>  _
-        Public Property updateCheckUrl() As String
+        Public ReadOnly Property updateCheckUrl() As String
             Get
                 Return CType(Me("updateCheckUrl"),String)
             End Get
-            Set
-                Me("updateCheckUrl") = value
-            End Set
         End Property
         
-        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("https://pge.updates.example/pge9.php")>  _
-        Public Property updateDownloadUrl() As String
+        Public ReadOnly Property updateDownloadUrl() As String
             Get
                 Return CType(Me("updateDownloadUrl"),String)
             End Get
-            Set
-                Me("updateDownloadUrl") = value
-            End Set
         End Property
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
@@ -1735,16 +1729,13 @@ Namespace My
             End Set
         End Property
         
-        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("https://nominatim.openstreetmap.org/search?format=json&q=")>  _
-        Public Property nominatimSearchUrl() As String
+        Public ReadOnly Property nominatimSearchUrl() As String
             Get
                 Return CType(Me("nominatimSearchUrl"),String)
             End Get
-            Set
-                Me("nominatimSearchUrl") = value
-            End Set
         End Property
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _

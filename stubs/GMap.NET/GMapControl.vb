@@ -37,8 +37,8 @@ Namespace GMap.NET.WindowsForms
         Public Property MouseWheelZoomType As MouseWheelZoomType
         Public Property IgnoreMarkerOnMouseWheel As Boolean
         Public Property ScaleMode As ScaleModes
-        ' Kept for the designer and the host; a map without tiles or focus handling has no use for them.
         Public Property DisableFocusOnMouseEnter As Boolean
+        ' Kept for the designer; a map without tiles has no use for them.
         Public Property Bearing As Single
         Public Property EmptyTileColor As Color
         Public Property GrayScaleMode As Boolean
@@ -235,6 +235,8 @@ Namespace GMap.NET.WindowsForms
 
         ''' <summary>The host sees the press first and may set DragButton to None to keep the map still; a press on a marker never pans.</summary>
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            ' Focused, the map receives the wheel.
+            Focus()
             UpdateMouseOver(e.Location)
             MyBase.OnMouseDown(e)
             dragMoved = False
@@ -260,6 +262,11 @@ Namespace GMap.NET.WindowsForms
         Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
             dragging = False
             MyBase.OnMouseUp(e)
+        End Sub
+
+        Protected Overrides Sub OnMouseEnter(e As EventArgs)
+            If Not DisableFocusOnMouseEnter Then Focus()
+            MyBase.OnMouseEnter(e)
         End Sub
 
         Protected Overrides Sub OnMouseLeave(e As EventArgs)

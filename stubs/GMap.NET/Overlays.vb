@@ -1,7 +1,6 @@
 ' A stand-in for the GMap.NET map control: overlays, markers, routes and polygons, drawn with
 ' plain GDI+ by GMapControl.
 Imports System.Collections.ObjectModel
-Imports System.Drawing.Drawing2D
 Imports GMap.NET
 
 Namespace GMap.NET.WindowsForms
@@ -99,7 +98,8 @@ Namespace GMap.NET.WindowsForms.Markers
     End Enum
 
     ''' <summary>
-    ''' A coloured pin whose tip stands on the position, or a bitmap centred on it.
+    ''' A coloured pin head, or a bitmap, centred on the position, so that its area is the box
+    ''' around the position the host tests clicks against.
     ''' </summary>
     Public Class GMarkerGoogle
         Inherits GMapMarker
@@ -118,13 +118,8 @@ Namespace GMap.NET.WindowsForms.Markers
         End Sub
 
         Friend Overrides Function Bounds(anchor As PointF) As RectangleF
-            If bitmap IsNot Nothing Then
-                Return New RectangleF(anchor.X - bitmap.Width / 2.0F, anchor.Y - bitmap.Height / 2.0F, bitmap.Width, bitmap.Height)
-            End If
-            ' One pixel below the tip belongs to the pin, so a click on the position itself hits it.
-            Dim s As New SizeF(20, 32)
-            If Type.ToString.EndsWith("_small") Then s = New SizeF(12, 20)
-            Return New RectangleF(anchor.X - s.Width / 2, anchor.Y - s.Height, s.Width, s.Height + 1)
+            Dim s As SizeF = If(bitmap IsNot Nothing, bitmap.Size, If(Type.ToString.EndsWith("_small"), New SizeF(10, 10), New SizeF(14, 14)))
+            Return New RectangleF(anchor.X - s.Width / 2, anchor.Y - s.Height / 2, s.Width, s.Height)
         End Function
 
         Friend Overrides Sub Render(g As Graphics, anchor As PointF)
@@ -142,17 +137,12 @@ Namespace GMap.NET.WindowsForms.Markers
                 Case Else : colour = Color.Gold
             End Select
             Dim isDot As Boolean = Type.ToString.EndsWith("_dot")
-            Dim d As Single = r.Width
-            Dim dot As Single = If(isDot, d * 0.5F, d * 0.3F)
-            ' A round head over the top and a point down to the tip.
-            Using path As New GraphicsPath(), fill As New SolidBrush(colour), outline As New Pen(ControlPaint.Dark(colour), 1),
+            Dim dot As Single = If(isDot, r.Width * 0.5F, r.Width * 0.25F)
+            Using fill As New SolidBrush(colour), outline As New Pen(ControlPaint.Dark(colour), 1.5F),
                   centre As New SolidBrush(If(isDot, Color.White, ControlPaint.Dark(colour)))
-                path.AddArc(r.X, r.Y, d, d, 150, 240)
-                path.AddLine(r.X + d * 0.933F, r.Y + d * 0.75F, anchor.X, anchor.Y)
-                path.CloseFigure()
-                g.FillPath(fill, path)
-                g.DrawPath(outline, path)
-                g.FillEllipse(centre, r.X + (d - dot) / 2, r.Y + (d - dot) / 2, dot, dot)
+                g.FillEllipse(fill, r)
+                g.DrawEllipse(outline, r.X, r.Y, r.Width, r.Height)
+                g.FillEllipse(centre, anchor.X - dot / 2, anchor.Y - dot / 2, dot, dot)
             End Using
         End Sub
     End Class
