@@ -61,8 +61,8 @@ Public Class frmBatchExtractor
         MyBase.New()
         InitializeComponent()
         Me.filesToLoad = New List(Of String)(filesToLoad)
-        ' Passed to the engine as fileListMode by readBatchFileDirectoryList. Dropped files and
-        ' defaultDirectory go through the same method and use this same flag.
+        ' Passed to the engine as fileListMode by readBatchFileDirectoryList. Items dropped later
+        ' clear it, as they may be folders.
         sourceAreFilenamesOnly = True
     End Sub
 
@@ -665,6 +665,7 @@ Public Class frmBatchExtractor
             ' Dropped items can be files or folders. Both go through the file/directory list
             ' reader.
             If files.Count > 0 Then
+                Me.sourceAreFilenamesOnly = False
                 Me.readBatchFileDirectoryList(files.ToList)
             End If
         End If

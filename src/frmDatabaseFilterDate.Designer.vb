@@ -99,7 +99,7 @@ Partial Class frmDatabaseFilterDate
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(33, 13)
         Me.Label2.TabIndex = 5
-        Me.Label2.Text = "From:"
+        Me.Label2.Text = "To:"
         '
         'Label1
         '

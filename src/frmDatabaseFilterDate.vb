@@ -223,6 +223,14 @@ Public Class frmDatabaseFilterDate
     End Sub
 
     Private Sub showDatetimePicker(ByVal mTextbox As TextBox)
+        ' The chooser opens on the date in the box, or on today when the box holds none.
+        Dim current As Date
+        If Not Date.TryParse(mTextbox.Text, current) Then current = Date.Now
+        Using frm As New frmDateChooser(current)
+            If frm.ShowDialog() = DialogResult.OK Then
+                mTextbox.Text = frm.getSelectedDate().ToShortDateString
+            End If
+        End Using
     End Sub
 
     Private Sub cmdSetFrom_Click(sender As Object, e As EventArgs) Handles cmdSetFrom.Click

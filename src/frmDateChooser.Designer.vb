@@ -19,22 +19,23 @@ Partial Class frmDateChooser
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.calDate = New System.Windows.Forms.MonthCalendar()
+        Me.dtpDate = New System.Windows.Forms.DateTimePicker()
         Me.cmdOk = New System.Windows.Forms.Button()
         Me.cmdCancel = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
-        'calDate
+        'dtpDate
         '
-        Me.calDate.Location = New System.Drawing.Point(9, 9)
-        Me.calDate.MaxSelectionCount = 1
-        Me.calDate.Name = "calDate"
-        Me.calDate.TabIndex = 0
+        Me.dtpDate.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtpDate.Location = New System.Drawing.Point(12, 12)
+        Me.dtpDate.Name = "dtpDate"
+        Me.dtpDate.Size = New System.Drawing.Size(200, 20)
+        Me.dtpDate.TabIndex = 0
         '
         'cmdOk
         '
         Me.cmdOk.DialogResult = System.Windows.Forms.DialogResult.OK
-        Me.cmdOk.Location = New System.Drawing.Point(56, 180)
+        Me.cmdOk.Location = New System.Drawing.Point(56, 44)
         Me.cmdOk.Name = "cmdOk"
         Me.cmdOk.Size = New System.Drawing.Size(75, 23)
         Me.cmdOk.TabIndex = 1
@@ -44,7 +45,7 @@ Partial Class frmDateChooser
         'cmdCancel
         '
         Me.cmdCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.cmdCancel.Location = New System.Drawing.Point(137, 180)
+        Me.cmdCancel.Location = New System.Drawing.Point(137, 44)
         Me.cmdCancel.Name = "cmdCancel"
         Me.cmdCancel.Size = New System.Drawing.Size(75, 23)
         Me.cmdCancel.TabIndex = 2
@@ -57,10 +58,10 @@ Partial Class frmDateChooser
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.cmdCancel
-        Me.ClientSize = New System.Drawing.Size(224, 213)
+        Me.ClientSize = New System.Drawing.Size(224, 79)
         Me.Controls.Add(Me.cmdCancel)
         Me.Controls.Add(Me.cmdOk)
-        Me.Controls.Add(Me.calDate)
+        Me.Controls.Add(Me.dtpDate)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
@@ -72,7 +73,7 @@ Partial Class frmDateChooser
 
     End Sub
 
-    Friend WithEvents calDate As System.Windows.Forms.MonthCalendar
+    Friend WithEvents dtpDate As System.Windows.Forms.DateTimePicker
     Friend WithEvents cmdOk As System.Windows.Forms.Button
     Friend WithEvents cmdCancel As System.Windows.Forms.Button
 End Class

@@ -1,15 +1,15 @@
 ''' <summary>
-''' Lets the user pick one date on a calendar; it opens on the date it is given.
+''' Lets the user pick one date; it opens on the date it is given.
 ''' </summary>
 Public Class frmDateChooser
 
     Public Sub New(maxDate As Date)
         InitializeComponent()
-        calDate.SetDate(maxDate)
+        dtpDate.Value = maxDate
     End Sub
 
     Public Function getSelectedDate() As Date
-        Return calDate.SelectionStart.Date
+        Return dtpDate.Value.Date
     End Function
 
 End Class

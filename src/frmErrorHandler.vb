@@ -14,6 +14,8 @@ Public Class frmErrorHandler
         Me.inpMessage.ReadOnly = True
         Me.inpMessage.BackColor = SystemColors.Window
         Me.CancelButton = cmdClose
+        ' Mono's CancelButton does not give the button its Cancel result as Windows does.
+        cmdClose.DialogResult = DialogResult.Cancel
     End Sub
 
     Private Sub cmdCopy_Click(sender As Object, e As EventArgs) Handles cmdCopy.Click

@@ -226,7 +226,8 @@ Partial Public Class frmMain
         ' The Ctrl key is read when the timer fires, not at the moment of the drop. Holding it
         ' opens the batch extractor instead of loading straight onto the map.
         If (My.Computer.Keyboard.CtrlKeyDown) Then
-            Using myBatchExtractor As New frmBatchExtractor(fileList)
+            ' The batch extractor takes file names only, so dropped folders are expanded first.
+            Using myBatchExtractor As New frmBatchExtractor(Tools.getCompleteFileList(fileList.ToArray))
                 myBatchExtractor.canUseRenamer = True
                 myBatchExtractor.canExportMainScreen = True
                 AddHandler myBatchExtractor.loadPhotoLoader, AddressOf add_photo_to_map

@@ -82,7 +82,6 @@ Partial Class frmMeasuring
         Me.MinimizeBox = False
         Me.Name = "frmMeasuring"
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Measure from the map"
         Me.TopMost = True
         Me.ResumeLayout(False)

@@ -69,7 +69,8 @@ Public Class frmPositionLocator
     End Sub
 
     Private Sub frmPositionLocator_Shown(sender As Object, e As EventArgs) Handles Me.Shown
-        showPlaces()
+        ' Opened once the dialog runs, so the list is not disabled along with the other windows.
+        Me.BeginInvoke(New Action(AddressOf showPlaces))
     End Sub
 
     Private Sub showPlaces()

@@ -1,4 +1,3 @@
-Imports PGE.Extensions.gpxDatabase
 Imports Microsoft.Win32
 
 Partial Public Class frmSettings

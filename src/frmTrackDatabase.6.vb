@@ -323,8 +323,10 @@ Partial Public Class frmTrackDatabase
 
                         .MapCanLoadItems = Function() As Boolean
 
-                                               Return False
+                                               Return True
                                            End Function
+                        ' Each photo read with a location becomes a track point.
+                        AddHandler .add_photo_to_map, Sub(photo As PhotoInfo) addCoordinatesToList(photo.getCoordinates)
 
                         ' The cursor is reset before the modal extractor window opens.
                         Me.Cursor = Cursors.Default

@@ -3,7 +3,6 @@ Imports System.ComponentModel
 Imports System.Text
 Imports PGE.Area
 Imports PGE.coordinate
-Imports PGE.GeoTagging
 
 ''' <summary>
 ''' Searches the track database with one parameterized query built from the options that are set.

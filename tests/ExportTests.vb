@@ -36,9 +36,10 @@ Public Class ExportTests
                                    .guid = Guid.NewGuid.ToString, .width = 64, .height = 48}
     End Function
 
-    ' Runs the export while a timer hands every open form (dialogs and message boxes) to answer
-    ' until it returns True for that form; after 60 s every form is closed and the test fails.
-    Private Sub drive(answer As Func(Of Form, Boolean), run As Action)
+    ' Runs the export while a timer offers every open form (dialogs and message boxes) to answer,
+    ' which returns what to do with it, posted to the form so the timer never waits on a nested
+    ' dialog; after 60 s every form is closed and the test fails.
+    Private Sub drive(answer As Func(Of Form, Action), run As Action)
         Dim handled As New HashSet(Of Form)
         Dim started As Date = Now
         Dim timedOut As Boolean = False
@@ -49,8 +50,12 @@ Public Class ExportTests
                         If Now - started > TimeSpan.FromSeconds(60) Then
                             timedOut = True
                             f.Close()
-                        ElseIf f.Visible AndAlso Not handled.Contains(f) AndAlso answer(f) Then
-                            handled.Add(f)
+                        ElseIf f.Visible AndAlso Not handled.Contains(f) Then
+                            Dim todo As Action = answer(f)
+                            If todo IsNot Nothing Then
+                                handled.Add(f)
+                                f.BeginInvoke(todo)
+                            End If
                         End If
                     Next
                 End Sub
@@ -95,16 +100,16 @@ Public Class ExportTests
         Dim result As Boolean
 
         ' the options dialog with the timestamp ticked, then the time zone dialog: OK on both
-        drive(Function(f)
+        drive(Function(f) As Action
                   If TypeOf f Is frmBatchOptions Then
-                      DirectCast(f, frmBatchOptions).chkUseTime.Checked = True
-                      DirectCast(f, frmBatchOptions).cmdOk.PerformClick()
-                      Return True
+                      Return Sub()
+                                 DirectCast(f, frmBatchOptions).chkUseTime.Checked = True
+                                 DirectCast(f, frmBatchOptions).cmdOk.PerformClick()
+                             End Sub
                   ElseIf TypeOf f Is frmSetTimeZone Then
-                      DirectCast(f, frmSetTimeZone).cmdOk.PerformClick()
-                      Return True
+                      Return Sub() DirectCast(f, frmSetTimeZone).cmdOk.PerformClick()
                   End If
-                  Return False
+                  Return Nothing
               End Function,
               Sub() result = New Exporter(photos).exportToKML(file))
 
@@ -125,19 +130,18 @@ Public Class ExportTests
         Dim file As String = Path.Combine(dir, "out.kmz")
 
         ' options dialog with the timestamp unticked; no to opening the file, then close
-        drive(Function(f)
+        drive(Function(f) As Action
                   If TypeOf f Is frmBatchOptions Then
-                      DirectCast(f, frmBatchOptions).chkUseTime.Checked = False
-                      DirectCast(f, frmBatchOptions).cmdOk.PerformClick()
-                      Return True
+                      Return Sub()
+                                 DirectCast(f, frmBatchOptions).chkUseTime.Checked = False
+                                 DirectCast(f, frmBatchOptions).cmdOk.PerformClick()
+                             End Sub
                   ElseIf f.Text = "Open file?" Then
-                      f.DialogResult = DialogResult.No
-                      Return True
+                      Return Sub() f.DialogResult = DialogResult.No
                   ElseIf TypeOf f Is frmExportKMZ AndAlso DirectCast(f, frmExportKMZ).cmdCancel.Text = "&Close" Then
-                      DirectCast(f, frmExportKMZ).cmdCancel.PerformClick()
-                      Return True
+                      Return Sub() DirectCast(f, frmExportKMZ).cmdCancel.PerformClick()
                   End If
-                  Return False
+                  Return Nothing
               End Function,
               Sub() Call New Exporter(photos).exportToKMZ_(file))
 
@@ -205,16 +209,14 @@ Public Class ExportTests
         Dim shown As List(Of ImportResult) = Nothing
 
         Using frm As New frmCopyFiles With {.fileList = photos, .destFolder = dest}
-            drive(Function(f)
+            drive(Function(f) As Action
                       If f.Text = "Errors while copying" Then
-                          f.DialogResult = DialogResult.Yes
-                          Return True
+                          Return Sub() f.DialogResult = DialogResult.Yes
                       ElseIf TypeOf f Is frmResults Then
                           shown = DirectCast(f, frmResults).results
-                          f.Close()
-                          Return True
+                          Return Sub() f.Close()
                       End If
-                      Return False
+                      Return Nothing
                   End Function,
                   Sub() Assert.Equal(DialogResult.OK, frm.ShowDialog()))
             Assert.True(frm.someFilesCopied)

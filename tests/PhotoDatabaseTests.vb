@@ -147,4 +147,25 @@ Public Class PhotoDatabaseTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub PolygonSearchListsThePhotosInsideThePolygon()
+        Dim db As PhotoDatabase = New PhotoDatabase
+        db.setPhotoRootDirectory(root)
+        scan(db)
+
+        Using frm As New frmDatabase
+            frm.mPhotoDatabase = loadDatabase()
+            frm.calledFromMainContextMenu = True
+            frm.usePolygonMode = True
+            ' a triangle around far.jpg (50.94, 4.35) only
+            frm.polygonPoints = New List(Of coordinate) From {New coordinate(50.9, 4.3), New coordinate(51.0, 4.35), New coordinate(50.9, 4.4)}
+            frm.activateClutterMap = Sub(list)
+                                     End Sub
+            frm.Show()
+
+            Assert.Equal(1, frm.lstResults.VirtualListSize)
+            Assert.Equal(photo("C.JPG"), frm.lstResults.Items(0).Text)
+        End Using
+    End Sub
+
 End Class
