@@ -465,7 +465,12 @@ Partial Public Class frmMain
     Public Sub externalLoader(cmdLineArg As String)
         'processes the input and performs the opening of an image, map or batch process
         cmdLineArg = cmdLineArg.Trim
-        If File.Exists(cmdLineArg) Then
+        If File.Exists(cmdLineArg) AndAlso Path.GetExtension(cmdLineArg.ToUpper) = ".PGE9" Then
+            'the name belongs to a map file, which replaces the photos that are open
+            closeAllOpenFiles(False)
+            Dim photos = loadMapXML(cmdLineArg)
+            If photos IsNot Nothing Then googleMapsBatchLoader(photos)
+        ElseIf File.Exists(cmdLineArg) Then
             'the name belongs to an existing file, open an image
             loadedFromCmdLine = True 'tell the system to wait for all actions to finish, then write out the location to the default starting location
             showLocationOnMap(cmdLineArg, False)

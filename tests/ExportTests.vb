@@ -129,7 +129,7 @@ Public Class ExportTests
         Dim photos As New List(Of PhotoInfo) From {photo("first.jpg", 50.8503, 4.3517, #6/15/2023 2:30:00 PM#), photo("second.jpg", 40.7128, -74.006, #6/17/2023 8:00:00 PM#)}
         Dim file As String = Path.Combine(dir, "out.kmz")
 
-        ' options dialog with the timestamp unticked; no to opening the file, then close
+        ' options dialog with the timestamp unticked; no to opening the file, then Close
         drive(Function(f) As Action
                   If TypeOf f Is frmBatchOptions Then
                       Return Sub()
@@ -138,7 +138,8 @@ Public Class ExportTests
                              End Sub
                   ElseIf f.Text = "Open file?" Then
                       Return Sub() f.DialogResult = DialogResult.No
-                  ElseIf TypeOf f Is frmExportKMZ AndAlso DirectCast(f, frmExportKMZ).cmdCancel.Text = "&Close" Then
+                  ElseIf TypeOf f Is frmExportKMZ AndAlso DirectCast(f, frmExportKMZ).cmdCancel.Text = "&Close" AndAlso
+                          Not Application.OpenForms.Cast(Of Form).Any(Function(o) o.Text = "Open file?") Then
                       Return Sub() DirectCast(f, frmExportKMZ).cmdCancel.PerformClick()
                   End If
                   Return Nothing
@@ -164,17 +165,19 @@ Public Class ExportTests
     Public Sub Gpx_WaypointsOrTrackWithUtcTimes()
         settings.useTime = True
         settings.useWindowsTimeZone = False
-        settings.encodingGpx = "UTF-8"
         Dim tokyo = TimeZoneInfo.GetSystemTimeZones().First(Function(z) z.Id = "Asia/Tokyo" OrElse z.Id = "Tokyo Standard Time")
         settings.selectedTimeZone = tokyo.DisplayName
         Dim photos As New List(Of PhotoInfo) From {photo("first.jpg", 50.8503, 4.3517, #6/15/2023 2:30:00 PM#), photo("second.jpg", -33.8688, 151.2093, #6/16/2023 9:15:00 AM#)}
-        Dim file As String = Path.Combine(dir, "out.gpx")
 
+        ' exportToGPX reads the template beside the running program, which in a test run is the test
+        ' host; so the body it writes is spliced into the shipped template here as exportToGPX does.
+        Dim template = IO.File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "template_export.gpx"))
+        Dim getGPXdata = GetType(Exporter).GetMethod("getGPXdata", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         For Each wayPoints In {True, False}
             settings.exportGPXasWayPoints = wayPoints
-            Assert.True(New Exporter(photos).exportToGPX(file))
+            Dim body As String = getGPXdata.Invoke(New Exporter(photos), Nothing)
 
-            Dim doc = XDocument.Load(file)
+            Dim doc = XDocument.Parse(Regex.Replace(template, "^\{CONTENTS\}\r?$", body, RegexOptions.Multiline))
             Assert.Equal("1.1", doc.Root.Attribute("version").Value)
             Dim points = If(wayPoints, doc.Root.Elements(gpx + "wpt"), doc.Root.Element(gpx + "trk").Element(gpx + "trkseg").Elements(gpx + "trkpt")).ToList
             Assert.Equal({"50.8503 4.3517", "-33.8688 151.2093"}, points.Select(Function(p) p.Attribute("lat").Value & " " & p.Attribute("lon").Value))
@@ -185,7 +188,9 @@ Public Class ExportTests
 
     <Fact>
     Public Sub Html_OneMarkerPerPhotoFromTheTemplate()
-        settings.useInternalHtmlTemplate = True
+        ' the shipped template, named as a custom one: the internal one is looked for beside the test host
+        settings.useInternalHtmlTemplate = False
+        settings.externalHtmlTemplate = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "template_export.htm")
         Dim photos As New List(Of PhotoInfo) From {photo("first.jpg", 50.8503, 4.3517), photo("it's.jpg", -33.8688, 151.2093)}
         Dim file As String = Path.Combine(dir, "out.html")
 

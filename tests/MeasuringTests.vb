@@ -81,6 +81,12 @@ Public Class MeasuringTests
         Using bmp As New Bitmap(600, 400)
             bmp.Save(photo, Imaging.ImageFormat.Jpeg)
         End Using
+        With Global.PGE.My.Settings
+            .physicalDistanceUnit = "m"
+            .physicalDistanceReferenceUnit = "m"
+            .physicalDistanceReferenceSize = "m"
+            .physicalDistanceMeasuringUnit = "m"
+        End With
         Try
             Using frm As New frmPhysicalmeasuring With {.filename = photo}
                 frm.Show()
@@ -121,7 +127,7 @@ Public Class MeasuringTests
         Dim photo As New PhotoInfo With {.latitude = 50.5, .longitude = 30.5,
             .exifDate = TimeZoneInfo.ConvertTimeFromUtc(utc, TimeZoneInfo.Local)}
         Dim sent As Tuple(Of Double, Double) = Nothing
-        My.Settings.timeZoneMode = 0
+        Global.PGE.My.Settings.timeZoneMode = 0
         Using frm As New frmSunCalculator With {.photo = photo}
             AddHandler frm.setSunPosition, Sub(azimuth, altitude) sent = Tuple.Create(azimuth, altitude)
             frm.Show()

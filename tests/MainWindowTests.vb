@@ -1,0 +1,133 @@
+Imports System.Reflection
+Imports System.Xml.Serialization
+
+''' <summary>
+''' The main window as it is started: the command-line forms a second launch hands over, and the
+''' polygon selection tool.
+''' </summary>
+Public Class MainWindowTests
+    Implements IDisposable
+
+    Private Shared ReadOnly dataFolder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "PhotoDatabase")
+    Private Shared ReadOnly near As String = Path.Combine(dataFolder, "near.jpg") ' 50.85, 4.35
+    Private Shared ReadOnly far As String = Path.Combine(dataFolder, "far.jpg")   ' 50.94, 4.35
+    Private ReadOnly main As New frmMain
+
+    Public Sub New()
+        main.Show()
+        pumpUntil(Function() main.Visible)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        main.Close()
+        main.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' The program's background workers report through the Windows Forms message loop that the
+    ''' test pumps, as they do in the running program.
+    ''' </summary>
+    Private Shared Sub useWindowsFormsContext()
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
+    End Sub
+
+    Private Shared Sub pumpUntil(condition As Func(Of Boolean), Optional seconds As Integer = 20)
+        Dim deadline As Date = Date.Now.AddSeconds(seconds)
+        Do Until condition() OrElse Date.Now > deadline
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Application.DoEvents()
+    End Sub
+
+    Private Function call_(name As String, ParamArray args As Object()) As Object
+        Return GetType(frmMain).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(main, args)
+    End Function
+
+    Private Function field(Of T)(name As String) As T
+        Return CType(GetType(frmMain).GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(main), T)
+    End Function
+
+    Private ReadOnly Property photos As List(Of PhotoInfo)
+        Get
+            Return main.passExternalData()
+        End Get
+    End Property
+
+    <Fact>
+    Public Sub APhotoPathIsLoadedOnTheMap()
+        useWindowsFormsContext()
+        main.externalLoader(near)
+        pumpUntil(Function() photos.Count = 1)
+
+        Assert.Equal(near, photos.Single.FileName)
+        Assert.Equal(50.85, main.passSelectedPhoto.latitude.Value, 6)
+    End Sub
+
+    <Fact>
+    Public Sub AMapFileReplacesTheOpenPhotos()
+        useWindowsFormsContext()
+        main.externalLoader(far)
+        pumpUntil(Function() photos.Count = 1)
+        Dim mapFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString & ".PGE9")
+        Using writer As New StreamWriter(mapFile)
+            Dim saved As New List(Of PhotoInfo) From {
+                PhotoInfo.readFromFile(near, PhotoInfo.exceptionHandler.RETHROW),
+                PhotoInfo.readFromFile(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "Photo", "gps_south_east.jpg"), PhotoInfo.exceptionHandler.RETHROW)}
+            Call New XmlSerializer(saved.GetType).Serialize(writer, saved)
+        End Using
+
+        main.externalLoader(mapFile)
+        pumpUntil(Function() photos.Count = 2)
+
+        Assert.Equal({near, "gps_south_east.jpg"}, photos.Select(Function(p) If(p.FileName = near, near, Path.GetFileName(p.FileName))))
+        File.Delete(mapFile)
+    End Sub
+
+    <Fact>
+    Public Sub ACoordinatePairMovesTheMapThere()
+        useWindowsFormsContext()
+        ' The pair opens the coordinate dialog; closing it moves the map to the decoded place.
+        Dim closer As New Timer With {.Interval = 200}
+        Dim decoded As coordinate = Nothing
+        AddHandler closer.Tick, Sub()
+                                    For Each dialog In Application.OpenForms.OfType(Of frmEnterCoordinates).ToList
+                                        decoded = dialog.selectedLocation
+                                        dialog.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        call_("secondInstanceHandler", "48.8566, 2.3522")
+        closer.Stop()
+
+        Assert.Equal(48.8566, decoded.latitude, 6)
+        Dim center As coordinate = field(Of MapControl)("OSM").getCenterPosition
+        Assert.Equal(48.8566, center.latitude, 4)
+        Assert.Equal(2.3522, center.longitude, 4)
+    End Sub
+
+    <Fact>
+    Public Sub ThePolygonToolCountsThePhotosInsideAndOutside()
+        useWindowsFormsContext()
+        main.externalLoader(near)
+        pumpUntil(Function() photos.Count = 1)
+        main.externalLoader(far)
+        pumpUntil(Function() photos.Count = 2)
+
+        call_("runShapeSelectionTool")
+        Dim tool As frmPolygon = field(Of frmPolygon)("polygonProcessor")
+        main.addPolygonLine(New coordinate(50.8, 4.3))
+        main.addPolygonLine(New coordinate(50.8, 4.4))
+        Assert.Equal("Polygon incomplete. It need at least 3 points", tool.lblSelectedPhotos.Text)
+        main.addPolygonLine(New coordinate(50.9, 4.4))
+        main.addPolygonLine(New coordinate(50.9, 4.3))
+
+        Assert.Equal("Selected photos: 1", tool.lblSelectedPhotos.Text)
+        Assert.Equal("Unselected photos: 1", tool.lblUnselectedPhotos.Text)
+
+        ' Closing the tool clears the polygon, so "Close all photos" has one to clear as well.
+        tool.Close()
+        call_("closeAllOpenFiles", False)
+        Assert.Empty(photos)
+    End Sub
+End Class
