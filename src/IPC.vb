@@ -26,6 +26,13 @@ Public Class CommunicationService
         RaiseEvent received(text)
     End Sub
 
+    ''' <summary>
+    ''' Answers a later launch that asks whether this first instance is listening.
+    ''' </summary>
+    Public Function isAlive() As Boolean
+        Return True
+    End Function
+
 End Class
 
 
@@ -68,6 +75,24 @@ Public Class IPC
         Catch ex As Exception
         End Try
     End Sub
+
+    ''' <summary>
+    ''' True when a first instance answers on the channel; False when nothing listens there.
+    ''' </summary>
+    Public Function isServerRunning() As Boolean
+        Try
+            Dim secondInstanceChannel As New IpcClientChannel()
+            ChannelServices.RegisterChannel(secondInstanceChannel, False)
+            Try
+                Dim remote As CommunicationService = Activator.GetObject(GetType(CommunicationService), String.Format("ipc://{0}/{1}", appID, appFunction))
+                Return remote.isAlive()
+            Finally
+                ChannelServices.UnregisterChannel(secondInstanceChannel)
+            End Try
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
 
     Public Sub runIPCserver()
         Try

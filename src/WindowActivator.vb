@@ -22,7 +22,12 @@ Public Class WindowActivator
         Dim sClassName As String = vbNullString
         ' A null class name makes FindWindow match on the window title alone; zero means no match,
         ' so nothing is brought forward.
-        lngHWND = FindWindow(sClassName, title)
+        Try
+            lngHWND = FindWindow(sClassName, title)
+        Catch ex As Exception
+            ' user32 exists on Windows only; elsewhere the caller's Form.Activate has to do.
+            Exit Sub
+        End Try
         If lngHWND > 0 Then
             SetForegroundWindow(lngHWND)
         End If

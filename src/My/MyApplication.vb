@@ -6,11 +6,12 @@ Namespace My
     Partial Class MyApplication
         ''' <summary>
         ''' GetProcessesByName includes this process, so an upper bound above zero means at least
-        ''' one other process shares the name.
+        ''' one other process shares the name. Under Mono other processes go by the runtime's name,
+        ''' so a first instance listening on the IPC channel counts as well.
         ''' </summary>
         Function PrevInstance() As Boolean
             'Return true if this is not the first instance
-            If UBound(System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess.ProcessName)) > 0 Then
+            If UBound(System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess.ProcessName)) > 0 OrElse New IPC().isServerRunning() Then
                 Return True
             Else
                 Return False
