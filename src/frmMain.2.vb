@@ -143,10 +143,10 @@ Partial Public Class frmMain
             If left > My.Computer.Screen.WorkingArea.Width Then left = 0
 
             'assign the new values
-            Me.Width = My.Settings.applicationWidth
-            Me.Height = My.Settings.applicationHeight
-            Me.Top = My.Settings.applicationTop
-            Me.Left = My.Settings.applicationLeft
+            Me.Width = width
+            Me.Height = height
+            Me.Top = top
+            Me.Left = left
 
             'initialize the Anchor functionality which stretches the objects in form
             oldwidth = Me.Width 'store old form size

@@ -144,6 +144,7 @@ Partial Public Class frmSettings
                 .general_shell_text = inpShellText.Text
 
                 .gui_keep_recent_files = chkUseRecentlyUsedFiles.Checked
+                .autoUpdates = chkUpdateChecker.Checked
 
                 .gpx_track_integration_enabled = chkEnableTrackIntegration.Checked
                 .gpx_track_directory = inpBaseTrackFolder.Text
