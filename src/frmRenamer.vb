@@ -84,7 +84,7 @@ Public Class frmRenamer
         ' suffix counts folder levels upwards, so {Foldername:1} gives "Photos". A level past the
         ' root falls back to the last folder. The colon is removed so that a drive name can be
         ' used in a file name.
-        Dim folders() As String = Path.GetDirectoryName(mPhoto.FileName).Split("\")
+        Dim folders() As String = Path.GetDirectoryName(mPhoto.FileName).Split(Path.DirectorySeparatorChar)
         If folders.Count > 0 Then
             If numOfDigits = -1 Then
                 folderName = folders(folders.Count - 1).Replace(":", String.Empty)
@@ -220,7 +220,7 @@ Public Class frmRenamer
                 ' in front of it.
                 If answer = RenameCommand.userStates.RENAME_SUCCESS Then
                     ' Only single Filenames are allowed to change, directories are not supported by this form:
-                    mFile.FileName = Path.GetDirectoryName(mFile.FileName) + "\" + mFile.getRenameObject.destination
+                    mFile.FileName = Path.Combine(Path.GetDirectoryName(mFile.FileName), mFile.getRenameObject.destination)
                 End If
             Catch ex As Exception
                 ' OperationAborted ignorieren -> kein Rename
@@ -292,7 +292,7 @@ Public Class frmRenamer
 
             Tools.showInfoMessage("Your pattern contains double backslashes (\\). This is not allowed.")
 
-        ElseIf inpPattern.Text.Contains("\") AndAlso Not hasValidRootDirectory(ErrMsg) Then
+        ElseIf inpPattern.Text.Contains(Path.DirectorySeparatorChar) AndAlso Not hasValidRootDirectory(ErrMsg) Then
             ' relative path could be hereby allowed, but we think that in an error message is better to be passed.
             Tools.showInfoMessage("Your path must contain a valid drive letter:  A:\ to Z:\")
 
@@ -305,8 +305,8 @@ Public Class frmRenamer
 
     Private Function hasValidRootDirectory(path As String) As Boolean
         ' Case-sensitive. Only an uppercase drive letter followed by ":\" passes, so "c:\" is
-        ' rejected.
-        Return Regex.IsMatch(path, "^[A-Z]:\\")
+        ' rejected. Where "/" separates folders, any rooted path passes.
+        Return If(IO.Path.DirectorySeparatorChar = "\"c, Regex.IsMatch(path, "^[A-Z]:\\"), IO.Path.IsPathRooted(path))
     End Function
     ''' <summary>
     ''' Ersetzt die Variablen im Pattern
@@ -521,9 +521,9 @@ Public Class frmRenamer
 
     Private Sub setButtons()
 
-        ' Any backslash makes the pattern a path and switches to copy mode. The radio buttons are
-        ' disabled, so they only show the mode.
-        If inpPattern.Text.Contains("\") Then
+        ' Any folder separator (a backslash on Windows) makes the pattern a path and switches to
+        ' copy mode. The radio buttons are disabled, so they only show the mode.
+        If inpPattern.Text.Contains(Path.DirectorySeparatorChar) Then
             rbCopy.Checked = True
             cmdExecute.Text = CMD_START_COPY
         Else
@@ -580,7 +580,7 @@ Public Class frmRenamer
         ' In copy mode, destination is already a full path. In rename mode, it is joined with the
         ' source folder.
         If copyMode Then Return renameObject.destination
-        Return Path.GetDirectoryName(renameObject.source) & "\" & renameObject.destination
+        Return Path.Combine(Path.GetDirectoryName(renameObject.source), renameObject.destination)
     End Function
 
     Private Function containsDuplicates() As Boolean
@@ -774,7 +774,7 @@ Public Class frmRenamer
 
                     Dim outputDirectory = Path.GetDirectoryName(destination)
 
-                    ' A backslash in the pattern turns on copy mode. RenameFile accepts only a
+                    ' A folder separator in the pattern turns on copy mode. RenameFile accepts only a
                     ' bare new name, so path targets are always copied, never renamed.
                     If copyMode Then
                         ' The target folder is created when needed. CopyFile without overwrite

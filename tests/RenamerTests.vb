@@ -1,0 +1,89 @@
+''' <summary>
+''' The Rename Tool on photos in two subfolders: renamed in place, and copied into a folder the
+''' pattern names, with the date, the folder name and the counter from the settings.
+''' </summary>
+Public Class RenamerTests
+    Implements IDisposable
+
+    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "pge-renamer-" & Guid.NewGuid.ToString("N"))
+    Private Shared ReadOnly settings As PGE.My.MySettings = PGE.My.MySettingsProperty.Settings
+    Private ReadOnly photos As New List(Of PhotoInfo)
+
+    Public Sub New()
+        settings.batchAutoNumMask = "N{SEQ}"
+        settings.batchAutoNumStartValue = 10
+        settings.batchAutoNumDigits = 3
+        For Each name In {"day1", "day2"}
+            Dim file As String = Path.Combine(dir, name, "IMG.jpg")
+            Directory.CreateDirectory(Path.GetDirectoryName(file))
+            Using bmp As New Bitmap(16, 16)
+                bmp.Save(file, Imaging.ImageFormat.Jpeg)
+            End Using
+            photos.Add(New PhotoInfo With {.FileName = file, .exifDate = New Date(2018, 8, 21 + photos.Count, 7, 45, 0)})
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(dir, True)
+    End Sub
+
+    ' Opens the tool, types the pattern, starts it, answers its questions with Yes/OK and closes it
+    ' after the closing message.
+    Private Sub runRenamer(pattern As String)
+        Dim started As Date = Now
+        Dim timedOut As Boolean = False
+        Dim lastMessage As String = Nothing
+        Using renamer As New frmRenamer(photos), tmr As New Timer With {.Interval = 100}
+            Dim handled As New HashSet(Of Form)
+            AddHandler tmr.Tick,
+                Sub()
+                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                        If Now - started > TimeSpan.FromSeconds(60) Then
+                            timedOut = True
+                            f.Close()
+                        ElseIf f.Visible AndAlso handled.Add(f) Then
+                            If f Is renamer Then
+                                f.BeginInvoke(Sub()
+                                                  renamer.inpPattern.Text = pattern
+                                                  renamer.cmdExecute.PerformClick()
+                                              End Sub)
+                            ElseIf f.Text = "Apply rename mask?" Then
+                                f.BeginInvoke(Sub() f.DialogResult = DialogResult.Yes)
+                            Else
+                                lastMessage = f.Text
+                                f.BeginInvoke(Sub()
+                                                  f.DialogResult = DialogResult.OK
+                                                  renamer.BeginInvoke(Sub() renamer.Close())
+                                              End Sub)
+                            End If
+                        End If
+                    Next
+                End Sub
+            tmr.Start()
+            renamer.ShowDialog()
+        End Using
+        Assert.False(timedOut, "a dialog stayed open")
+        Assert.Equal("Rename Finished", lastMessage)
+    End Sub
+
+    <Fact>
+    Public Sub RenameInPlace_NewNamesOnDiskAndInThePhotoList()
+        runRenamer("{Year}-{Month}-{Day}_{Foldername}_{$COUNTER}")
+
+        Dim expected = {Path.Combine(dir, "day1", "2018-08-21_day1_N010.jpg"), Path.Combine(dir, "day2", "2018-08-22_day2_N011.jpg")}
+        Assert.Equal(expected, photos.Select(Function(p) p.FileName))
+        Assert.All(expected, Sub(f) Assert.True(File.Exists(f), f))
+        Assert.False(File.Exists(Path.Combine(dir, "day1", "IMG.jpg")))
+    End Sub
+
+    <Fact>
+    Public Sub PathInPattern_CopiesIntoThatFolder_SourcesStay()
+        Dim target As String = Path.Combine(dir, "out")
+        runRenamer(Path.Combine(target, "{Foldername}", "{Year}{Month}{Day}_{$COUNTER}"))
+
+        Assert.Equal({Path.Combine(target, "day1", "20180821_N010.jpg"), Path.Combine(target, "day2", "20180822_N011.jpg")},
+                     Directory.GetFiles(target, "*", SearchOption.AllDirectories).OrderBy(Function(f) f))
+        Assert.All(photos, Sub(p) Assert.True(File.Exists(p.FileName)))
+    End Sub
+
+End Class
