@@ -529,6 +529,7 @@ Partial Public Class frmMain
 
     Private Sub mnuHidePreviewImage_Click(sender As System.Object, e As System.EventArgs) Handles mnuHidePreviewImage.Click
         My.Settings.showPicture = False
+        mnuPreviewImage.Checked = False
         reloadPictureOption()
     End Sub
 

@@ -732,7 +732,7 @@ Partial Public Class frmMain
         ' 1 day 2 h 3 min 4 s shows as "1 days, 02:03:04".
         displayString.AppendFormat("{0} days, {1:00}:{2:00}:{3:00}", ts.Days, ts.Hours, ts.Minutes, ts.Seconds)
         Dim contextPhoto As PhotoInfo = mnuMarkerContext.Tag
-        OSM.showDistanceLine(minPhoto.getLocation, minPhoto.getLocation)
+        OSM.showDistanceLine(minPhoto.getLocation, maxPhoto.getLocation)
         MsgBox(displayString.ToString(),
                        MsgBoxStyle.Information, "Photo Timespan")
     End Sub

@@ -130,4 +130,39 @@ Public Class MainWindowTests
         call_("closeAllOpenFiles", False)
         Assert.Empty(photos)
     End Sub
+
+    <Fact>
+    Public Sub TheTimeSpanOfSelectedPhotosIsDrawnFromTheEarliestToTheLatest()
+        useWindowsFormsContext()
+        main.externalLoader(far)  ' 2021
+        pumpUntil(Function() photos.Count = 1)
+        main.externalLoader(near) ' 2019
+        pumpUntil(Function() photos.Count = 2)
+        main.lstPhotoExplorer.SelectedIndices.Add(0)
+        main.lstPhotoExplorer.SelectedIndices.Add(1)
+
+        ' The span is reported in a message box; the line stays on the map once it is closed.
+        Dim closer As New Timer With {.Interval = 200}
+        AddHandler closer.Tick, Sub()
+                                    For Each box In Application.OpenForms.OfType(Of Form).Where(Function(f) f IsNot main).ToList
+                                        box.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        call_("mnuCalculateTimeSpan_Click", Nothing, EventArgs.Empty)
+        closer.Stop()
+
+        Dim line = main.GMapControl1.Overlays.Single(Function(o) o.Id = "drawingLayer").Routes.Single.Points
+        Assert.Equal({50.85, 50.94}, line.Select(Function(p) Math.Round(p.Lat, 6)))
+    End Sub
+
+    <Fact>
+    Public Sub HidingThePreviewUnchecksItInTheViewMenu()
+        main.mnuPreviewImage.Checked = True
+        call_("mnuHidePreviewImage_Click", Nothing, EventArgs.Empty)
+
+        ' One click on View > Map Extra's > Preview Image shows it again.
+        Assert.False(main.mnuPreviewImage.Checked)
+        Assert.False(Global.PGE.My.Settings.showPicture)
+    End Sub
 End Class

@@ -24,7 +24,16 @@ Namespace GMap.NET.WindowsForms
         Public ReadOnly Property Overlays As New ObservableCollection(Of GMapOverlay)
         Public ReadOnly Property Manager As GMaps = GMaps.Instance
         ''' <summary>Only names the map (shown in a corner): there are no tiles to fetch.</summary>
-        Public Property MapProvider As GMapProvider = GMapProviders.OpenStreetMap
+        Public Property MapProvider As GMapProvider
+            Get
+                Return provider
+            End Get
+            Set(value As GMapProvider)
+                provider = value
+                Invalidate()
+            End Set
+        End Property
+        Private provider As GMapProvider = GMapProviders.OpenStreetMap
         Public Property MinZoom As Integer = 2
         Public Property MaxZoom As Integer = 2
         Public Property DragButton As MouseButtons = MouseButtons.Right
