@@ -65,11 +65,11 @@ Public Class BatchExtractorEngine
     End Sub
 
     Private Sub mainWorker_ProgressChanged(sender As Object, e As ProgressChangedEventArgs) Handles mainWorker.ProgressChanged
-        RaiseEvent percentage_changed(CInt(e.UserState(0)), CStr(e.UserState(1)))
+        RaiseEvent percentage_changed(e.ProgressPercentage, CStr(e.UserState))
     End Sub
 
     Private Sub update_status(percentage As Integer, message As String)
-        mainWorker.ReportProgress(0, New Object() {percentage, message})
+        mainWorker.ReportProgress(percentage, message)
     End Sub
 
     Private Sub mainWorker_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles mainWorker.RunWorkerCompleted

@@ -212,21 +212,14 @@ Public Class GpxReader
 
     ''' <summary>
     ''' Fills result with the figures of every track of the file, its last write time (UTC) and
-    ''' logging interval; a file that can't be read leaves its error text in result.err. With
-    ''' useLocalTime the tracks also get their start and end in this computer's time zone.
+    ''' logging interval; a file that can't be read leaves its error text in result.err. The
+    ''' database keeps UTC only, so useLocalTime changes nothing.
     ''' </summary>
     Public Sub readFileProperties(useLocalTime As Boolean, result As gpxImportResult)
         Try
             result.lastModified = IO.File.GetLastWriteTimeUtc(filename)
             For Each trk In getTracks()
-                Dim track As GpxResult = calculateTrackFigures(trk.Key, trk.Value)
-                If useLocalTime Then
-                    Dim zone As TimeZoneInfo = TimeService.getLocalTimeZoneInfo()
-                    track.startTime = TimeZoneInfo.ConvertTimeFromUtc(DateTime.SpecifyKind(track.startTimeUTC, DateTimeKind.Utc), zone)
-                    track.endtime = TimeZoneInfo.ConvertTimeFromUtc(DateTime.SpecifyKind(track.endTimeUTC, DateTimeKind.Utc), zone)
-                    track.timeZoneInfo = zone.Id
-                End If
-                result.tracks.Add(track)
+                result.tracks.Add(calculateTrackFigures(trk.Key, trk.Value))
             Next
             ' The finest interval of its tracks; -1 when no track has times.
             Dim intervals = result.tracks.Select(Function(t) t.trackInterval).Where(Function(i) i > 0).ToList
@@ -251,8 +244,6 @@ Public Class GpxReader
         track.coveredArea = Area.fromCoordinates(path)
         track.startTimeUTC = points.First.time
         track.endTimeUTC = points.Last.time
-        track.startTime = track.startTimeUTC
-        track.endtime = track.endTimeUTC
         track.distance = Math.Round(New gpxTrack(name, path).length, 2)
 
         Dim steps As New List(Of Integer)

@@ -9,25 +9,13 @@ Public Class LineCollection
 
     Public Property lines As New List(Of MeasuringLine)
 
-    Private WithEvents mOwner As PictureBox
-
     ''' <summary>
     ''' Set before lines are added; every line added afterwards gets the same owner.
     ''' </summary>
-    Public Property owner As PictureBox
-        Get
-            Return mOwner
-        End Get
-        Set(value As PictureBox)
-            mOwner = value
-            For Each line As MeasuringLine In lines
-                line.owner = value
-            Next
-        End Set
-    End Property
+    Public WithEvents owner As PictureBox
 
     Public Sub add(line As MeasuringLine)
-        line.owner = mOwner
+        line.owner = owner
         AddHandler line.lineMoving, AddressOf line_moved
         AddHandler line.lineMovingEnd, AddressOf line_moved
         AddHandler line.mouseDown, AddressOf line_mouseDown
@@ -38,14 +26,14 @@ Public Class LineCollection
 
     Public Sub setVisible(index As Integer, visible As Boolean)
         lines(index).visible = visible
-        If mOwner IsNot Nothing Then mOwner.Invalidate()
+        owner.Invalidate()
     End Sub
 
     Public Function getPercentage(index As Integer) As Double
         Return lines(index).percentage
     End Function
 
-    Private Sub mOwner_Paint(sender As Object, e As PaintEventArgs) Handles mOwner.Paint
+    Private Sub owner_Paint(sender As Object, e As PaintEventArgs) Handles owner.Paint
         ' Drawing also stores each line's pixel position, which its hit test uses.
         For Each line As MeasuringLine In lines
             line.draw(e)
@@ -67,7 +55,7 @@ Public Class LineCollection
     End Sub
 
     Private Sub line_mouseHovering(sender As Object, orientation As MeasuringLine.ORIENTATIONS)
-        mOwner.Cursor = If(orientation = MeasuringLine.ORIENTATIONS.HORIZONTAL, Cursors.SizeNS, Cursors.SizeWE)
+        owner.Cursor = If(orientation = MeasuringLine.ORIENTATIONS.HORIZONTAL, Cursors.SizeNS, Cursors.SizeWE)
     End Sub
 
     Private Sub line_mouseHoveringEnd(sender As Object, e As MouseEventArgs)
@@ -75,6 +63,6 @@ Public Class LineCollection
         For Each line As MeasuringLine In lines
             If line.moveable AndAlso line.isAboveLine(e.Location) Then Exit Sub
         Next
-        mOwner.Cursor = Cursors.Default
+        owner.Cursor = Cursors.Default
     End Sub
 End Class

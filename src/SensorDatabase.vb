@@ -11,14 +11,11 @@ Public Class SensorDatabase
     Private Shared _database As List(Of CameraSensorInfo)
     Private Shared ignoreList As New List(Of String)
 
-    Public Shared Property database As List(Of CameraSensorInfo)
+    Public Shared ReadOnly Property database As List(Of CameraSensorInfo)
         Get
             If _database Is Nothing Then getFile()
             Return _database
         End Get
-        Set(value As List(Of CameraSensorInfo))
-            _database = value
-        End Set
     End Property
 
     Private Shared Function getFilename() As String

@@ -107,12 +107,10 @@ Public Class frmDatabase
                 End If
             Next
         Else
-            Dim latitude, longitude As Double
-            If Not (Double.TryParse(inpLatitude.Text, latitude) AndAlso Double.TryParse(inpLongitude.Text, longitude)) Then
+            If Not coordinate.tryParse(inpLatitude.Text, inpLongitude.Text, searchCenter) Then
                 showMessage("Specify a valid latitude and longitude for the center of the search area.")
                 Return
             End If
-            searchCenter = New coordinate(latitude, longitude)
             Dim radius As Double = inpRadius.Value
 
             For Each entry As dbEntry In mPhotoDatabase.getEntries
@@ -121,7 +119,7 @@ Public Class frmDatabase
                 End If
             Next
             ' nearest photos first
-            found.Sort(Function(x, y) x.getCoordinate.distanceTo(searchCenter).CompareTo(y.getCoordinate.distanceTo(searchCenter)))
+            found = found.OrderBy(Function(entry) entry.getCoordinate.distanceTo(searchCenter)).ToList
 
             ' the map zooms out only when the circle doesn't fit in its width
             RaiseEvent updateRadiusHandler(searchCenter, radius, 2 * radius > getMapWidth.Invoke())

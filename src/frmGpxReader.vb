@@ -23,9 +23,9 @@ Public Class frmGpxReader
             lblStatus.Text = "Searching the database ..."
         Else
             progress.Style = ProgressBarStyle.Continuous
-            progress.Value = Math.Min(100, percentage)
-            Dim counts As Tuple(Of Integer, Integer) = TryCast(message, Tuple(Of Integer, Integer))
-            If counts IsNot Nothing Then lblStatus.Text = String.Format("Checking track {0} of {1} ...", counts.Item1, counts.Item2)
+            progress.Value = percentage
+            Dim counts As Tuple(Of Integer, Integer) = message
+            lblStatus.Text = String.Format("Checking track {0} of {1} ...", counts.Item1, counts.Item2)
         End If
     End Sub
 

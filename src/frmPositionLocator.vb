@@ -82,7 +82,7 @@ Public Class frmPositionLocator
             frmPlaces.Activate()
             Exit Sub
         End If
-        Dim filename As String = Tools.getAppPath() & My.Resources.definitions.CITYDATABASE
+        Dim filename As String = Tools.getDataFile(My.Resources.definitions.CITYDATABASE)
         Try
             cities = loadCities(filename)
         Catch ex As Exception

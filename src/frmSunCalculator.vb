@@ -55,9 +55,8 @@ Public Class frmSunCalculator
     End Sub
 
     Private Sub calculate()
-        Dim latitude, longitude As Double
-        If Not (Double.TryParse(inpLatitude.Text, latitude) AndAlso Math.Abs(latitude) <= 90 AndAlso
-                Double.TryParse(inpLongitude.Text, longitude) AndAlso Math.Abs(longitude) <= 180) Then
+        Dim location As coordinate = Nothing
+        If Not coordinate.tryParse(inpLatitude.Text, inpLongitude.Text, location) Then
             lblAzimuth.Text = "Enter the latitude and longitude of the photo"
             lblAltitude.Text = String.Empty
             lblUtc.Text = String.Empty
@@ -66,7 +65,7 @@ Public Class frmSunCalculator
         End If
         Dim utcTime As Date = TimeService.convertToUTC(dtpTime.Value, timeZone)
         Dim azimuth, altitude As Double
-        getSunPosition(utcTime, latitude, longitude, azimuth, altitude)
+        getSunPosition(utcTime, location.latitude, location.longitude, azimuth, altitude)
         lblUtc.Text = "UTC time: " & utcTime.ToString("yyyy-MM-dd HH:mm:ss")
         lblAzimuth.Text = String.Format("Azimuth: {0:0.0}°", azimuth)
         lblAltitude.Text = String.Format("Altitude: {0:0.0}°", altitude) & If(altitude < 0, "  (below the horizon)", String.Empty)

@@ -4,7 +4,6 @@
 ' point tooltips, hit testing and value-to-pixel conversion. Legends are kept but not drawn.
 Imports System.Collections.ObjectModel
 Imports System.ComponentModel
-Imports System.Windows.Forms
 
 Namespace System.Windows.Forms.DataVisualization.Charting
 
@@ -30,10 +29,9 @@ Namespace System.Windows.Forms.DataVisualization.Charting
 
     Public Class ChartNamedElement
         Public Property Name As String = ""
-        Friend chart As Chart
     End Class
 
-    ''' <summary>elements of a chart, found by index or by name; every change redraws the chart</summary>
+    ''' <summary>elements of a chart, found by index or by name; adding or clearing redraws the chart</summary>
     Public Class ChartNamedElementCollection(Of T As ChartNamedElement)
         Inherits Collection(Of T)
         Private ReadOnly owner As Chart
@@ -49,39 +47,13 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         End Property
 
         Protected Overrides Sub InsertItem(index As Integer, item As T)
-            item.chart = owner
             MyBase.InsertItem(index, item)
-            owner.Invalidate()
-        End Sub
-
-        Protected Overrides Sub SetItem(index As Integer, item As T)
-            item.chart = owner
-            MyBase.SetItem(index, item)
-            owner.Invalidate()
-        End Sub
-
-        Protected Overrides Sub RemoveItem(index As Integer)
-            MyBase.RemoveItem(index)
             owner.Invalidate()
         End Sub
 
         Protected Overrides Sub ClearItems()
             MyBase.ClearItems()
             owner.Invalidate()
-        End Sub
-    End Class
-
-    Public Class ChartAreaCollection
-        Inherits ChartNamedElementCollection(Of ChartArea)
-        Friend Sub New(owner As Chart)
-            MyBase.New(owner)
-        End Sub
-    End Class
-
-    Public Class LegendCollection
-        Inherits ChartNamedElementCollection(Of Legend)
-        Friend Sub New(owner As Chart)
-            MyBase.New(owner)
         End Sub
     End Class
 
@@ -150,26 +122,11 @@ Namespace System.Windows.Forms.DataVisualization.Charting
 
     Public Class DataPointCollection
         Inherits Collection(Of DataPoint)
-        Private ReadOnly owner As Series
-
-        Friend Sub New(owner As Series)
-            Me.owner = owner
-        End Sub
 
         Public Function AddXY(xValue As Object, ParamArray yValue As Object()) As Integer
             Add(New DataPoint With {.XValue = Convert.ToDouble(xValue), .YValues = yValue.Select(Function(y) Convert.ToDouble(y)).ToArray()})
             Return Count - 1
         End Function
-
-        Protected Overrides Sub InsertItem(index As Integer, item As DataPoint)
-            MyBase.InsertItem(index, item)
-            owner.chart?.Invalidate()
-        End Sub
-
-        Protected Overrides Sub ClearItems()
-            MyBase.ClearItems()
-            owner.chart?.Invalidate()
-        End Sub
     End Class
 
     Public Class Series
@@ -182,37 +139,31 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         ''' <summary>Empty: the first colour of the default palette</summary>
         Public Property Color As Color = Color.Empty
         Public Property IsVisibleInLegend As Boolean = True
-        Public ReadOnly Property Points As DataPointCollection
-
-        Public Sub New()
-            Points = New DataPointCollection(Me)
-        End Sub
+        Public ReadOnly Property Points As New DataPointCollection
     End Class
 
     Public Class HitTestResult
         Public Property ChartElementType As ChartElementType = ChartElementType.Nothing
         Public Property PointIndex As Integer = -1
         Public Property [Object] As Object
-        Public Property Series As Series
     End Class
 
     Public Class Chart
         Inherits Control
         Implements ISupportInitialize
 
-        Public ReadOnly Property ChartAreas As ChartAreaCollection
+        Public ReadOnly Property ChartAreas As ChartNamedElementCollection(Of ChartArea)
         Public ReadOnly Property Series As SeriesCollection
-        Public ReadOnly Property Legends As LegendCollection
+        Public ReadOnly Property Legends As ChartNamedElementCollection(Of Legend)
 
         Private Shared ReadOnly defaultColor As Color = Color.FromArgb(65, 140, 240)
-        Private ReadOnly hitAreas As New List(Of (bounds As RectangleF, series As Series, index As Integer))
+        Private ReadOnly hitAreas As New List(Of (bounds As RectangleF, point As DataPoint, index As Integer))
         Private ReadOnly tip As New ToolTip
-        Private tipText As String = ""
 
         Public Sub New()
-            ChartAreas = New ChartAreaCollection(Me)
+            ChartAreas = New ChartNamedElementCollection(Of ChartArea)(Me)
             Series = New SeriesCollection(Me)
-            Legends = New LegendCollection(Me)
+            Legends = New ChartNamedElementCollection(Of Legend)(Me)
             DoubleBuffered = True
             BackColor = Color.White
             SetStyle(ControlStyles.ResizeRedraw, True)
@@ -229,8 +180,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             ' the last drawn element lies on top
             For i As Integer = hitAreas.Count - 1 To 0 Step -1
                 If hitAreas(i).bounds.Contains(x, y) Then
-                    Return New HitTestResult With {.ChartElementType = ChartElementType.DataPoint, .PointIndex = hitAreas(i).index,
-                                                   .Series = hitAreas(i).series, .Object = hitAreas(i).series.Points(hitAreas(i).index)}
+                    Return New HitTestResult With {.ChartElementType = ChartElementType.DataPoint, .PointIndex = hitAreas(i).index, .Object = hitAreas(i).point}
                 End If
             Next
             Return New HitTestResult
@@ -244,10 +194,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             MyBase.OnMouseMove(e)
             Dim result As HitTestResult = HitTest(e.X, e.Y)
             Dim text As String = If(result.ChartElementType = ChartElementType.DataPoint, DirectCast(result.Object, DataPoint).ToolTip, "")
-            If text <> tipText Then
-                tipText = text
-                tip.SetToolTip(Me, text)
-            End If
+            If text <> tip.GetToolTip(Me) Then tip.SetToolTip(Me, text)
         End Sub
 
         Protected Overrides Sub Dispose(disposing As Boolean)
@@ -389,7 +336,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                             Dim top As Single = py(s.Points(i).YValues(0))
                             Dim bar As New RectangleF(px(s.Points(i).XValue) - width / 2, Math.Min(top, baseline), width, Math.Abs(baseline - top))
                             g.FillRectangle(brush, bar)
-                            hitAreas.Add((bar, s, i))
+                            hitAreas.Add((bar, s.Points(i), i))
                         Next
                     Else
                         Dim points As PointF() = s.Points.Select(Function(p) New PointF(px(p.XValue), py(p.YValues(0)))).ToArray()
@@ -400,7 +347,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                                 Dim markerSize As Integer = s.Points(i).MarkerSize
                                 g.FillEllipse(brush, points(i).X - markerSize / 2.0F, points(i).Y - markerSize / 2.0F, markerSize, markerSize)
                             End If
-                            hitAreas.Add((New RectangleF(points(i).X - size / 2.0F, points(i).Y - size / 2.0F, size, size), s, i))
+                            hitAreas.Add((New RectangleF(points(i).X - size / 2.0F, points(i).Y - size / 2.0F, size, size), s.Points(i), i))
                         Next
                     End If
                 End Using

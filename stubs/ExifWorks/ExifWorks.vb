@@ -61,9 +61,10 @@ Public Class ExifWorks
         Return numerator / denominator
     End Function
 
-    Private Function getRational(id As Integer) As Double
+    ' the first rational of a tag; Nothing when the tag is missing
+    Private Function getRational(id As Integer) As Double?
         Dim item = getItem(id)
-        If item Is Nothing OrElse item.Value.Length < 8 Then Return 0
+        If item Is Nothing OrElse item.Value.Length < 8 Then Return Nothing
         Return getRational(item, 0)
     End Function
 
@@ -92,7 +93,7 @@ Public Class ExifWorks
 
     Public ReadOnly Property Aperture As Double
         Get
-            Return getRational(&H829D) ' FNumber
+            Return getRational(&H829D).GetValueOrDefault() ' FNumber
         End Get
     End Property
 
@@ -104,7 +105,7 @@ Public Class ExifWorks
 
     Public ReadOnly Property ExposureTime As String
         Get
-            Dim seconds = getRational(&H829A)
+            Dim seconds = getRational(&H829A).GetValueOrDefault()
             If seconds > 0 AndAlso seconds < 1 Then Return "1/" & Math.Round(1 / seconds)
             Return seconds.ToString
         End Get
@@ -112,7 +113,7 @@ Public Class ExifWorks
 
     Public ReadOnly Property FocalLength As Double
         Get
-            Return getRational(&H920A)
+            Return getRational(&H920A).GetValueOrDefault()
         End Get
     End Property
 
@@ -149,20 +150,17 @@ Public Class ExifWorks
     ' GPSAltitude, negative when GPSAltitudeRef is 1 (below sea level)
     Public ReadOnly Property elevation As Double?
         Get
-            Dim item = getItem(&H6)
-            If item Is Nothing OrElse item.Value.Length < 8 Then Return Nothing
+            Dim altitude = getRational(&H6)
             Dim altitudeRef = getItem(&H5)
-            If altitudeRef IsNot Nothing AndAlso altitudeRef.Value.Length > 0 AndAlso altitudeRef.Value(0) = 1 Then Return -getRational(item, 0)
-            Return getRational(item, 0)
+            If altitudeRef IsNot Nothing AndAlso altitudeRef.Value.Length > 0 AndAlso altitudeRef.Value(0) = 1 Then Return -altitude
+            Return altitude
         End Get
     End Property
 
     ' GPSImgDirection
     Public ReadOnly Property direction As Double?
         Get
-            Dim item = getItem(&H11)
-            If item Is Nothing OrElse item.Value.Length < 8 Then Return Nothing
-            Return getRational(item, 0)
+            Return getRational(&H11)
         End Get
     End Property
 

@@ -69,8 +69,6 @@ Namespace GMap.NET
     ''' The tile manager. This stand-in loads no tiles, so there is no caching to cancel.
     ''' </summary>
     Public Class GMaps
-        Friend Shared ReadOnly Instance As New GMaps
-
         Public Sub CancelTileCaching()
         End Sub
     End Class
@@ -115,11 +113,11 @@ Namespace GMap.NET.MapProviders
     ''' <summary>
     ''' A map source. Without tiles a provider only names the map; all use the same projection.
     ''' </summary>
-    Public MustInherit Class GMapProvider
+    Public Class GMapProvider
         Public ReadOnly Property Name As String
         Public ReadOnly Property Projection As New PureProjection
 
-        Protected Sub New(name As String)
+        Friend Sub New(name As String)
             Me.Name = name
         End Sub
     End Class
@@ -148,17 +146,9 @@ Namespace GMap.NET.MapProviders
         End Sub
     End Class
 
-    Public Class OpenStreetMapProvider
-        Inherits GMapProvider
-        Public Shared ReadOnly Instance As New OpenStreetMapProvider
-        Private Sub New()
-            MyBase.New("OpenStreetMap")
-        End Sub
-    End Class
-
     Public Class GMapProviders
         Public Shared ReadOnly GoogleMap As GoogleMapProvider = GoogleMapProvider.Instance
-        Public Shared ReadOnly OpenStreetMap As OpenStreetMapProvider = OpenStreetMapProvider.Instance
+        Public Shared ReadOnly OpenStreetMap As New GMapProvider("OpenStreetMap")
         Public Shared ReadOnly List As New List(Of GMapProvider) From {
             GoogleMap, GoogleSatelliteMapProvider.Instance, GoogleHybridMapProvider.Instance, OpenStreetMap}
     End Class

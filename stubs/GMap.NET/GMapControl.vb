@@ -2,7 +2,6 @@
 ' zoom, converts between latitude/longitude and its pixels (Web Mercator, 256-pixel tiles), draws a
 ' coordinate grid and its overlays, and pans, zooms and reports markers under the mouse. No tiles.
 Imports System.Collections.ObjectModel
-Imports GMap.NET
 Imports GMap.NET.MapProviders
 
 Namespace GMap.NET.WindowsForms
@@ -22,7 +21,7 @@ Namespace GMap.NET.WindowsForms
         Private dragStartCenter As (X As Double, Y As Double)
 
         Public ReadOnly Property Overlays As New ObservableCollection(Of GMapOverlay)
-        Public ReadOnly Property Manager As GMaps = GMaps.Instance
+        Public ReadOnly Property Manager As New GMaps
         ''' <summary>Only names the map (shown in a corner): there are no tiles to fetch.</summary>
         Public Property MapProvider As GMapProvider
             Get
@@ -75,15 +74,14 @@ Namespace GMap.NET.WindowsForms
             End Set
         End Property
 
-        ''' <summary>Clamped between MinZoom and MaxZoom, whole levels with ScaleModes.Integer; never throws.</summary>
+        ''' <summary>Clamped between MinZoom and MaxZoom, whole levels (ScaleModes.Integer, the only mode); never throws.</summary>
         Public Property Zoom As Double
             Get
                 Return mZoom
             End Get
             Set(value As Double)
                 If Double.IsNaN(value) Then Return
-                If ScaleMode = ScaleModes.Integer Then value = Math.Round(value)
-                value = Math.Max(MinZoom, Math.Min(MaxZoom, value))
+                value = Math.Max(MinZoom, Math.Min(MaxZoom, Math.Round(value)))
                 If value = mZoom Then Return
                 mZoom = value
                 RequestRedraw()
@@ -255,7 +253,7 @@ Namespace GMap.NET.WindowsForms
         End Sub
 
         Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
-            If DragButton = MouseButtons.None OrElse (e.Button And DragButton) = 0 Then dragging = False
+            If (e.Button And DragButton) = 0 Then dragging = False
             Dim dx As Integer = e.X - dragStart.X, dy As Integer = e.Y - dragStart.Y
             If dragging AndAlso (dragMoved OrElse Math.Abs(dx) > 2 OrElse Math.Abs(dy) > 2) Then
                 dragMoved = True

@@ -1,7 +1,6 @@
 ' A stand-in for the GMap.NET map control: overlays, markers, routes and polygons, drawn with
 ' plain GDI+ by GMapControl.
 Imports System.Collections.ObjectModel
-Imports GMap.NET
 
 Namespace GMap.NET.WindowsForms
 
@@ -61,24 +60,20 @@ Namespace GMap.NET.WindowsForms
 
     Public Class GMapRoute
         Public ReadOnly Property Points As List(Of PointLatLng)
-        Public ReadOnly Property Name As String
         Public Property Stroke As Pen = New Pen(Color.MidnightBlue, 3)
 
         Public Sub New(points As List(Of PointLatLng), name As String)
             Me.Points = points
-            Me.Name = name
         End Sub
     End Class
 
     Public Class GMapPolygon
         Public ReadOnly Property Points As List(Of PointLatLng)
-        Public ReadOnly Property Name As String
         Public Property Stroke As Pen = New Pen(Color.MidnightBlue, 3)
         Public Property Fill As Brush = New SolidBrush(Color.FromArgb(50, Color.MidnightBlue))
 
         Public Sub New(points As List(Of PointLatLng), name As String)
             Me.Points = points
-            Me.Name = name
         End Sub
     End Class
 

@@ -50,7 +50,6 @@ Public Class WebServer
                 Dim file As String = Path.GetFullPath(Path.Combine(rootFolder, Uri.UnescapeDataString(request.Url.AbsolutePath).TrimStart("/"c)))
                 If file.StartsWith(rootFolder) AndAlso IO.File.Exists(file) Then
                     If file.EndsWith(".txt") Then contentType = "text/plain"
-                    If file.EndsWith(".php") OrElse file.EndsWith(".htm") OrElse file.EndsWith(".html") Then contentType = "text/html"
                     body = IO.File.ReadAllBytes(file)
                 Else
                     status = 404
