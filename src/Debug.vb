@@ -26,9 +26,9 @@ Public Class Debug
         Static flag As Boolean = True
         Dim output As String
 
-        ' A call with no extra arguments passes an empty array, not Nothing, so String.Format
-        ' still runs and any literal brace in the message must be doubled.
-        If parameters Is Nothing Then
+        ' A call with no extra arguments passes an empty array: the message is taken as it is,
+        ' braces included.
+        If parameters Is Nothing OrElse parameters.Length = 0 Then
             output = $"[{Date.Now:dd/MM/yyyy HH:mm:ss.ff}] {Thread.CurrentThread.ManagedThreadId}  {logMessage}"
         Else
             output = $"[{Date.Now:dd/MM/yyyy HH:mm:ss.ff}] {Thread.CurrentThread.ManagedThreadId}  {String.Format(logMessage, parameters)}"
@@ -47,18 +47,23 @@ Public Class Debug
     Public Shared Sub doInitialize()
         ' Any failure to create the file is swallowed, and no log file is written.
         Try
-            ' False overwrites any existing file, so each call starts a fresh log. This local
-            ' writer hides the shared one.
-            Using sw As New StreamWriter(getDebugFile, False)
-                sw.WriteLine("* Photo GPS Extract LogFile *")
-                sw.Close()
-            End Using
+            ' False overwrites any existing file, so each call starts a fresh log. The shared
+            ' writer stays open for writeToLogFile.
+            sw = New StreamWriter(getDebugFile, False) With {.AutoFlush = True}
+            sw.WriteLine("* Photo GPS Extract LogFile *")
         Catch ex As Exception
 
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Appends a line once doInitialize opened the log; print calls it from any thread.
+    ''' </summary>
     Public Shared Sub writeToLogFile(message As String)
+        If sw Is Nothing Then Return
+        SyncLock sw
+            sw.WriteLine(message)
+        End SyncLock
     End Sub
 
     Public Shared Sub initialize()

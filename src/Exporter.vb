@@ -337,7 +337,7 @@ Public Class Exporter
     End Function
 
     ''' <summary>
-    ''' DisplayName must match exactly; the last matching zone wins, and TimeZoneInfo.Local is
+    ''' The zone is found by its Id (display names repeat under Mono); TimeZoneInfo.Local is
     ''' returned when none match, e.g. for an empty setting.
     ''' </summary>
     Public Function getTimeZoneInfoFromName(name As String) As TimeZoneInfo
@@ -345,7 +345,7 @@ Public Class Exporter
         getTimeZoneInfoFromName = TimeZoneInfo.Local
 
         For Each tmpTz In TimeZoneInfo.GetSystemTimeZones()
-            If tmpTz.DisplayName = name Then
+            If tmpTz.Id = name Then
                 getTimeZoneInfoFromName = tmpTz
             End If
         Next

@@ -12,7 +12,7 @@ Public Class TimeService
         Dim result As TimeZoneInfo = Nothing
 
         For Each tz In TimeZoneInfo.GetSystemTimeZones()
-            If tz.DisplayName = name Then
+            If tz.Id = name Then
                 result = tz
             End If
         Next

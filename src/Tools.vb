@@ -98,6 +98,9 @@ Public Class Tools
                 Dim endofWeek As Date = lastWeek.AddDays(4)
                 fromField.Text = lastWeek.ToShortDateString
                 toField.Text = endofWeek.ToShortDateString
+            Case DATEFILTERS.MONTH_TO_DATE
+                fromField.Text = New Date(DateTime.Now.Year, DateTime.Now.Month, 1).ToString(Globalization.CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern)
+                toField.Text = DateTime.Now.ToString(Globalization.CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern)
             Case DATEFILTERS.THIS_MONTH
                 fromField.Text = New Date(DateTime.Now.Year, DateTime.Now.Month, 1).ToString(Globalization.CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern)
                 toField.Text = New Date(DateTime.Now.Year, DateTime.Now.Month, DateTime.DaysInMonth(DateTime.Now.Year, DateTime.Now.Month)).ToString(Globalization.CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern)

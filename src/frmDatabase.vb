@@ -125,8 +125,9 @@ Public Class frmDatabase
             RaiseEvent updateRadiusHandler(searchCenter, radius, 2 * radius > getMapWidth.Invoke())
         End If
 
-        searchResults = found
+        ' the old rows are unselected while they still stand, before the new list takes their place
         lstResults.SelectedIndices.Clear()
+        searchResults = found
         lstResults.VirtualListSize = searchResults.Count
         lstResults.Refresh()
         activateClutterMap.Invoke((From entry As dbEntry In searchResults Select entry.getCoordinate).ToList)

@@ -11,7 +11,7 @@ Public Class frmHorizonCalculator
     '<summary>
     '   http://www.sunearthtools.com/dp/tools/distance_sun.php?lang=EN
     '</summary>
-    Function maxHorizon(ByVal elevation As Double) As Double
+    Shared Function maxHorizon(ByVal elevation As Double) As Double
         ' Distance from the eye to the horizon over a sphere of radius 6378137 m: sqrt((R+h)^2 -
         ' R^2), in km. For example, h = 100 m gives about 35.7 km.
         Dim distance As Double = (Math.Sqrt((6378137 + elevation) ^ 2 - (6378137 ^ 2)) / 1000) ' in km

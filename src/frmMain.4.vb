@@ -95,13 +95,20 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' A file drop list takes precedence over clipboard text. Only its first entry is loaded.
-    ''' Quotes are stripped from text so a quoted path still resolves.
+    ''' Quotes are stripped from text so a quoted path still resolves; a file URI (text/uri-list)
+    ''' is read as its path.
     ''' </summary>
     Private Sub runLoadClipboard()
         Const ERR_NO_IMAGE As String = "The image file you tried to load doesn't exist"
 
-        If Clipboard.ContainsFileDropList AndAlso Clipboard.GetFileDropList.Count > 0 Then
-            Dim files As System.Collections.Specialized.StringCollection = Clipboard.GetFileDropList
+        ' Under Mono, ContainsFileDropList answers True for any clipboard another program owns, and
+        ' GetFileDropList then returns Nothing or throws: such a clipboard is read as text.
+        Dim files As System.Collections.Specialized.StringCollection = Nothing
+        Try
+            If Clipboard.ContainsFileDropList Then files = Clipboard.GetFileDropList
+        Catch ex As Exception
+        End Try
+        If files IsNot Nothing AndAlso files.Count > 0 Then
             Dim file = files.Item(0)
             If System.IO.File.Exists(file) Then
                 loadedFromCmdLine = False
@@ -110,7 +117,8 @@ Partial Public Class frmMain
                 MessageBox.Show(ERR_NO_IMAGE, "Unable to load photo", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             End If
         ElseIf Clipboard.ContainsText Then
-            Dim file = Clipboard.GetText.Replace(ControlChars.Quote, String.Empty)
+            Dim file = Clipboard.GetText.Replace(ControlChars.Quote, String.Empty).Trim
+            If file.StartsWith("file://") Then file = New Uri(file.Split({ControlChars.Cr, ControlChars.Lf})(0)).LocalPath
             If System.IO.File.Exists(file) Then
                 loadedFromCmdLine = False
                 showLocationOnMap(file, False)

@@ -735,6 +735,7 @@ Partial Public Class frmMain
         OSM.showDistanceLine(minPhoto.getLocation, maxPhoto.getLocation)
         MsgBox(displayString.ToString(),
                        MsgBoxStyle.Information, "Photo Timespan")
+        OSM.hideDistanceLine()
     End Sub
 
     Private Sub lstPhotoExplorer_ClientSizeChanged(sender As Object, e As EventArgs) Handles lstPhotoExplorer.ClientSizeChanged

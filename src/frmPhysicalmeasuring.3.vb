@@ -181,6 +181,13 @@ Partial Public Class frmPhysicalmeasuring
         End If
     End Sub
 
+    Private Sub mnuDistanceToHorizon_Click(sender As Object, e As EventArgs) Handles mnuDistanceToHorizon.Click
+        ' the horizon seen from the photo's elevation, in the unit of the box that was right-clicked
+        Dim horizon As New Unit(1000 * frmHorizonCalculator.maxHorizon(If(currentPhoto?.elevation, 0)))
+        Dim unitLabel As Label = If(conDistanceHorizon.Tag Is inpDistance, lblLinkDistance, lblLinkDistanceReference)
+        CType(conDistanceHorizon.Tag, TextBox).Text = horizon.toNamedUnit(unitLabel.Text, 2).ToString
+    End Sub
+
     Private Sub inpDistance_TextChanged(sender As Object, e As EventArgs) Handles inpDistance.TextChanged
         If chkLink.Checked Then
             setTextBoxvalue(inpReferenceDistance, inpDistance.Text)
@@ -495,9 +502,9 @@ Partial Public Class frmPhysicalmeasuring
             Dim index As Integer = cbReferences.SelectedIndex - 1
             If index > -1 Then
                 Dim value As Unit = New Unit(referenceObjects(index).width)
-                inpReferenceWidth.Text = value.toNamedUnit(lblLinkObjectSize.Text, 0).ToString
+                inpReferenceWidth.Text = value.toNamedUnit(lblLinkObjectSize.Text, 2).ToString
                 value = New Unit(referenceObjects(index).height)
-                inpReferenceHeight.Text = value.toNamedUnit(lblLinkObjectSize.Text, 0).ToString
+                inpReferenceHeight.Text = value.toNamedUnit(lblLinkObjectSize.Text, 2).ToString
                 If imgReference.Image IsNot Nothing Then
                     imgReference.Image.Dispose()
                     imgReference.Image = Nothing

@@ -477,10 +477,10 @@ Public Class frmRenamer
 
 
             If itemCache.ContainsKey(e.ItemIndex) Then
-                lstItem = itemCache(e.ItemIndex)
-                ' A cached row keeps its expanded name. Only the Result column is re-read, since
-                ' it changes while the worker runs. The cache is emptied on each timer tick.
-                lstItem.SubItems(4).Text = getError(e.ItemIndex)
+                ' A cached row is handed back as it is: under Mono each write to a shown row makes
+                ' the list ask for it again. The cache is emptied whenever names or results change.
+                e.Item = itemCache(e.ItemIndex)
+                Return
 
             Else
                 lstItem = createListViewItem(e.ItemIndex)
@@ -516,7 +516,7 @@ Public Class frmRenamer
     End Sub
 
     Private Sub chkAppendExtension_CheckedChanged(sender As Object, e As EventArgs) Handles chkAppendExtension.CheckedChanged
-        lstFiles.Refresh()
+        updateList()
     End Sub
 
     Private Sub setButtons()
@@ -835,6 +835,7 @@ Public Class frmRenamer
         ' skipped, so no index past the list is selected.
         If percent < sourceData.Count Then
             ' The item was already renamed, update the list and scroll to the next item:
+            itemCache.Clear()
             lstFiles.Refresh()
             With lstFiles
                 .SelectedIndices.Clear()
@@ -869,6 +870,7 @@ Public Class frmRenamer
 
         ' Replaces the "Cancel" caption that launchRenamer set.
         setButtons()
+        updateList()
         showProgressControls(False)
         enableInputs(True)
 

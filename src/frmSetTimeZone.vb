@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Asks which time zone the photo times were taken in. On OK the choice is stored in
-''' useWindowsTimeZone and selectedTimeZone (a TimeZoneInfo.DisplayName) and handed back in timeZone.
+''' useWindowsTimeZone and selectedTimeZone (a TimeZoneInfo.Id, unique where display names are not) and handed back in timeZone.
 ''' </summary>
 Public Class frmSetTimeZone
 
@@ -18,10 +18,10 @@ Public Class frmSetTimeZone
         End If
 
         For Each tz As TimeZoneInfo In TimeZoneInfo.GetSystemTimeZones()
-            cmbTimeZone.Items.Add(tz.DisplayName)
-            If tz.DisplayName = My.Settings.selectedTimeZone Then cmbTimeZone.SelectedIndex = cmbTimeZone.Items.Count - 1
+            cmbTimeZone.Items.Add(tz.Id)
+            If tz.Id = My.Settings.selectedTimeZone Then cmbTimeZone.SelectedIndex = cmbTimeZone.Items.Count - 1
         Next
-        If cmbTimeZone.SelectedIndex = -1 Then cmbTimeZone.SelectedItem = TimeZoneInfo.Local.DisplayName
+        If cmbTimeZone.SelectedIndex = -1 Then cmbTimeZone.SelectedItem = TimeZoneInfo.Local.Id
 
         optWindowsTimeZone.Checked = My.Settings.useWindowsTimeZone
         optSelectedTimeZone.Checked = Not My.Settings.useWindowsTimeZone

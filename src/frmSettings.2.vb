@@ -19,19 +19,19 @@ Partial Public Class frmSettings
 
 #Region "TabLayout"
     ''' <summary>
-    ''' Fills cbDefaultTimeZone with every system zone's display name. Existing items are kept, so
+    ''' Fills cbDefaultTimeZone with every system zone's Id. Existing items are kept, so
     ''' the box is expected to start empty.
     ''' </summary>
     Private Sub loadTimeZones()
         For Each tz As TimeZoneInfo In TimeZoneInfo.GetSystemTimeZones()
-            Me.cbDefaultTimeZone.Items.Add(tz.DisplayName)
+            Me.cbDefaultTimeZone.Items.Add(tz.Id)
 
         Next
 
         ' Select the default time zone in the combo box
         For index = 0 To cbDefaultTimeZone.Items.Count - 1
-            ' The setting is compared as an exact, case-sensitive display name, not a zone Id. If
-            ' nothing matches, no zone is selected; if several match, the last one wins.
+            ' The setting is compared as an exact, case-sensitive zone Id. If nothing matches, no
+            ' zone is selected.
             If cbDefaultTimeZone.Items(index).ToString = My.Settings.defaultTimeZone Then
                 cbDefaultTimeZone.SelectedIndex = index
             End If

@@ -93,8 +93,8 @@ Public Class ExportTests
         settings.kmlUsesRelativePaths = True
         settings.chkExcludeExtension = True
         settings.useWindowsTimeZone = False
-        Dim tokyo = TimeZoneInfo.GetSystemTimeZones().First(Function(z) z.Id = "Asia/Tokyo" OrElse z.Id = "Tokyo Standard Time")
-        settings.selectedTimeZone = tokyo.DisplayName
+        ' a zone whose display name other zones share under Mono ("CST")
+        settings.selectedTimeZone = TimeZoneInfo.GetSystemTimeZones().First(Function(z) z.Id = "America/Chicago" OrElse z.Id = "Central Standard Time").Id
         Dim photos As New List(Of PhotoInfo) From {photo("first.jpg", 50.8503, 4.3517, #6/15/2023 2:30:00 PM#), photo("none.jpg", Nothing, Nothing), photo("second.jpg", -22.9068, -43.1729, #6/16/2023 9:15:00 AM#)}
         Dim file As String = Path.Combine(dir, "out.kml")
         Dim result As Boolean
@@ -117,8 +117,8 @@ Public Class ExportTests
         Dim marks = XDocument.Load(file).Descendants(kml + "Placemark").ToList
         Assert.Equal({"first", "second"}, marks.Select(Function(m) m.Element(kml + "name").Value))
         Assert.Equal({"4.3517,50.8503,0", "-43.1729,-22.9068,0"}, marks.Select(Function(m) m.Descendants(kml + "coordinates").Single.Value))
-        ' capture times read in the chosen zone (UTC+9), written in UTC
-        Assert.Equal({"2023-06-15T05:30:00Z", "2023-06-16T00:15:00Z"}, marks.Select(Function(m) m.Descendants(kml + "when").Single.Value))
+        ' capture times read in the chosen zone (UTC-5 in June), written in UTC
+        Assert.Equal({"2023-06-15T19:30:00Z", "2023-06-16T14:15:00Z"}, marks.Select(Function(m) m.Descendants(kml + "when").Single.Value))
     End Sub
 
     <Fact>
@@ -165,8 +165,8 @@ Public Class ExportTests
     Public Sub Gpx_WaypointsOrTrackWithUtcTimes()
         settings.useTime = True
         settings.useWindowsTimeZone = False
-        Dim tokyo = TimeZoneInfo.GetSystemTimeZones().First(Function(z) z.Id = "Asia/Tokyo" OrElse z.Id = "Tokyo Standard Time")
-        settings.selectedTimeZone = tokyo.DisplayName
+        ' a zone whose display name other zones share under Mono ("CST")
+        settings.selectedTimeZone = TimeZoneInfo.GetSystemTimeZones().First(Function(z) z.Id = "America/Chicago" OrElse z.Id = "Central Standard Time").Id
         Dim photos As New List(Of PhotoInfo) From {photo("first.jpg", 50.8503, 4.3517, #6/15/2023 2:30:00 PM#), photo("second.jpg", -33.8688, 151.2093, #6/16/2023 9:15:00 AM#)}
 
         ' exportToGPX reads the template beside the running program, which in a test run is the test
@@ -182,7 +182,7 @@ Public Class ExportTests
             Dim points = If(wayPoints, doc.Root.Elements(gpx + "wpt"), doc.Root.Element(gpx + "trk").Element(gpx + "trkseg").Elements(gpx + "trkpt")).ToList
             Assert.Equal({"50.8503 4.3517", "-33.8688 151.2093"}, points.Select(Function(p) p.Attribute("lat").Value & " " & p.Attribute("lon").Value))
             Assert.Equal({"first.jpg", "second.jpg"}, points.Select(Function(p) p.Element(gpx + "name").Value))
-            Assert.Equal({"2023-06-15T05:30:00Z", "2023-06-16T00:15:00Z"}, points.Select(Function(p) p.Element(gpx + "time").Value))
+            Assert.Equal({"2023-06-15T19:30:00Z", "2023-06-16T14:15:00Z"}, points.Select(Function(p) p.Element(gpx + "time").Value))
         Next
     End Sub
 

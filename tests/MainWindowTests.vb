@@ -141,10 +141,13 @@ Public Class MainWindowTests
         main.lstPhotoExplorer.SelectedIndices.Add(0)
         main.lstPhotoExplorer.SelectedIndices.Add(1)
 
-        ' The span is reported in a message box; the line stays on the map once it is closed.
+        ' The span is reported in a message box; the line is on the map while it is open.
+        Dim drawing = main.GMapControl1.Overlays.Single(Function(o) o.Id = "drawingLayer")
+        Dim line As List(Of Double) = Nothing
         Dim closer As New Timer With {.Interval = 200}
         AddHandler closer.Tick, Sub()
                                     For Each box In Application.OpenForms.OfType(Of Form).Where(Function(f) f IsNot main).ToList
+                                        line = drawing.Routes.Single.Points.Select(Function(p) Math.Round(p.Lat, 6)).ToList
                                         box.Close()
                                     Next
                                 End Sub
@@ -152,8 +155,54 @@ Public Class MainWindowTests
         call_("mnuCalculateTimeSpan_Click", Nothing, EventArgs.Empty)
         closer.Stop()
 
-        Dim line = main.GMapControl1.Overlays.Single(Function(o) o.Id = "drawingLayer").Routes.Single.Points
-        Assert.Equal({50.85, 50.94}, line.Select(Function(p) Math.Round(p.Lat, 6)))
+        Assert.Equal({50.85, 50.94}, line)
+        Assert.Empty(drawing.Routes)
+    End Sub
+
+    <Fact>
+    Public Sub APhotoWithBracesInItsNameIsSelectedAndClosedLikeAnyOther()
+        useWindowsFormsContext()
+        Dim braces As String = Path.Combine(Path.GetTempPath(), "brace{1}_" & Guid.NewGuid.ToString("N") & ".jpg")
+        File.Copy(near, braces)
+        main.externalLoader(braces)
+        pumpUntil(Function() photos.Count = 1)
+        main.externalLoader(far)
+        pumpUntil(Function() photos.Count = 2)
+
+        For Each index In {0, 1}
+            main.lstPhotoExplorer.SelectedIndices.Clear()
+            main.lstPhotoExplorer.SelectedIndices.Add(index)
+            call_("doListSelectionActions")
+        Next
+        call_("closeAllOpenFiles", False)
+        Assert.Empty(photos)
+        File.Delete(braces)
+    End Sub
+
+    ''' <summary>
+    ''' Another program owns the clipboard (under Mono it then reports a file drop list it can't
+    ''' hand over): a path as text, then a file manager's file URI.
+    ''' </summary>
+    <Fact>
+    Public Sub APathCopiedByAnotherProgramIsLoadedFromTheClipboard()
+        useWindowsFormsContext()
+        For Each copied In {({near, ""}), ({New Uri(far).AbsoluteUri & vbCrLf, "-t text/uri-list"})}
+            Using xclip As Process = Process.Start(New ProcessStartInfo("xclip", "-selection clipboard " & copied(1)) With {.UseShellExecute = False, .RedirectStandardInput = True})
+                xclip.StandardInput.Write(copied(0))
+                xclip.StandardInput.Close()
+                xclip.WaitForExit()
+            End Using
+            Dim count As Integer = photos.Count
+            ' a message box ("no files on clipboard") is closed, so the count below fails
+            Using closer As New Timer With {.Interval = 500}
+                AddHandler closer.Tick, Sub() Application.OpenForms.OfType(Of Form).Where(Function(f) f IsNot main).ToList.ForEach(Sub(f) f.Close())
+                closer.Start()
+                call_("runLoadClipboard")
+            End Using
+            pumpUntil(Function() photos.Count = count + 1)
+        Next
+
+        Assert.Equal({far, near}, photos.Select(Function(p) p.FileName).OrderBy(Function(f) f))
     End Sub
 
     <Fact>

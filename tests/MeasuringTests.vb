@@ -120,6 +120,39 @@ Public Class MeasuringTests
     End Sub
 
     <Fact>
+    Public Sub ReferenceObjectsKeepTheirSizeAndSetToHorizonFillsTheClickedBox()
+        Global.PGE.My.Settings.physicalDistanceReferenceSize = "m"
+        Global.PGE.My.Settings.physicalDistanceReferenceUnit = "km"
+        ' the photo was taken 120 m above the sea
+        Using frm As New frmPhysicalmeasuring With {.filename = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "PhotoDatabase", "near.jpg")}
+            frm.Show()
+            waitFor(Function() frm.imgPreview.Image IsNot Nothing)
+            Application.DoEvents()
+            ' The form reads its list beside the running program, in a test run the test host: the
+            ' shipped list is read with the form's own reader and put in place as the form does.
+            Dim shipped As String = AppDomain.CurrentDomain.BaseDirectory
+            Dim objects = CType(GetType(frmPhysicalmeasuring).GetMethod("getReferencesFromDatabase", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {Path.Combine(shipped, "reference_objects.xml")}), List(Of ReferenceObject))
+            GetType(frmPhysicalmeasuring).GetField("referenceObjects", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frm, objects)
+            For Each ref In objects
+                ref.filename = Path.Combine(shipped, ref.filename)
+                frm.cbReferences.Items.Add(ref.name)
+            Next
+
+            Dim sizes As New List(Of String)
+            For Each name In {"Car", "Person"}
+                frm.cbReferences.SelectedItem = name
+                sizes.Add(frm.inpReferenceWidth.Text & " x " & frm.inpReferenceHeight.Text)
+            Next
+            Assert.Equal({4.5 & " x " & 1.5, 0.5 & " x " & 1.75}, sizes)
+
+            frm.conDistanceHorizon.Tag = frm.inpReferenceDistance
+            frm.mnuDistanceToHorizon.PerformClick()
+            Assert.Equal(Math.Round(Math.Sqrt((6378137 + 120.0) ^ 2 - 6378137.0 ^ 2) / 1000, 2).ToString, frm.inpReferenceDistance.Text)
+            frm.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheSunCalculatorSendsTheSunsCompassAzimuthAndAltitudeForThePhotosPlaceAndTime()
         ' SunCalc's own figures for 2013-03-05 00:00 UTC at 50.5° N 30.5° E: azimuth -2.5003175907168385
         ' rad from the south, altitude -0.7000406838781611 rad.

@@ -144,6 +144,13 @@ Public Class PhotoDatabaseTests
             frm.cmdSearch.PerformClick()
             Assert.Equal(3, frm.lstResults.VirtualListSize)
             Assert.Equal(photo("C.JPG"), frm.lstResults.Items(2).Text)
+
+            ' a narrower search while a row past its count is selected
+            frm.lstResults.SelectedIndices.Add(2)
+            frm.inpRadius.Value = 1
+            frm.cmdSearch.PerformClick()
+            Application.DoEvents()
+            Assert.Equal(2, frm.lstResults.VirtualListSize)
         End Using
     End Sub
 

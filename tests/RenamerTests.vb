@@ -67,6 +67,38 @@ Public Class RenamerTests
     End Sub
 
     <Fact>
+    Public Sub AppendExtension_ListShowsTheNewNamesAndSettles()
+        Using renamer As New frmRenamer(photos)
+            ' Rows that ask for themselves again without end would keep the message loop busy:
+            ' the list is hidden past a count no settled list reaches.
+            Dim asked As Integer
+            AddHandler renamer.lstFiles.RetrieveVirtualItem, Sub()
+                                                                 asked += 1
+                                                                 If asked > 1000 Then renamer.lstFiles.Hide()
+                                                             End Sub
+            renamer.Show()
+            renamer.inpPattern.Text = "{Foldername}"
+            renamer.chkAppendExtension.Checked = False
+            pump(500)
+            renamer.chkAppendExtension.Checked = True
+            pump(500)
+            renamer.lstFiles.Columns(3).Width += 20
+            pump(500)
+
+            Assert.InRange(asked, 1, 200)
+            Assert.Equal("day1.jpg", renamer.lstFiles.Items(0).SubItems(3).Text)
+        End Using
+    End Sub
+
+    Private Shared Sub pump(milliseconds As Integer)
+        Dim until As Date = Now.AddMilliseconds(milliseconds)
+        Do While Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
+    <Fact>
     Public Sub RenameInPlace_NewNamesOnDiskAndInThePhotoList()
         runRenamer("{Year}-{Month}-{Day}_{Foldername}_{$COUNTER}")
 

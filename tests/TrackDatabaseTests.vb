@@ -84,6 +84,14 @@ Public Class TrackDatabaseTests
     End Sub
 
     <Fact>
+    Public Sub MonthToDatePresetRunsFromTheFirstOfTheMonthToToday()
+        Dim fromBox As New TextBox, toBox As New TextBox
+        Tools.setDatesForFilterType(Tools.DATEFILTERS.MONTH_TO_DATE, fromBox, toBox)
+        Assert.Equal(New Date(Today.Year, Today.Month, 1), Date.Parse(fromBox.Text))
+        Assert.Equal(Today, Date.Parse(toBox.Text))
+    End Sub
+
+    <Fact>
     Public Sub RouteTypeFilterSeparatesLoopsFromLines()
         Assert.Equal({"Morning Loop"}, search(New SearchParameters With {.checkRouteType = True, .routeType = SearchParameters.RouteTypes.LOOPER}))
         Assert.Equal({"Long Line North", "Straight Line"}, search(New SearchParameters With {.checkRouteType = True, .routeType = SearchParameters.RouteTypes.STRAIGHT_LINE}))
