@@ -166,7 +166,7 @@ Partial Public Class frmPhysicalmeasuring
     End Sub
 
     Private Sub loadImageFromClipboard()
-        If Clipboard.ContainsImage Then
+        If tryLoadClipboardImage() Then
             Try
                 ' First, dispose of any previously loaded image
                 If clipboardImage IsNot Nothing Then
@@ -247,8 +247,9 @@ Partial Public Class frmPhysicalmeasuring
     Private Function tryLoadClipboardImage() As Boolean
         Try
             ' Clipboard access can throw when another process holds the clipboard. Returning False
-            ' lets the form open without an error.
-            Return Clipboard.ContainsImage()
+            ' lets the form open without an error. Under Mono, ContainsImage answers True for any
+            ' clipboard another program owns, and GetImage then returns Nothing.
+            Return Clipboard.ContainsImage() AndAlso Clipboard.GetImage() IsNot Nothing
         Catch ex As Exception
             Return False
         End Try
