@@ -168,13 +168,7 @@ Partial Public Class frmPhysicalmeasuring
     Private Sub loadImageFromClipboard()
         If tryLoadClipboardImage() Then
             Try
-                ' First, dispose of any previously loaded image
-                If clipboardImage IsNot Nothing Then
-                    clipboardImage.Dispose()
-                    clipboardImage = Nothing
-                End If
-                ' Now load the new image
-                clipboardImage = Clipboard.GetImage()
+                ' tryLoadClipboardImage has put the new image in clipboardImage.
                 ' Set the "loaded from clipboard" flag
                 loadedFromClipboard = True
                 lnkSaveDefault.Visible = True
@@ -248,8 +242,14 @@ Partial Public Class frmPhysicalmeasuring
         Try
             ' Clipboard access can throw when another process holds the clipboard. Returning False
             ' lets the form open without an error. Under Mono, ContainsImage answers True for any
-            ' clipboard another program owns, and GetImage then returns Nothing.
-            Return Clipboard.ContainsImage() AndAlso Clipboard.GetImage() IsNot Nothing
+            ' clipboard another program owns, and GetImage then returns Nothing. An image read
+            ' here replaces the previous one in clipboardImage.
+            If Not Clipboard.ContainsImage() Then Return False
+            Dim image As Image = Clipboard.GetImage()
+            If image Is Nothing Then Return False
+            clipboardImage?.Dispose()
+            clipboardImage = image
+            Return True
         Catch ex As Exception
             Return False
         End Try
