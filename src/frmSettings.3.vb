@@ -707,13 +707,13 @@ Partial Public Class frmSettings
     End Sub
 
     Private Function validateTrackDatabase() As Boolean
-        EP.SetError(inpBaseTrackFolder, Nothing)
+        EP.SetError(inpBaseTrackFolderForDatabase, Nothing)
         ' The folder is checked on disk only while the track database is enabled.
         If chkEnableTrackDatabase.Checked Then
-            If Directory.Exists(inpBaseTrackFolder.Text) Then
+            If Directory.Exists(inpBaseTrackFolderForDatabase.Text) Then
                 Return True
             Else
-                EP.SetError(inpBaseTrackFolder, "Folder not found")
+                EP.SetError(inpBaseTrackFolderForDatabase, "Folder not found")
                 Tools.showMessage("The base track folder does not exist.")
             End If
         Else

@@ -118,4 +118,53 @@ Public Class TrackDatabaseTests
         Assert.Empty(search(onLine))
     End Sub
 
+    ' Settings > GPX Database enabled on a folder, then Ok, while the photo-track folder of the
+    ' GPX Tracks page does not exist; message boxes are closed and counted.
+    Private Shared Function pressOk(folder As String, ByRef messages As Integer, ByRef marker As String) As DialogResult
+        Dim shown As Integer = 0, mark As String = Nothing, pressed As Boolean = False
+        Using frm As New frmSettings With {.mPhotoDatabase = New PhotoDatabase}
+            Using tmr As New Timer With {.Interval = 100}
+                AddHandler tmr.Tick, Sub()
+                                         Dim boxes = Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot frm AndAlso f.Visible).ToList
+                                         If pressed AndAlso boxes.Count = 0 Then
+                                             frm.Close()
+                                         ElseIf Not pressed Then
+                                             pressed = True
+                                             frm.inpBaseTrackFolder.Text = "C:\"
+                                             frm.chkEnableTrackDatabase.Checked = True
+                                             frm.inpBaseTrackFolderForDatabase.Text = folder
+                                             frm.BeginInvoke(Sub() frm.cmdOk.PerformClick())
+                                         End If
+                                         For Each box In boxes
+                                             shown += 1
+                                             mark = frm.EP.GetError(frm.inpBaseTrackFolderForDatabase)
+                                             box.BeginInvoke(Sub() box.Close())
+                                         Next
+                                     End Sub
+                AddHandler frm.Shown, Sub() tmr.Start()
+                pressOk = frm.ShowDialog()
+            End Using
+        End Using
+        messages = shown
+        marker = mark
+    End Function
+
+    <Fact>
+    Public Sub SettingsOkSavesAnExistingDatabaseFolder_RefusesAMissingOne()
+        Dim enabled As Boolean = Global.PGE.My.Settings.useTrackDatabase
+        Dim messages As Integer, marker As String = Nothing
+        Try
+            Assert.NotEqual(DialogResult.OK, pressOk(Path.Combine(data.folder, "missing"), messages, marker))
+            Assert.Equal(2, messages)
+            Assert.Equal("Folder not found", marker)
+
+            Assert.Equal(DialogResult.OK, pressOk(data.folder, messages, marker))
+            Assert.Equal(0, messages)
+            Assert.Equal(data.folder, Global.PGE.My.Settings.baseGpxFolderDatabase)
+            Assert.True(Global.PGE.My.Settings.useTrackDatabase)
+        Finally
+            Global.PGE.My.Settings.useTrackDatabase = enabled
+        End Try
+    End Sub
+
 End Class
