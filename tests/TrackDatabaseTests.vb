@@ -120,8 +120,8 @@ Public Class TrackDatabaseTests
 
     ' Settings > GPX Database enabled on a folder, then Ok, while the photo-track folder of the
     ' GPX Tracks page does not exist; message boxes are closed and counted.
-    Private Shared Function pressOk(folder As String, ByRef messages As Integer, ByRef marker As String) As DialogResult
-        Dim shown As Integer = 0, mark As String = Nothing, pressed As Boolean = False
+    Private Shared Function pressOk(folder As String) As (result As DialogResult, messages As Integer, marker As String)
+        Dim shown As Integer = 0, mark As String = Nothing, pressed As Boolean = False, result As DialogResult
         Using frm As New frmSettings With {.mPhotoDatabase = New PhotoDatabase}
             Using tmr As New Timer With {.Interval = 100}
                 AddHandler tmr.Tick, Sub()
@@ -142,24 +142,24 @@ Public Class TrackDatabaseTests
                                          Next
                                      End Sub
                 AddHandler frm.Shown, Sub() tmr.Start()
-                pressOk = frm.ShowDialog()
+                result = frm.ShowDialog()
             End Using
         End Using
-        messages = shown
-        marker = mark
+        Return (result, shown, mark)
     End Function
 
     <Fact>
     Public Sub SettingsOkSavesAnExistingDatabaseFolder_RefusesAMissingOne()
         Dim enabled As Boolean = Global.PGE.My.Settings.useTrackDatabase
-        Dim messages As Integer, marker As String = Nothing
         Try
-            Assert.NotEqual(DialogResult.OK, pressOk(Path.Combine(data.folder, "missing"), messages, marker))
-            Assert.Equal(2, messages)
-            Assert.Equal("Folder not found", marker)
+            Dim refused = pressOk(Path.Combine(data.folder, "missing"))
+            Assert.NotEqual(DialogResult.OK, refused.result)
+            Assert.Equal(2, refused.messages)
+            Assert.Equal("Folder not found", refused.marker)
 
-            Assert.Equal(DialogResult.OK, pressOk(data.folder, messages, marker))
-            Assert.Equal(0, messages)
+            Dim saved = pressOk(data.folder)
+            Assert.Equal(DialogResult.OK, saved.result)
+            Assert.Equal(0, saved.messages)
             Assert.Equal(data.folder, Global.PGE.My.Settings.baseGpxFolderDatabase)
             Assert.True(Global.PGE.My.Settings.useTrackDatabase)
         Finally
