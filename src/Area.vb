@@ -124,8 +124,8 @@ Public Class Area
 
         Dim other As Area = CType(obj, Area)
 
-        ' Compare the NE and SE corners
-        Dim result As Boolean = other.getNE().Equals(Me.getNE()) AndAlso other.getSE().Equals(Me.getSE())
+        ' Compare the NE and SW corners
+        Dim result As Boolean = other.getNE().Equals(Me.getNE()) AndAlso other.getSW().Equals(Me.getSW())
 
         Return result
     End Function
