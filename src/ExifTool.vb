@@ -63,7 +63,7 @@ Public Class ExifTool
         ' "-gps:GPSImgDirection=123.5".
         gridFormat.NumberDecimalSeparator = "." ' always use a dot as decimal
 
-        If photo.locationWasChanged Then builder.Append(String.Format(gridFormat, " -gps:GPSLatitude={0} -gps:GPSLongitude={1}", photo.latitude, photo.longitude))
+        If photo.locationWasChanged Then builder.Append(String.Format(gridFormat, " -gps:GPSLatitude={0} -gps:GPSLatitudeRef={1} -gps:GPSLongitude={2} -gps:GPSLongitudeRef={3}", photo.latitude, If(photo.latitude < 0, "S", "N"), photo.longitude, If(photo.longitude < 0, "W", "E")))
         If photo.directionWasChanged Then builder.Append(String.Format(gridFormat, " -gps:GPSImgDirection={0:0.0}", photo.direction))
         If photo.elevationWasChanged Then builder.Append(String.Format(gridFormat, " -gps:GPSAltitude={0:0.0}", photo.elevation))
 
@@ -191,6 +191,7 @@ Public Class ExifTool
                 Catch ex As Exception
 
                     Debug.print("Exception: " & ex.Message)
+                    If InitializationDone Then Close() ' stops the started process and clears InitializationDone
                     ' On failure the error text takes the place of the version and initialize
                     ' returns False.
                     _LoadedExifToolVer = String.Format("Error: {0}", ex.Message)
@@ -274,6 +275,7 @@ Public Class ExifTool
 
                 Thread.Sleep(50)
                 errcount += 1
+                _LastErrorMsg = String.Empty
 
             Else
                 If errcount > 0 Then
@@ -282,7 +284,7 @@ Public Class ExifTool
                     End If
 
                     _LastErrorMsg = _LastErrorMsg & _
-                                        "Warning: Execute took " & (errcount \ 50) & " tries to succesfully execute" ' Append to non-empty previous status
+                                        "Warning: Execute took " & errcount & " tries to succesfully execute" ' Append to non-empty previous status
                 End If
 
                 Exit While
@@ -603,6 +605,10 @@ Public Class ExifTool
 
         Try
             success = initialize()
+            If Not success Then
+                request_command = String.Empty
+                sendFeedback(False, updatingGUID, _LoadedExifToolVer)
+            End If
         Catch ex As Exception
             sendFeedback(False, updatingGUID, ex.Message)
         End Try
@@ -624,20 +630,20 @@ Public Class ExifTool
                 ' A job needs both a command and a file; an empty command means nothing is
                 ' pending.
                 If request_command <> String.Empty And request_file <> String.Empty Then
+                    Dim jobCommand As String = request_command, jobFile As String = request_file
+                    request_file = String.Empty
+                    request_command = String.Empty
 
-                    Debug.print("req command: " & request_command & " for file: " & request_file)
+                    Debug.print("req command: " & jobCommand & " for file: " & jobFile)
 
                     Try
-                        Cmd(request_command)
-                        request_response = Execute(request_file)
+                        Cmd(jobCommand)
+                        request_response = Execute(jobFile)
                         sendFeedback(True, updatingGUID, request_response)
                         Debug.print("given response = " & request_response)
                     Catch ex As Exception
                         sendFeedback(False, updatingGUID, ex.Message)
                     End Try
-
-                    request_command = String.Empty
-                    request_file = String.Empty
                 End If
 
                 Threading.Thread.Sleep(50)
