@@ -19,6 +19,7 @@ Public Class GeoDecoder
     Public Shared Property cache As New List(Of GeoCache)
     Public Shared Property cacheIsLoaded As Boolean = False
     Public Shared lastState As Boolean
+    Private Shared ReadOnly cacheLock As New Object
 
     ' Events!
 
@@ -47,18 +48,20 @@ Public Class GeoDecoder
 
         ' check if cache is already loaded:
 
-        If Not cacheIsLoaded Then
-            ' The flag is set even when the setting is off, so turning the setting on later does
-            ' not load the file.
-            loadCacheFile()
-            cacheIsLoaded = True
-        End If
-
-        For Each cacheEntry As GeoCache In cache
-            If cacheEntry.latitude = latLatposition And cacheEntry.longitude = latLongposition Then
-                Return cacheEntry.address
+        SyncLock GeoDecoder.cacheLock
+            If Not cacheIsLoaded Then
+                ' The flag is set even when the setting is off, so turning the setting on later does
+                ' not load the file.
+                loadCacheFile()
+                cacheIsLoaded = True
             End If
-        Next
+
+            For Each cacheEntry As GeoCache In cache
+                If cacheEntry.latitude = latLatposition And cacheEntry.longitude = latLongposition Then
+                    Return cacheEntry.address
+                End If
+            Next
+        End SyncLock
         Return Nothing
     End Function
 
@@ -70,8 +73,10 @@ Public Class GeoDecoder
         Dim latLatposition As String = String.Format(nfi, "{0:0.000000}", latitude)
         Dim latLongposition As String = String.Format(nfi, "{0:0.000000}", longitude)
 
-        GeoDecoder.cache.Add(New GeoCache(latLatposition, latLongposition, address))
-        GeoDecoder.writeCache()
+        SyncLock GeoDecoder.cacheLock
+            GeoDecoder.cache.Add(New GeoCache(latLatposition, latLongposition, address))
+            GeoDecoder.writeCache()
+        End SyncLock
     End Sub
 
     Private Shared Sub writeCache()
@@ -190,8 +195,7 @@ Public Class GeoDecoder
                 Return mainAddress
             Case "ZERO_RESULTS"
                 ' Caching an empty address stops the same point being queried again. Later hits
-                ' return "" and, in the background path, raise traceReceived instead of
-                ' traceError.
+                ' return "" and, in the background path, raise traceError.
                 GeoDecoder.addToCache(latitude, longitude, String.Empty)
                 Return String.Empty
             ' Error statuses are not cached, so the same point is queried again next time.
@@ -210,13 +214,17 @@ Public Class GeoDecoder
 
     ''' <summary>
     ''' This runs on a worker thread, so the events raised here reach handlers off the UI thread. A
-    ''' download or parse exception ends the work without traceError.
+    ''' download or parse exception ends the work and is reported through traceError on completion.
     ''' </summary>
     Private Sub bgw_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgw.DoWork
         ' check if in cache
         If GeoDecoder.getFromCache(latitude, longitude) IsNot Nothing Then
             Debug.print("is in cache", Nothing)
-            RaiseEvent traceReceived(latitude, longitude, GeoDecoder.getFromCache(latitude, longitude))
+            If GeoDecoder.getFromCache(latitude, longitude) = String.Empty Then
+                RaiseEvent traceError(latitude, longitude, "NO RESULTS")
+            Else
+                RaiseEvent traceReceived(latitude, longitude, GeoDecoder.getFromCache(latitude, longitude))
+            End If
             GoTo nextPhotoAddress
         Else
             Debug.print("is not in cache", Nothing)
@@ -263,6 +271,9 @@ nextPhotoAddress:
     Private Sub bgw_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgw.RunWorkerCompleted
         ' This is raised after every run, including one that ended in an exception, so callers can
         ' start the next lookup here.
+        If e.Error IsNot Nothing Then
+            RaiseEvent traceError(latitude, longitude, e.Error.Message)
+        End If
         RaiseEvent readyForNext()
     End Sub
 
