@@ -46,7 +46,7 @@ Public Class htmlTable
     End Sub
 
     Public Function getHTML() As String
-        Return Me.htmlData.ToString
+        Return Me.htmlData.ToString & "</table>"
     End Function
 
     Public Function getCSV() As String
