@@ -64,14 +64,15 @@ Public Class IPC
             Dim secondInstanceChannel As New IpcClientChannel()
             Dim uri = String.Format("ipc://{0}/{1}", appID, appFunction)
             ChannelServices.RegisterChannel(secondInstanceChannel, False)
+            Try
+                ' Marshal the remote filename to activate
+                Dim remote As CommunicationService = Activator.GetObject(GetType(CommunicationService), uri)
 
-            ' Marshal the remote filename to activate
-            Dim remote As CommunicationService = Activator.GetObject(GetType(CommunicationService), uri)
-
-            remote.sendMessage(args)
-
-            ' Unregister IPC channel
-            ChannelServices.UnregisterChannel(secondInstanceChannel)
+                remote.sendMessage(args)
+            Finally
+                ' Unregister IPC channel
+                ChannelServices.UnregisterChannel(secondInstanceChannel)
+            End Try
         Catch ex As Exception
         End Try
     End Sub
