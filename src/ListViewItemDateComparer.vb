@@ -50,8 +50,10 @@ Friend Class ListViewItemDateComparer
                 result = listX.SubItems(Me.col).Text.CompareTo(listY.SubItems(Me.col).Text)
             Case columnNames.CONCENTRATION, columnNames.COMMENT           'numbers or nothing
                 Dim numX As Double, numY As Double
-                'if either one cannot be converted to a double, both are treated the same (result = -1)
-                If Double.TryParse(listX.SubItems(Me.col).Text, numX) AndAlso Double.TryParse(listY.SubItems(Me.col).Text, numY) Then
+                'text that cannot be converted to a double sorts before numbers, and equal to other such text
+                Dim okX As Boolean = Double.TryParse(listX.SubItems(Me.col).Text, numX)
+                Dim okY As Boolean = Double.TryParse(listY.SubItems(Me.col).Text, numY)
+                If okX AndAlso okY Then
                     If numX = numY Then
                         result = 0
                     ElseIf numX < numY Then
@@ -59,6 +61,8 @@ Friend Class ListViewItemDateComparer
                     Else
                         result = 1
                     End If
+                Else
+                    result = okX.CompareTo(okY)
                 End If
 
             ' GRAPH holds a ProgressBar, so its rows are ordered by the MULTIPLIER column's
@@ -82,7 +86,7 @@ Friend Class ListViewItemDateComparer
                     result = 1
                 End If
         End Select
-        ' Negating the result flips every comparison, including the -1 given to unparsable
+        ' Negating the result flips every comparison, including the order given to unparsable
         ' rows.
         If Me._sort = ListViewExtensions.SortOrder.Descending Then
             result *= -1
