@@ -1351,13 +1351,14 @@ Public Class MapControl
         End If
 
         ' Create font and measure text
-        Dim font As New Font("Arial", 10)
-        Dim size = e.Graphics.MeasureString(meterText, font)
+        Using font As New Font("Arial", 10)
+            Dim size = e.Graphics.MeasureString(meterText, font)
 
-        ' Draw the text background and text
-        Dim textLocation = New RectangleF(endPoint.X - size.Width, endPoint.Y - size.Height - 5, size.Width, size.Height)
-        e.Graphics.FillRectangle(Brushes.White, textLocation)
-        e.Graphics.DrawString(meterText, font, Brushes.Black, endPoint.X - size.Width, endPoint.Y - size.Height - 5)
+            ' Draw the text background and text
+            Dim textLocation = New RectangleF(endPoint.X - size.Width, endPoint.Y - size.Height - 5, size.Width, size.Height)
+            e.Graphics.FillRectangle(Brushes.White, textLocation)
+            e.Graphics.DrawString(meterText, font, Brushes.Black, endPoint.X - size.Width, endPoint.Y - size.Height - 5)
+        End Using
 
 
     End Sub
