@@ -87,7 +87,7 @@ Public Class MeasuringCommunicator
             .bearing2 = bearing2
             .currentDistance = distance
         End With
-        lastWasDistance = False : lastWasAngular = False
+        lastWasDistance = False : lastWasAngular = True
         sendAngleMeasurement()
     End Sub
 
