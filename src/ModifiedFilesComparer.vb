@@ -34,7 +34,7 @@ Public Class ModifiedFilesComparer
         If obj Is Nothing Then Return 0
 
         Dim nameHash As Integer = If(obj.Name Is Nothing, 0, obj.Name.GetHashCode())
-        Dim lastWriteTimeHash As Integer = obj.LastWriteTime.GetHashCode()
+        Dim lastWriteTimeHash As Integer = (obj.LastWriteTime.Ticks \ TimeSpan.TicksPerSecond).GetHashCode()
 
         Return nameHash Xor lastWriteTimeHash
     End Function
