@@ -229,7 +229,7 @@ Public Class PhotoDatabase
             showListContains(filesToRemove)
             ' The total of removals plus additions is the progress denominator. When both are
             ' zero, neither loop runs, so nothing is divided by it. Example: 30 removals and 70
-            ' additions; at the 35th added file the progress is CInt(100 * 35 / 100) = 35.
+            ' additions; at the 35th added file the progress is CInt(100 * 65 / 100) = 65.
             Dim numberOfFilesToRemove As Integer = filesToAdd.Count + filesToRemove.Count
             Dim numberOfFilesDone As Integer = 0
             For Each item As String In filesToRemove
@@ -240,11 +240,13 @@ Public Class PhotoDatabase
 
                     temporaryDatabase.Remove(temporaryDbRecord)
                     scanResult.Add(New dbEntry(item, dbEntry.scanResults.FILE_REMOVED, String.Empty))
+                    numberOfFilesDone += 1
 
                     bgUpdater.ReportProgress(CInt(100 * numberOfFilesDone / numberOfFilesToRemove), "Removing missing files from the database ...")
                     doCheckPauseCommand()
                 End If
             Next
+            Dim numberOfFilesRemoved As Integer = numberOfFilesDone
             Debug.print($"temporaryDatabase size after removals: {temporaryDatabase.Count}")
 
             'add new file entries if there are new files to add
@@ -288,11 +290,11 @@ Public Class PhotoDatabase
                         ' Example: 40 files in 2,000 ms gives 60 * 40 / 2 = 1,200 files per
                         ' minute.
                         estimatedFilesAddedPerMinute = 60 * filesDonePerBlock / (stopWatch.ElapsedMilliseconds / 1000)
-                        intervalCheckPoint = stopWatch.ElapsedMilliseconds
+                        intervalCheckPoint = 0
                         If estimatedFilesAddedPerMinute > 0 Then
                             ' Example: 600 files left at 1,200 files per minute gives 60 * 600 /
                             ' 1200 = 30, which is 60 times the remaining minutes.
-                            estimatedMinutesLeft = 60 * (numberOfFiles - numberOfFilesDone) / estimatedFilesAddedPerMinute
+                            estimatedMinutesLeft = 60 * (numberOfFiles + numberOfFilesRemoved - numberOfFilesDone) / estimatedFilesAddedPerMinute
                         End If
                         filesDonePerBlock = 0
                         stopWatch.Restart()
@@ -310,7 +312,7 @@ Public Class PhotoDatabase
                 If bgUpdater.CancellationPending Then
                     Exit For
                 Else
-                    bgUpdater.ReportProgress(CInt(100 * numberOfFilesDone / numberOfFilesToRemove), String.Format("Adding new file {0} of {1} to the database ... ({2:0} files/minute).", numberOfFilesDone, numberOfFiles, estimatedFilesAddedPerMinute, estimatedMinutesLeft))
+                    bgUpdater.ReportProgress(CInt(100 * numberOfFilesDone / numberOfFilesToRemove), String.Format("Adding new file {0} of {1} to the database ... ({2:0} files/minute).", numberOfFilesDone - numberOfFilesRemoved, numberOfFiles, estimatedFilesAddedPerMinute, estimatedMinutesLeft))
                 End If
             Next
         End If
