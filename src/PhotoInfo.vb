@@ -628,17 +628,17 @@ Public Class PhotoInfo
             Next
 
             ' A direction counts only when both the DJI marker and tag 7 were found. Every other
-            ' outcome, exceptions included, returns 0 rather than no value, so the caller then
-            ' stores a direction of 0.
+            ' outcome, exceptions included, returns NaN, so the caller then leaves the
+            ' direction empty.
             If copyrightSectionIsDJI Then
                 If directionSectionisFound Then
                     Return direction
                 End If
             End If
-            Return 0
+            Return Double.NaN
         Catch msg As Exception
-            ' something went wrong; return 0 without showing a message
-            Return 0
+            ' something went wrong; return NaN without showing a message
+            Return Double.NaN
         End Try
     End Function
 
@@ -732,7 +732,10 @@ Public Class PhotoInfo
                 If (photoExif.direction Is Nothing) AndAlso My.Settings.decodeDIJ Then
                     ' This runs before the original direction is recorded, so a decoded drone
                     ' direction counts as original and not as an edit.
-                    photoExif.direction = PhotoInfo.getDroneDirection(e.makernote)
+                    Dim droneDirection As Double = PhotoInfo.getDroneDirection(e.makernote)
+                    If Not Double.IsNaN(droneDirection) Then
+                        photoExif.direction = droneDirection
+                    End If
                 End If
 
                 ' we need this so we can track if the image needs to be saved if it's selected for calibration. (or SaveAll as a whole).
