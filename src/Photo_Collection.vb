@@ -479,7 +479,7 @@ Public Class Photo_Collection
     Public Sub closePhoto(index As Integer,
                           Optional skip As Boolean = False)
         ' An index at or beyond the count does nothing.
-        If index < mapData.Count Then
+        If isValidIndex(index) Then
             Dim pInfo As PhotoInfo = mapData(index)
             closePhoto(pInfo, skip)
         End If
