@@ -41,13 +41,13 @@ Public Class RoutePointChecker
 
         Do While currentIndex < (queueList.Count - 1)
 
-            If threadCount > 1 Then
+            If threadCount >= MAX_THREADS Then
                 Thread.Sleep(5)
                 Debug.Print("Waiting for available threads ...")
             Else
                 Dim T As New Thread(AddressOf fileProcessingthread)
                 currentIndex += 1
-                threadCount += 1
+                Interlocked.Increment(threadCount)
                 T.IsBackground = True
                 started = True
                 Debug.Print("Executing new thread " & threadCount)
@@ -61,7 +61,7 @@ Public Class RoutePointChecker
     Public Sub fileProcessingthread(ByVal data As Object)
             Dim mResult As SearchResult = data
 
-            threadCount -= 1
+            Interlocked.Decrement(threadCount)
     End Sub
 
     Public Sub New()
