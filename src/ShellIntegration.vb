@@ -81,14 +81,16 @@ Public Class ShellIntegration
             ' Keys go under the current user's Classes hive, so no administrator rights are
             ' needed.
             Dim HKCU As RegistryKey = My.Computer.Registry.CurrentUser
-            Dim shellKey As RegistryKey = HKCU.CreateSubKey(
+            Using shellKey As RegistryKey = HKCU.CreateSubKey(
               String.Format("Software\Classes\{0}\shell\{1}", ProgID, SHELL_VERB))
-            ' The unnamed default value is the text shown in the menu.
-            shellKey.SetValue(String.Empty, My.Settings.general_shell_text)
-            shellKey.SetValue("icon", getApplicationPath)
-            HKCU.CreateSubKey(
-              String.Format("Software\Classes\{0}\shell\PGE\command", ProgID)
-              ).SetValue(String.Empty, getApplicationCallingPath)
+                ' The unnamed default value is the text shown in the menu.
+                shellKey.SetValue(String.Empty, My.Settings.general_shell_text)
+                shellKey.SetValue("icon", getApplicationPath)
+            End Using
+            Using commandKey As RegistryKey = HKCU.CreateSubKey(
+              String.Format("Software\Classes\{0}\shell\{1}\command", ProgID, SHELL_VERB))
+                commandKey.SetValue(String.Empty, getApplicationCallingPath)
+            End Using
             My.Settings.general_use_shell_context = True
             ' Each successful call overwrites this, so only the last enabled ProgID is kept.
             My.Settings.general_shell_program_id = ProgID
@@ -123,18 +125,21 @@ Public Class ShellIntegration
         Try
             ' The user's Explorer choice wins, with the HKCR default value as fallback. Any
             ' failure, such as a missing value, returns Nothing.
-            Dim key As RegistryKey =
+            Using key As RegistryKey =
               My.Computer.Registry.CurrentUser.OpenSubKey(
                 String.Format("Software\Microsoft\Windows\CurrentVersion\Explorer\FileExts\{0}\userchoice",
                               extension))
-            If key Is Nothing Then
-                If My.Computer.Registry.ClassesRoot.OpenSubKey(extension) Is Nothing Then
-                    Return Nothing
-                Else
-                    Return My.Computer.Registry.ClassesRoot.OpenSubKey(extension).GetValue(String.Empty).ToString
+                If key Is Nothing Then
+                    Using classKey As RegistryKey = My.Computer.Registry.ClassesRoot.OpenSubKey(extension)
+                        If classKey Is Nothing Then
+                            Return Nothing
+                        Else
+                            Return classKey.GetValue(String.Empty).ToString
+                        End If
+                    End Using
                 End If
-            End If
-            Return key.GetValue("ProgId").ToString()
+                Return key.GetValue("ProgId").ToString()
+            End Using
         Catch ex As Exception
             Return Nothing
         End Try
