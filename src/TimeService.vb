@@ -27,17 +27,18 @@ Public Class TimeService
             Case 0 'computer
                 Return TimeZoneInfo.Local
             Case 1 'sundial
-                Dim tzf = New frmSetTimeZone
-                tzf.sunDialog = True
-                If tzf.ShowDialog() = DialogResult.OK Then
+                Using tzf As New frmSetTimeZone
+                    tzf.sunDialog = True
+                    If tzf.ShowDialog() = DialogResult.OK Then
 
-                    Return tzf.timeZone
+                        Return tzf.timeZone
 
-                Else
+                    Else
 
-                    Return Nothing
+                        Return Nothing
 
-                End If
+                    End If
+                End Using
             Case 2 'process default
                 Return TimeService.getTimeZoneInfoFromName(My.Settings.defaultTimeZone)
             Case Else
