@@ -287,10 +287,10 @@ Public Class Tools
             url = "mailto:" & url
         End If
 
-        If Subject <> String.Empty Then url &= "?subject=" & Subject
-        ' The first query parameter needs '?' and any later one '&'. Subject and body are appended
-        ' as given.
-        If Body <> String.Empty Then url &= CStr(IIf(Subject = "", "?", "&")) & "body=" & Body
+        If Subject <> String.Empty Then url &= "?subject=" & Uri.EscapeDataString(Subject)
+        ' The first query parameter needs '?' and any later one '&'. Subject and body are
+        ' percent-encoded.
+        If Body <> String.Empty Then url &= CStr(IIf(Subject = "", "?", "&")) & "body=" & Uri.EscapeDataString(Body)
         Try
             Process.Start(url)
         Catch
