@@ -1,5 +1,6 @@
 Public Class frmBatchGeodecode
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Async Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Button1.Enabled = False
         Dim inp As String = inpCoordinates.Text
         Dim lines() As String = inp.Split(vbCrLf)
         ' There is one slot per input line, so each result stays on its input's line. Lines
@@ -17,9 +18,9 @@ Public Class frmBatchGeodecode
             If UBound(pieces) = 1 Then
                 ' Both values are parsed with the current culture.
                 If Decimal.TryParse(pieces(0), curLat) And Decimal.TryParse(pieces(1), curLon) Then
-                    output(cnt) = geordecoder.decodeSync(curLat, curLon)
+                    output(cnt) = Await Threading.Tasks.Task.Run(Function() geordecoder.decodeSync(curLat, curLon))
                     ' Waits one second after each lookup to space out requests to the geocoder.
-                    Threading.Thread.Sleep(1000)
+                    Await Threading.Tasks.Task.Delay(1000)
                 Else
                     output(cnt) = "INVALID"
                 End If
@@ -27,10 +28,13 @@ Public Class frmBatchGeodecode
             cnt += 1
         Next
         txtOutput.Text = String.Empty
+        Button1.Enabled = True
 
+        Dim firstLine As Boolean = True
         For Each line As String In output
-            If txtOutput.Text = String.Empty Then
+            If firstLine Then
                 txtOutput.Text = line
+                firstLine = False
             Else
                 txtOutput.Text &= vbCrLf & line
             End If
