@@ -173,6 +173,7 @@ Public Class frmBatchOptions
             ' save, although the icon setting above is already written by then.
             Dim frm As New frmSetTimeZone
             Dim res As DialogResult = frm.ShowDialog
+            frm.Dispose()
             If res <> Windows.Forms.DialogResult.OK Then
                 Exit Sub
             End If
@@ -1149,7 +1150,7 @@ Public Class frmBatchOptions
     ''' radio buttons.
     ''' </summary>
     Private Sub cmbRemoteImages_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbRemoteImages.CheckedChanged
-        If formIsLoaded Then
+        If formIsLoaded And Me.cmbRemoteImages.Checked Then
             If Me.txtPlacemarkText.Text.ToUpper.Contains("$FILE_ABSOLUTE") Or Me.txtPlacemarkText.Text.ToUpper.Contains("$FILE_RELATIVE") Then
                 Dim result As Integer = MsgBox("You specified you want to use images that are hosted online, but you used the $FILE_ABSOLUTE or $FILE_RELATIVE variables. You should use the $FILE variable instead. Otherwise the generated KML file won't contain the correct link to your online images. Do you want to correct this automatically?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel + MsgBoxStyle.DefaultButton3, "Conflicting setting detected")
 
@@ -1222,7 +1223,7 @@ Public Class frmBatchOptions
             _HttpWebRequest.Timeout = 20000
 
             ' Request response:
-            Dim _WebResponse As WebResponse = _HttpWebRequest.GetResponse()
+            Using _WebResponse As WebResponse = _HttpWebRequest.GetResponse()
 
             ' Open data stream:
             _tmpImage = Image.FromStream(_WebResponse.GetResponseStream())
@@ -1230,6 +1231,7 @@ Public Class frmBatchOptions
             ' cleanup
             _WebResponse.Close()
             _WebResponse.Close()
+            End Using
 
         Catch _Exception As Exception
             ' error handling
