@@ -177,11 +177,14 @@ Public Class frmCalculateSpeed
         If (isValidMathExpression(Me.inpFrames.Text, val) OrElse Double.TryParse(Me.inpFrames.Text, val)) Then
             If (val > 0 And val < 10000) Then
                 EP.SetError(inpFrames, vbNullString)
+                validateFPS = True
             Else
                 EP.SetError(inpFrames, "Enter a valid framerate between 0 and 10000")
+                validateFPS = False
             End If
         Else
             EP.SetError(inpFrames, "Enter a valid framerate between 0 and 10000")
+            validateFPS = False
         End If
 
     End Function
@@ -189,8 +192,9 @@ Public Class frmCalculateSpeed
     Private Function validateTime() As Boolean
         Dim val As Double
 
+        Dim fpsValid As Boolean = True
         If (cmbTimeUnits.Text = "frames") Then
-            validateFPS()
+            fpsValid = validateFPS()
         End If
 
         If (isValidMathExpression(Me.inpTime.Text, val) OrElse Double.TryParse(Me.inpTime.Text, val)) Then
@@ -208,6 +212,7 @@ Public Class frmCalculateSpeed
             validateTime = False
         End If
 
+        If Not fpsValid Then validateTime = False
     End Function
 
     Private Function validateDistance() As Boolean
@@ -259,7 +264,7 @@ Public Class frmCalculateSpeed
             Case CALCULATION_MODE.SPEED
                 Return validateTime() And validateDistance()
             Case CALCULATION_MODE.TIME
-                Return validateDistance() And validateTime()
+                Return validateDistance() And validateSpeed() And (cmbTimeUnits.Text <> "frames" OrElse validateFPS())
             Case Else
                 Return True
         End Select
@@ -339,7 +344,7 @@ Public Class frmCalculateSpeed
                 Return calTime / 3600
             Case "frames"
 
-                If (Double.TryParse(inpFrames.Text, framerate)) Then
+                If (isValidMathExpression(inpFrames.Text, framerate) OrElse Double.TryParse(inpFrames.Text, framerate)) Then
                     ' Seconds times frame rate gives frames: 2 s at 25 fps is 50.
                     Return calTime * framerate
                 End If
