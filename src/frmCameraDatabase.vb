@@ -61,15 +61,16 @@ Public Class frmCameraDatabase
     End Sub
 
     Private Sub cmdAdd_Click(sender As System.Object, e As System.EventArgs) Handles cmdAdd.Click
-        Dim addFrm As New frmCameraDatabaseSensor
+        Using addFrm As New frmCameraDatabaseSensor
 
-        If addFrm.ShowDialog() = DialogResult.OK Then
-            SensorDatabase.database.Add(addFrm.sensor)
-            refreshItems()
-            ' Each change is written out at once, so the stored list follows every add, edit and
-            ' delete.
-            SensorDatabase.writeToFile()
-        End If
+            If addFrm.ShowDialog() = DialogResult.OK Then
+                SensorDatabase.database.Add(addFrm.sensor)
+                refreshItems()
+                ' Each change is written out at once, so the stored list follows every add, edit and
+                ' delete.
+                SensorDatabase.writeToFile()
+            End If
+        End Using
     End Sub
 
     Private Sub deleteSelectedPhoto()
