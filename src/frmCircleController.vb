@@ -40,10 +40,10 @@ Public Class frmCircleController
             Debug.print("RIGHT")
             RaiseEvent requestCircleChange(directions.RIGHT)
             Return True
-        ElseIf keyData = System.Windows.Forms.Keys.Add Then
+        ElseIf keyData = System.Windows.Forms.Keys.Add OrElse keyData = System.Windows.Forms.Keys.Oemplus OrElse keyData = (System.Windows.Forms.Keys.Oemplus Or System.Windows.Forms.Keys.Shift) Then
             RaiseEvent requestZoomPercentage(5)
             Return True
-        ElseIf keyData = System.Windows.Forms.Keys.Subtract Then
+        ElseIf keyData = System.Windows.Forms.Keys.Subtract OrElse keyData = System.Windows.Forms.Keys.OemMinus Then
             RaiseEvent requestZoomPercentage(-5)
             Return True
         End If
