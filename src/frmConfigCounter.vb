@@ -40,6 +40,14 @@ Public Class frmConfigCounter
             EP.SetError(inpNumDigits, "Specify a valid number of digits, between 1 and 10")
             ret = False
         End If
+        If ret Then
+            Try
+                getCounterValue(0)
+            Catch ex As FormatException
+                EP.SetError(inpMask, "Other braces must be doubled: {{ or }}")
+                ret = False
+            End Try
+        End If
         Return ret
     End Function
 
@@ -87,6 +95,7 @@ Public Class frmConfigCounter
             li.Text = "Photo " & i
             li.SubItems.Add(getCounterValue(startValue))
             lstPreview.Items.Add(li)
+            If startValue = Integer.MaxValue Then Exit For
             startValue += 1
         Next
     End Sub
