@@ -204,10 +204,9 @@ Public Class frmDatabaseFilterDate
         ' Lets the form see Escape even when a child control has focus.
         KeyPreview = True
 
-        loadListOptions()
-
         chkUseFiltering.Checked = useFilter
 
+        softwareIsChangingText = True
         ' Date.MinValue and Date.MaxValue mean no date was set, so the box stays empty.
         If fromDate > Date.MinValue Then
             inpFrom.Text = fromDate.ToShortDateString
@@ -220,6 +219,9 @@ Public Class frmDatabaseFilterDate
         Else
             inpTo.Text = String.Empty
         End If
+        softwareIsChangingText = False
+
+        loadListOptions()
     End Sub
 
     Private Sub showDatetimePicker(ByVal mTextbox As TextBox)
