@@ -44,7 +44,7 @@ Public Class frmElevationPlot
             If photo.hasValidDate Then
                 If photo.hasElevation Then
 
-                    If My.Settings.unit_metric Then
+                    If My.Settings.elevationInMeter Then
                         graph.Series.Item(seriesName).Points.AddXY(photo.exifDate.ToOADate, photo.elevation)
                     Else
                         ' 3.2808399 ft per metre, e.g. 100 m plots as 328.08.
