@@ -45,9 +45,11 @@ Public Class frmEmbeddedMap
             ' showing the last valid size.
             If value > 100 Then
                 EP.SetError(inpWidth, String.Empty)
-                updateiFrame()
-                ' Copy stays disabled for the whole dialog when no coordinates were found at load.
-                cmdCopy.Enabled = Not initialError
+                If EP.GetError(inpHeight) = String.Empty Then
+                    updateiFrame()
+                    ' Copy stays disabled for the whole dialog when no coordinates were found at load.
+                    cmdCopy.Enabled = Not initialError
+                End If
             Else
                 EP.SetError(inpWidth, "Please enter a number larger than 100 pixels")
                 cmdCopy.Enabled = False
@@ -64,8 +66,10 @@ Public Class frmEmbeddedMap
         If Integer.TryParse(inpHeight.Text, value) Then
             If value > 100 Then
                 EP.SetError(inpHeight, String.Empty)
-                updateiFrame()
-                cmdCopy.Enabled = Not initialError
+                If EP.GetError(inpWidth) = String.Empty Then
+                    updateiFrame()
+                    cmdCopy.Enabled = Not initialError
+                End If
             Else
                 EP.SetError(inpHeight, "Please enter a number larger than 100 pixels")
                 cmdCopy.Enabled = False
