@@ -219,6 +219,8 @@ Public Class frmExtractorEngine
             Me.sendCancelSignal()
             Me.engine = Nothing
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        Else
+            Me.DialogResult = Windows.Forms.DialogResult.None
         End If
 
     End Sub
