@@ -205,10 +205,10 @@ Public Class frmFilter
         Dim indexNum As Integer = getCurrentIndex()
         filters(indexNum).max = inpMaxValue.Text
         If Not changeByCode Then filterChanged()
-        If inpMinValue.Text.Length > 0 Then
+        If inpMaxValue.Text.Length > 0 Then
             'if one of the textboxes is filled in, we check the appropriate box
             lstAvailableFilters.SetItemChecked(lstAvailableFilters.SelectedIndex, True)
-        ElseIf inpMaxValue.Text.Length = 0 Then
+        ElseIf inpMinValue.Text.Length = 0 Then
             'uncheck the box as soon as both boxes are empty
             lstAvailableFilters.SetItemChecked(lstAvailableFilters.SelectedIndex, False)
         End If
@@ -234,10 +234,10 @@ Public Class frmFilter
         End Select
     End Function
     Private Function validateLine(ByVal currentLine As Filter) As Boolean
-        If currentLine.selection = Filter.selectionType.BETWEEN Then
-            Return validateInputType(inpMinValue.Text, currentLine.type) AndAlso validateInputType(inpMaxValue.Text, currentLine.type)
+        If currentLine.selection = Filter.selectionType.BETWEEN OrElse currentLine.selection = Filter.selectionType.NOT_BETWEEN Then
+            Return validateInputType(currentLine.min, currentLine.type) AndAlso validateInputType(currentLine.max, currentLine.type)
         Else
-            Return validateInputType(inpMinValue.Text, currentLine.type)
+            Return validateInputType(currentLine.min, currentLine.type)
         End If
     End Function
     ''' <summary>
@@ -378,6 +378,7 @@ Public Class frmFilter
             If mapSearch AndAlso mapSearchIncludes <> photoBelongsToSelections(p) Then include = False
 
             'Before we check the next photo, we need to report the progress in the progressbar
+            progress = progress + 1
             BgFilterer.ReportProgress(progress)
 
             'Add the photo to the export list only when it passed the selection
@@ -386,7 +387,6 @@ Public Class frmFilter
                 ' result only supplies the count shown on completion.
                 mapDataFiltered.addPhoto(p, False)
                 result.addPhoto(p, False)
-                progress = progress + 1
             End If
 
             'if there is a request to cancel this background worker, we should cancel it
@@ -577,14 +577,15 @@ Public Class frmFilter
                 .ShowNewFolderButton = True
                 ' Any result other than Cancel goes ahead with the copy.
                 If .ShowDialog <> Windows.Forms.DialogResult.Cancel Then
-                    Dim cf As New frmCopyFiles
-                    cf.fileList = exp.loadedList
-                    cf.destFolder = .SelectedPath
-                    ' Offers to open the folder only when the copy dialog returns OK and at least
-                    ' one file was copied.
-                    If cf.ShowDialog = Windows.Forms.DialogResult.OK And cf.someFilesCopied Then
-                        If MsgBox("Do you want to open the folder with the copied files in Windows Explorer?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel + MsgBoxStyle.DefaultButton3, "Open folder?") = MsgBoxResult.Yes Then openWithDefaultProgram(.SelectedPath, False)
-                    End If
+                    Using cf As New frmCopyFiles
+                        cf.fileList = exp.loadedList
+                        cf.destFolder = .SelectedPath
+                        ' Offers to open the folder only when the copy dialog returns OK and at least
+                        ' one file was copied.
+                        If cf.ShowDialog = Windows.Forms.DialogResult.OK And cf.someFilesCopied Then
+                            If MsgBox("Do you want to open the folder with the copied files in Windows Explorer?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel + MsgBoxStyle.DefaultButton3, "Open folder?") = MsgBoxResult.Yes Then openWithDefaultProgram(.SelectedPath, False)
+                        End If
+                    End Using
                 End If
             End With
         Else
