@@ -107,7 +107,7 @@ Public Class frmFindCity
             cmdFind.Enabled = False
             Cursor = Cursors.WaitCursor
             Debug.print("running background")
-            bgw.RunWorkerAsync()
+            bgw.RunWorkerAsync(inpSearch.Text.Trim())
         End If
     End Sub
     Private Sub cmdFind_Click(sender As Object, e As EventArgs) Handles cmdFind.Click
@@ -223,7 +223,7 @@ Public Class frmFindCity
             Thread.Sleep(1)
             Debug.print("wait for " & needs.TotalSeconds & " seconds")
         Loop Until needs <= TimeSpan.Zero
-        Dim input As String = inpSearch.Text.Trim()
+        Dim input As String = DirectCast(e.Argument, String)
         Dim resultSet As List(Of geoResult)
         If input.Length > 0 Then
             ' The cache is keyed by the exact trimmed text and is case-sensitive. It is Shared, so
