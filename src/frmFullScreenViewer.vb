@@ -20,6 +20,7 @@ Public Class frmFullScreenViewer
     Private Property moreExifDataRequired As Boolean
     Private Property isFirstPhoto As Boolean = True
     Dim alreadyTried As Boolean = False
+    Private retryHandlerAdded As Boolean = False
 
     ReadOnly Property lastViewedPhotoPath As String
         Get
@@ -45,6 +46,12 @@ Public Class frmFullScreenViewer
             nextImagePointer = getNextPhotoPointer()
             prevImagePointer = getPrevPhotoPointer()
             Dim workerArgs = New Tuple(Of Integer, Integer)(nextImagePointer, prevImagePointer)
+            Dim oldNext As Image = nextImage
+            Dim oldPrev As Image = prevImage
+            nextImage = Nothing
+            prevImage = Nothing
+            disposeIfUnused(oldNext)
+            disposeIfUnused(oldPrev)
             backgroundFetcher.RunWorkerAsync(workerArgs)
         Else
             'wait a few seconds and launch another background thread'
@@ -52,7 +59,10 @@ Public Class frmFullScreenViewer
                 hasRetried = True
 
                 retryTimer.Start()
-                AddHandler RetryTimer.Tick, AddressOf retryTimer_Tick
+                If retryHandlerAdded = False Then
+                    retryHandlerAdded = True
+                    AddHandler RetryTimer.Tick, AddressOf retryTimer_Tick
+                End If
             End If
         End If
 
@@ -302,11 +312,13 @@ Public Class frmFullScreenViewer
     End Sub
 
     Private Sub loadPhotoAsync(ByVal filename As String)
+        Dim shownBefore As Image = Picbox.Image
         If System.IO.File.Exists(filename) Then
             Picbox.LoadAsync(filename)
         Else
             Picbox.Image = Nothing
         End If
+        disposeIfUnused(shownBefore)
     End Sub
 
     ''' <summary>
@@ -352,7 +364,10 @@ Public Class frmFullScreenViewer
         If backgroundFetcher.IsBusy = False Then
 
             If desiredPhotoToLoad = nextImagePointer Then
+                Dim shownBefore As Image = Picbox.Image
                 Picbox.Image = nextImage
+                disposeIfUnused(shownBefore)
+                applySizeMode()
                 Debug.print("showLabel from refreshPhoto.  Not backgroundFetcher.IsBusy")
                 showLabel()
                 testLoopCompleted(desiredPhotoToLoad)
@@ -363,7 +378,10 @@ Public Class frmFullScreenViewer
                 End If
 
             ElseIf desiredPhotoToLoad = prevImagePointer Then
+                Dim shownBefore As Image = Picbox.Image
                 Picbox.Image = prevImage
+                disposeIfUnused(shownBefore)
+                applySizeMode()
                 Debug.print("showLabel from refreshPhoto. desiredPhotoToLoad = prevImagePointer")
                 showLabel()
                 testLoopCompleted(desiredPhotoToLoad)
@@ -454,6 +472,24 @@ Public Class frmFullScreenViewer
 
     End Sub
 
+    Private Sub applySizeMode()
+        If Picbox.Image IsNot Nothing Then
+            If Picbox.Image.Width > Picbox.Width OrElse Picbox.Image.Height > Picbox.Height Then
+                Picbox.SizeMode = PictureBoxSizeMode.Zoom
+            Else
+                Picbox.SizeMode = PictureBoxSizeMode.Normal
+            End If
+        End If
+        PositionLabelAtImageStart(Picbox, lblPhoto)
+    End Sub
+
+    Private Sub disposeIfUnused(ByVal img As Image)
+        If img IsNot Nothing AndAlso img IsNot Picbox.Image AndAlso img IsNot nextImage AndAlso img IsNot prevImage _
+            AndAlso img IsNot Picbox.ErrorImage AndAlso img IsNot Picbox.InitialImage Then
+            img.Dispose()
+        End If
+    End Sub
+
     Private Sub picBox_LoadCompleted(sender As System.Object, e As System.ComponentModel.AsyncCompletedEventArgs) Handles picBox.LoadCompleted
 
         runloadCompleted()
@@ -484,9 +520,15 @@ Public Class frmFullScreenViewer
     End Sub
 
     Private Sub frmFullScreenViewer_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        Dim shownImage As Image = picBox.Image
+        Dim oldNext As Image = nextImage
+        Dim oldPrev As Image = prevImage
         picBox.Image = Nothing
         nextImage = Nothing
         prevImage = Nothing
+        disposeIfUnused(shownImage)
+        disposeIfUnused(oldNext)
+        disposeIfUnused(oldPrev)
     End Sub
 
     Private Sub retryTimer_Tick()
