@@ -533,7 +533,7 @@ Public Class frmHistoryViewer
             End If
             performingBatchUpdate = False
             ' Run the search:
-            years_CheckedChanged(sender, e)
+            runSearchFilter()
         End If
     End Sub
 
