@@ -1,6 +1,7 @@
 Imports System.Web
 Imports System.Xml
 Imports System.Net
+Imports System.Globalization
 
 Public Class frmHorizonCalculator
     Public myPhoto As PhotoInfo
@@ -125,8 +126,8 @@ Public Class frmHorizonCalculator
     '// On click event to download the elevation from the Internet
     Private Sub cmdLookup_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles cmdLookup.LinkClicked
         If Not bgElevationDownloader.IsBusy Then
-            ' DoWork swallows every error. A failed download leaves this empty, and LoadXml then
-            ' throws in the completed handler, which reports it.
+            ' DoWork passes every error on to the completed handler through e.Error, which
+            ' reports it.
             XMLresponse = String.Empty ' reset result
             Me.Cursor = Cursors.WaitCursor ' set cursor
             ' The IsBusy check above keeps RunWorkerAsync from being called while a lookup is
@@ -141,22 +142,23 @@ Public Class frmHorizonCalculator
     '// Background worker to download the XML response for the elevation
     Dim XMLresponse As String 'XML response is stored here
     ''' <summary>
-    ''' This runs on a background thread. The result is passed back only through XMLresponse, which
-    ''' RunWorkerCompleted reads on the UI thread.
+    ''' This runs on a background thread. The result is passed back through XMLresponse, which
+    ''' RunWorkerCompleted reads on the UI thread; errors reach it through e.Error.
     ''' </summary>
     Private Sub bgElevationDownloader_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgElevationDownloader.DoWork
         Try
             'init web client
-            Dim wc As New WebClient()
+            Using wc As New WebClient()
 
             'get URL
             Dim fetchURL As String = String.Format(ELEVATION_URL, myPhoto.internalLatitude, myPhoto.internalLongitude)
 
             'get the document into a string
             XMLresponse = wc.DownloadString(fetchURL)
+            End Using
 
         Catch
-
+            Throw
         End Try
     End Sub
 
@@ -166,6 +168,8 @@ Public Class frmHorizonCalculator
         Me.Cursor = Cursors.Default
 
         Try
+
+            If e.Error IsNot Nothing Then Throw e.Error
 
             'parse response
             Dim XMLdata As New XmlDocument()
@@ -179,7 +183,7 @@ Public Class frmHorizonCalculator
                 Dim ellValue As Double
                 Dim eleString As String = getXMLproperty(XMLdata, "elevation").ToString()
 
-                If Double.TryParse(eleString, ellValue) Then
+                If Double.TryParse(eleString, NumberStyles.Float, CultureInfo.InvariantCulture, ellValue) Then
                     myPhoto.elevation = Math.Round(ellValue, 1) ' Round to one decimal (0.1 meters)
                     updateElevation()
 
