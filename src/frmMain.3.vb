@@ -390,7 +390,9 @@ Partial Public Class frmMain
         MyGraphics.DrawImage(copySource, New Point(0, 0))
         ' The result is cloned before ptSource is disposed, so the box keeps an image that is
         ' still valid.
+        Dim oldArrow As Image = boxDirection.Image
         boxDirection.Image = CType(ptSource.Clone, Image)
+        If oldArrow IsNot Nothing Then oldArrow.Dispose()
         copySource.Dispose()
         ptSource.Dispose()
         MyGraphics.Dispose()
@@ -499,7 +501,7 @@ Partial Public Class frmMain
     End Function
 
     Private Sub mnuClearRecentFiles_Click(sender As System.Object, e As System.EventArgs) Handles mnuClearRecentFiles.Click
-        OSM.DeleteAllMarkers()
+        clearMenuClick(sender, e)
     End Sub
 
     Private Sub refreshPhotoExplorer()
@@ -598,14 +600,18 @@ Partial Public Class frmMain
     '   BASIC. Opening of the image. 
     '
 
+    Private pendingPreviewFile As String
+
     Private Sub bgLoadPreview(imageFilename As String)
         Debug.print(String.Format("Request to load an image file: {0}", imageFilename))
-        ' A request that arrives while a load is running is dropped, not queued.
+        ' A request that arrives while a load is running is kept and started once that load ends.
         If Not bgImageLoader.IsBusy Then
             ' The size is captured on the UI thread, because the worker reads this field instead
             ' of the control.
             boxPreviewDimensions = New Size(boxPreview.Width, boxPreview.Height)
             bgImageLoader.RunWorkerAsync(imageFilename)
+        Else
+            pendingPreviewFile = imageFilename
         End If
     End Sub
 
@@ -619,7 +625,14 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub bgImageLoader_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgImageLoader.RunWorkerCompleted
-        If e.Result IsNot Nothing Then
+        If pendingPreviewFile IsNot Nothing Then
+            Dim nextFile As String = pendingPreviewFile
+            pendingPreviewFile = Nothing
+            If e.Error Is Nothing AndAlso e.Result IsNot Nothing Then CType(e.Result, Image).Dispose()
+            bgLoadPreview(nextFile)
+            Return
+        End If
+        If e.Error Is Nothing AndAlso e.Result IsNot Nothing Then
             Dim newPreview As Image = CType(e.Result, Image)
             boxPreview.Image = newPreview
             updateImageDimensions()
