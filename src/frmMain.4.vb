@@ -158,13 +158,14 @@ Partial Public Class frmMain
                     .Title = "Select a file to save your map to"
                     .Filter = Tools.PGE_Filter
                     If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                        Dim reader As New StreamWriter(.FileName)
-                        ' The serializer is built from the runtime type of getPhotos. loadMapXML
-                        ' uses the same type, so saved files load back only while both stay in
-                        ' step.
-                        Dim xmlFormatter As New XmlSerializer(mapData.getPhotos.GetType)
-                        xmlFormatter.Serialize(reader, mapData.getPhotos)
-                        reader.Close()
+                        Using reader As New StreamWriter(.FileName)
+                            ' The serializer is built from the runtime type of getPhotos. loadMapXML
+                            ' uses the same type, so saved files load back only while both stay in
+                            ' step.
+                            Dim xmlFormatter As New XmlSerializer(mapData.getPhotos.GetType)
+                            xmlFormatter.Serialize(reader, mapData.getPhotos)
+                            reader.Close()
+                        End Using
                         MsgBox("The file has been saved", MsgBoxStyle.Information, "Mapfile saved")
                     End If
                 End With
@@ -184,12 +185,13 @@ Partial Public Class frmMain
 #Enable Warning IDE1006 ' Naming Styles
         Dim photoList As List(Of PhotoInfo)
         Try
-            Dim xmlreader As New StreamReader(filename)
-            loadedPhotoList = Nothing
-            loadedPhotoList = New List(Of PhotoInfo)
-            Dim xmlFormatter As New XmlSerializer(mapData.getPhotos.GetType)
-            loadedPhotoList = xmlFormatter.Deserialize(xmlreader)
-            xmlreader.Close()
+            Using xmlreader As New StreamReader(filename)
+                loadedPhotoList = Nothing
+                loadedPhotoList = New List(Of PhotoInfo)
+                Dim xmlFormatter As New XmlSerializer(mapData.getPhotos.GetType)
+                loadedPhotoList = xmlFormatter.Deserialize(xmlreader)
+                xmlreader.Close()
+            End Using
             photoList = loadedPhotoList
         Catch ex As Exception
             MsgBox("Error! Unable to parse the .PGE9 map file: " & ex.Message, MsgBoxStyle.Critical, ".PGE9 Parsing error")
@@ -588,16 +590,17 @@ Partial Public Class frmMain
                 .ShowNewFolderButton = True
                 If .ShowDialog <> Windows.Forms.DialogResult.Cancel Then
 
-                    Dim cpy As New frmCopyFiles
-                    cpy.fileList = exporter.loadedList
-                    cpy.destFolder = .SelectedPath
-                    ' The Explorer prompt appears only when the copy dialog returned OK and at
-                    ' least one file was copied.
-                    If (cpy.ShowDialog = Windows.Forms.DialogResult.OK) And cpy.someFilesCopied Then
-                        If MsgBox("Do you want to open the folder with the copied files in Windows Explorer?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton3, "Open folder?") = MsgBoxResult.Yes Then
-                            Tools.openWithDefaultProgram(.SelectedPath, False)
+                    Using cpy As New frmCopyFiles
+                        cpy.fileList = exporter.loadedList
+                        cpy.destFolder = .SelectedPath
+                        ' The Explorer prompt appears only when the copy dialog returned OK and at
+                        ' least one file was copied.
+                        If (cpy.ShowDialog = Windows.Forms.DialogResult.OK) And cpy.someFilesCopied Then
+                            If MsgBox("Do you want to open the folder with the copied files in Windows Explorer?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton3, "Open folder?") = MsgBoxResult.Yes Then
+                                Tools.openWithDefaultProgram(.SelectedPath, False)
+                            End If
                         End If
-                    End If
+                    End Using
 
                 End If
             End With
@@ -716,6 +719,7 @@ Partial Public Class frmMain
                         mapData.addPhoto(photoToAdd, False)
                     Else
                         Tools.showMessage("Unable to open this photo: you have reached the maximal number of opened photos")
+                        mapLoaderIsAvaiable = True
                         Exit Sub
                     End If
                     mapData.currentPhoto = photoToAdd
