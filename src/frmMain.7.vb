@@ -131,7 +131,7 @@ Partial Public Class frmMain
                 ' cmd when the script runs.
                 sb.AppendFormat("{0} %exiftoolExecutablePath% %overwrite% ", ident)
                 If pin.locationWasChanged Then
-                    sb.AppendFormat(" -gps:GPSLatitude={0} -gps:GPSLongitude={1}", pin.latitude(), pin.longitude())
+                    sb.AppendFormat(GPSdecSeparator, " -gps:GPSLatitude={0} -gps:GPSLatitudeRef={1} -gps:GPSLongitude={2} -gps:GPSLongitudeRef={3}", pin.latitude(), If(pin.latitude() < 0, "S", "N"), pin.longitude(), If(pin.longitude() < 0, "W", "E"))
                 End If
                 If pin.directionWasChanged Then
                     ' GPSdecSeparator sets the number format, so the decimal separator follows it
