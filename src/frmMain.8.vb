@@ -107,8 +107,8 @@ Partial Public Class frmMain
         Return (frmHistory IsNot Nothing) AndAlso (Not frmHistory.IsDisposed)
     End Function
     Private Sub setToPhotoExplorerLocation(ByVal ctrl As Control)
-        ctrl.Top = lstPhotoExplorer.PointToScreen(lstPhotoExplorer.Location).Y
-        ctrl.Left = lstPhotoExplorer.PointToScreen(lstPhotoExplorer.Location).X
+        ctrl.Top = lstPhotoExplorer.Parent.PointToScreen(lstPhotoExplorer.Location).Y
+        ctrl.Left = lstPhotoExplorer.Parent.PointToScreen(lstPhotoExplorer.Location).X
     End Sub
     Private Sub showHistoryForm()
         If (frmHistory Is Nothing OrElse frmHistory.IsDisposed) Then
@@ -465,8 +465,8 @@ Partial Public Class frmMain
         Dim minLatitude = coordinates.Min(Function(p) p.latitude)
         Dim maxLatitude = coordinates.Max(Function(p) p.latitude)
 
-        Dim scaleX = pictureBox.Width / (maxLongitude - minLongitude)
-        Dim scaleY = pictureBox.Height / (maxLatitude - minLatitude)
+        Dim scaleX = If(maxLongitude = minLongitude, 0, pictureBox.Width / (maxLongitude - minLongitude))
+        Dim scaleY = If(maxLatitude = minLatitude, 0, pictureBox.Height / (maxLatitude - minLatitude))
 
         ' The Y axis is flipped because pixel rows grow downward while latitude grows north. For
         ' example, a box 200 pixels high with latitudes from 10 to 20 gives scaleY 20: latitude 20
