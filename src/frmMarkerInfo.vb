@@ -164,7 +164,7 @@ Public Class frmMarkerInfo
     Private Sub mnuLoadFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLoadFolder.Click
         'send directory name to parent
         If Me.curPhoto Is Nothing Then Exit Sub
-        Dim parentDir As String = Me.getParentDirectory
+        Dim parentDir As String = System.IO.Path.GetDirectoryName(Me.curPhoto.FileName)
 
         'make sure directory exists
         If System.IO.Directory.Exists(parentDir) Then
