@@ -103,7 +103,7 @@ Public Class frmPhotoStatistics
                 Dim y As Integer = p.exifDate.Year
                 Dim useIt As Boolean = False
                 Select Case mode
-                    Case displayModes.COUNT_PHOTO
+                    Case displayModes.COUNT_PHOTO, displayModes.GPX
                         useIt = True
                     Case Else
                         Dim d As Date = p.exifDate.Date
@@ -112,8 +112,7 @@ Public Class frmPhotoStatistics
                         End If
                         ' HashSet.Add returns False for a date already seen in that year, so only
                         ' the first item per calendar day is counted. Three photos on one day add
-                        ' 1 in visit mode. GPX mode takes this branch too, so tracks are counted
-                        ' per distinct start day.
+                        ' 1 in visit mode. GPX mode counts every track, like photo mode.
                         useIt = days(y).Add(d)
                 End Select
 
