@@ -370,11 +370,11 @@ Partial Public Class frmPhysicalmeasuring
         Select Case simulationDirections
             Case frmSimulateMovingObject.DIRECTIONS.UP, frmSimulateMovingObject.DIRECTIONS.DOWN
                 'maxMeasurement = 2* Math.Tan(fovY/2 * pi/180) * refDistance
-                Dim maxMeasurement = Math.Tan(getValue(inpVerticalFOV) / 2 * Math.PI / 180) * getValue(inpReferenceDistance) * 2
+                Dim maxMeasurement = Math.Tan(getFovY() / 2 * Math.PI / 180) * getValue(inpReferenceDistance) * 2
                 'targetSpeed = imageheight / maxMeasurement * meterMovement
                 targetSpeed = meterPerSec * (imageSize.Height / maxMeasurement)
             Case frmSimulateMovingObject.DIRECTIONS.LEFT, frmSimulateMovingObject.DIRECTIONS.RIGHT
-                Dim maxMeasurement = Math.Tan(getValue(inpHorizontalFOV) / 2 * Math.PI / 180) * getValue(inpReferenceDistance) * 2
+                Dim maxMeasurement = Math.Tan(getFovX() / 2 * Math.PI / 180) * getValue(inpReferenceDistance) * 2
                 targetSpeed = meterPerSec * (imageSize.Width / maxMeasurement)
         End Select
 
@@ -613,7 +613,7 @@ Partial Public Class frmPhysicalmeasuring
 
     Private Sub mnuSensorDatabase_Click(sender As Object, e As EventArgs) Handles mnuSensorDatabase.Click
         Using dbViewer As New frmCameraDatabase
-            dbViewer.samplePhoto = currentPhoto.FileName
+            If currentPhoto IsNot Nothing Then dbViewer.samplePhoto = currentPhoto.FileName
             dbViewer.ShowDialog()
         End Using
     End Sub
