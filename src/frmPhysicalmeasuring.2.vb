@@ -312,7 +312,7 @@ Partial Public Class frmPhysicalmeasuring
             Case "cm"
                 Return u.toCentimeters(2)
             Case "m"
-                Return u.toMeters(0)
+                Return u.toMeters(2)
             Case "mi"
                 Return u.toMiles(2)
             Case "ft"
