@@ -4,6 +4,8 @@ Imports System.Threading
 Partial Public Class frmPhysicalmeasuring
     Inherits System.Windows.Forms.Form
 
+    Private ReadOnly enlargerLock As New Object()
+
     Private Sub fillContextMenus()
         Dim list() As String = New String() {"50 m", "100 m", "250 m", "500 m", "1000 m"}
         ' Clearing first keeps repeated calls from adding duplicate items and handlers.
@@ -23,23 +25,37 @@ Partial Public Class frmPhysicalmeasuring
         ' One handler serves both submenus, so the direction comes from the dropdown that owns the
         ' clicked item.
         If Me.IncreaseDistanceToolStripMenuItem.DropDownItems.Contains(item) Then
-            increaseReferenceDistance(value.baseValue)
+            adjustReferenceDistance(value.baseValue)
         End If
         If Me.DecreaseDistanceToolStripMenuItem.DropDownItems.Contains(item) Then
-            increaseReferenceDistance(-value.baseValue)
+            adjustReferenceDistance(-value.baseValue)
         End If
     End Sub
 
     Private Sub increaseReferenceDistance(percentage As Double)
         Dim value As Double
         If Double.TryParse(inpReferenceDistance.Text, value) Then
-            ' Rounded to one decimal, so small values can't move. With the + key, 4 × 1.01 = 4.04
-            ' rounds back to 4.0.
-            value = Math.Round(value * percentage, 1)
+            ' Rounded to one decimal. With the + key, 4 × 1.01 = 4.04 rounds back to 4.0, so the
+            ' value then moves by one 0.1 step instead.
+            Dim rounded As Double = Math.Round(value * percentage, 1)
+            If rounded = value AndAlso percentage <> 1 Then
+                rounded = Math.Round(value + Math.Sign(percentage - 1) * 0.1, 1)
+            End If
+            value = rounded
             setTextBoxvalue(inpReferenceDistance, value.ToString)
             stopRefreshTimer()
             ' setTextBoxvalue fires TextChanged, which starts the delayed refresh. Stopping the
             ' timer here cancels that delay, so the change is recalculated once, right away.
+            recalculateInputsIfAllowed()
+        End If
+    End Sub
+
+    Private Sub adjustReferenceDistance(meters As Double)
+        Dim value As Double
+        If Double.TryParse(inpReferenceDistance.Text, value) Then
+            value = Math.Round(value + New Unit(meters).toNamedUnit(lblLinkDistanceReference.Text, 2), 2)
+            setTextBoxvalue(inpReferenceDistance, value.ToString)
+            stopRefreshTimer()
             recalculateInputsIfAllowed()
         End If
     End Sub
@@ -67,8 +83,8 @@ Partial Public Class frmPhysicalmeasuring
         Dim imgHeight, imgWidth As Integer
         percentX = getValue(inpHorizontalCrop)
         percentY = getValue(inpVerticalCrop)
-        horFOV = getValue(inpHorizontalFOV)
-        verFOV = getValue(inpVerticalFOV)
+        horFOV = getFovX()
+        verFOV = getFovY()
 
         ' Half of the FOV converted to radians; the tangent of this half-angle times the distance
         ' is half the frame span.
@@ -177,7 +193,7 @@ Partial Public Class frmPhysicalmeasuring
         If e.Button = MouseButtons.Right Then
             ' Both distance boxes share this menu, so Tag records which of them was right-clicked.
             Me.conDistanceHorizon.Tag = sender
-            Me.conDistanceHorizon.Show(inpDistance, e.Location)
+            Me.conDistanceHorizon.Show(CType(sender, Control), e.Location)
         End If
     End Sub
 
@@ -271,37 +287,40 @@ Partial Public Class frmPhysicalmeasuring
 #Region "loading"
 
     Private Sub bgLoader_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgLoader.DoWork
-        Try
-            ' A clipboard image is used only when the flag is set and an image exists. Otherwise
-            ' the flag is cleared and the file is read.
-            If Me.loadedFromClipboard AndAlso clipboardImage IsNot Nothing Then
-                originalImage = clipboardImage
-            Else
-                Me.loadedFromClipboard = False
-                originalImage = Image.FromFile(filename)
-            End If
-            originalImageSize = originalImage.Size
-            'we should create a resized copy
-            If originalImage.Width < imgPreview.Width AndAlso originalImage.Height < imgPreview.Height Then
-                resizedImage = iMageTools.ResizeImage(originalImage,
-                                                 New Size(My.Computer.Screen.WorkingArea.Width,
-                                                          My.Computer.Screen.WorkingArea.Height), True)
-            Else
-                resizedImage = iMageTools.ResizeImage(originalImage, New Size(imgPreview.Width, imgPreview.Height), True)
-            End If
-            Dim ms As New System.IO.MemoryStream()
-            resizedImage.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
-            If Not Me.loadedFromClipboard AndAlso IO.File.Exists(filename) Then
-                ' Photo metadata is read only from a file on disk; clipboard data has none, so
-                ' currentPhoto becomes Nothing.
-                currentPhoto = PhotoInfo.readFromFile(filename, PhotoInfo.exceptionHandler.RETHROW, False)
-            Else
-                currentPhoto = Nothing
-            End If
-            Me.imageIsLoaded = True
-        Catch ex As Exception
-            Me.currentError = ex
-        End Try
+        Me.currentError = Nothing
+        SyncLock enlargerLock
+            Try
+                ' A clipboard image is used only when the flag is set and an image exists. Otherwise
+                ' the flag is cleared and the file is read.
+                If Me.loadedFromClipboard AndAlso clipboardImage IsNot Nothing Then
+                    originalImage = clipboardImage
+                Else
+                    Me.loadedFromClipboard = False
+                    originalImage = Image.FromFile(filename)
+                End If
+                originalImageSize = originalImage.Size
+                'we should create a resized copy
+                If originalImage.Width < imgPreview.Width AndAlso originalImage.Height < imgPreview.Height Then
+                    resizedImage = iMageTools.ResizeImage(originalImage,
+                                                     New Size(My.Computer.Screen.WorkingArea.Width,
+                                                              My.Computer.Screen.WorkingArea.Height), True)
+                Else
+                    resizedImage = iMageTools.ResizeImage(originalImage, New Size(imgPreview.Width, imgPreview.Height), True)
+                End If
+                Dim ms As New System.IO.MemoryStream()
+                resizedImage.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+                If Not Me.loadedFromClipboard AndAlso IO.File.Exists(filename) Then
+                    ' Photo metadata is read only from a file on disk; clipboard data has none, so
+                    ' currentPhoto becomes Nothing.
+                    currentPhoto = PhotoInfo.readFromFile(filename, PhotoInfo.exceptionHandler.RETHROW, False)
+                Else
+                    currentPhoto = Nothing
+                End If
+                Me.imageIsLoaded = True
+            Catch ex As Exception
+                Me.currentError = ex
+            End Try
+        End SyncLock
     End Sub
 
     Private Sub bgLoader_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgLoader.RunWorkerCompleted
@@ -594,7 +613,9 @@ Partial Public Class frmPhysicalmeasuring
             ' Resizing runs on a background thread, and bgEnlargerProcessorFinished brings the
             ' result back to the UI thread.
             Dim t As Thread = New Thread(Sub()
-                                             bgEnlagerProcessor(imgPreview.Width, imgPreview.Height, mnuFitScreen.Checked)
+                                             SyncLock enlargerLock
+                                                 bgEnlagerProcessor(imgPreview.Width, imgPreview.Height, mnuFitScreen.Checked)
+                                             End SyncLock
                                          End Sub)
             t.IsBackground = True
             t.Start()
@@ -624,7 +645,11 @@ Partial Public Class frmPhysicalmeasuring
             Dim m As Action = New Action(AddressOf bgEnlargerProcessorFinished)
             Me.Invoke(m)
         Else
+            Dim oldImage As Image = imgPreview.Image
             imgPreview.Image = resizedImage
+            If oldImage IsNot Nothing AndAlso oldImage IsNot resizedImage AndAlso oldImage IsNot originalImage AndAlso oldImage IsNot clipboardImage Then
+                oldImage.Dispose()
+            End If
             imgPreview.Refresh()
             Dim factor As Double = resizedImage.Width / mWidth
             ' mWidth and mHeight follow the displayed image, not the original photo.
