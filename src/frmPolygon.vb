@@ -216,7 +216,7 @@ Public Class frmPolygon
         .ShowNewFolderButton = True
         ' Any result other than Cancel goes on to copy to the selected path.
         If .ShowDialog <> Windows.Forms.DialogResult.Cancel Then
-          Dim fCopyFiles As New frmCopyFiles
+          Using fCopyFiles As New frmCopyFiles
           fCopyFiles.fileList = export.loadedList
           fCopyFiles.destFolder = .SelectedPath
             ' The question is asked only when the copy dialog returned OK and at least one file
@@ -228,6 +228,7 @@ Public Class frmPolygon
                               "Open folder?") = MsgBoxResult.Yes Then
                 Tools.openWithDefaultProgram(.SelectedPath, False)
             End If
+          End Using
         End If
       End With
     Else
