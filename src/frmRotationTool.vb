@@ -92,6 +92,8 @@ Public Class frmRotationTool
                 Dim deltaYellow As Double = yellowLine - deltaBlue
                 'the new orientation is deltaYellow + half the FOV
                 newOrientation = deltaYellow + currentFOV / 2
+                If newOrientation < 0 Then newOrientation = newOrientation + 360
+                If newOrientation >= 360 Then newOrientation = newOrientation - 360
 
             Else
                 MsgBox("Unable to continue: this fine-tuning function is only available if the blue measuring line is visible on the preview photo. First make a rough adjustment of the photo direction so the photo landmark already lies somewhere in the FOV.", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "Fine-funing impossible")
