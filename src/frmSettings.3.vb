@@ -44,8 +44,9 @@ Partial Public Class frmSettings
         If tabPageContainsError(name) Then
             e.Graphics.DrawString(lstOptions.Items.Item(e.Index).ToString, e.Font, Brushes.Red, New PointF(e.Bounds.X, e.Bounds.Y))
         Else
-            Dim myBrush As Brush = New SolidBrush(lstOptions.ForeColor)
-            e.Graphics.DrawString(lstOptions.Items.Item(e.Index).ToString, e.Font, myBrush, New PointF(e.Bounds.X, e.Bounds.Y))
+            Using myBrush As Brush = New SolidBrush(lstOptions.ForeColor)
+                e.Graphics.DrawString(lstOptions.Items.Item(e.Index).ToString, e.Font, myBrush, New PointF(e.Bounds.X, e.Bounds.Y))
+            End Using
         End If
 
         If lstOptions.SelectedIndex = e.Index Then
