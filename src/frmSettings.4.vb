@@ -199,7 +199,9 @@ Partial Public Class frmSettings
         Try
             ' Writes the executable path as the default value of the per-user App Paths key. Any
             ' registry error is ignored, so registering has no effect when it fails.
-            My.Computer.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\App Paths\PGE.exe").SetValue(String.Empty, Application.ExecutablePath)
+            Using key As RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\App Paths\PGE.exe")
+                key.SetValue(String.Empty, Application.ExecutablePath)
+            End Using
         Catch ex As Exception
 
         End Try
