@@ -265,9 +265,10 @@ Partial Public Class frmTrackDatabase
 
     Public Function ConvertSecondsToHHMMSS(totalSeconds As Double) As String
         Dim timeSpan As TimeSpan = TimeSpan.FromSeconds(totalSeconds)
-        ' Only the hours part of the TimeSpan (0-23) is printed, and whole days are dropped. For
-        ' example, 90000 s shows as 01:00:00.
-        Dim hhmmss As String = timeSpan.ToString("hh\:mm\:ss")
+        ' Whole days are counted into the hours, so the hours may exceed 23. For
+        ' example, 90000 s shows as 25:00:00.
+        Dim totalHours As Long = CLng(Math.Truncate(timeSpan.TotalHours))
+        Dim hhmmss As String = $"{totalHours:00}:{timeSpan.Minutes:00}:{timeSpan.Seconds:00}"
         Return hhmmss
     End Function
 
