@@ -36,8 +36,8 @@ Partial Public Class frmTrackDatabase
 
     ''' <summary>
     ''' Writes one "Type;Name;Value" line per control. Only direct children of each tab page are
-    ''' saved, so controls nested in containers are skipped. A TextBox value containing ';' splits
-    ''' into more than three parts, and RetrieveControlValues then ignores that line.
+    ''' saved, so controls nested in containers are skipped. A TextBox value may contain ';', since
+    ''' RetrieveControlValues splits each line into at most three parts.
     ''' </summary>
     Public Sub SaveControlValues(filePath As String)
 
@@ -148,7 +148,7 @@ Partial Public Class frmTrackDatabase
 
     ''' <summary>
     ''' Track points are cleared before reading, so a file with no Coordinate lines leaves the list
-    ''' empty. Lines are applied in file order, and any line that does not split into exactly three
+    ''' empty. Lines are applied in file order, and any line that splits into fewer than three
     ''' parts is ignored.
     ''' </summary>
     Public Sub RetrieveControlValues(filePath As String)
@@ -160,7 +160,7 @@ Partial Public Class frmTrackDatabase
             Using reader As New StreamReader(filePath)
                 While Not reader.EndOfStream
                     Dim line As String = reader.ReadLine()
-                    Dim parts As String() = line.Split(";"c)
+                    Dim parts As String() = line.Split(New Char() {";"c}, 3)
 
                     If parts.Length = 3 Then
 
