@@ -139,7 +139,7 @@ Public Class frmUpdateMultipleExif
             updateLabel()
             ' The path is shortened to 300 pixels for the list; MeasureText with ModifyString
             ' rewrites the string it is given, which is why CompactString works on a copy.
-            addListEntry(String.Format("{0} ({1})", message, CompactString(currentImage, 300, lstResults.Font, TextFormatFlags.Default)))
+            addListEntry(String.Format("{0} ({1})", message, CompactString(currentImage, 300, lstResults.Font, TextFormatFlags.PathEllipsis)))
         End If
 
     End Sub
