@@ -163,9 +163,9 @@ Public Class gpxTrack
 			Return path
 		End If
 		Dim result As New List(Of coordinate)
-		' CInt rounds half to even. For example, 2500 points with maxPoints 1000 gives 2.5, which
-		' rounds to a stride of 2 and keeps 1250 points.
-		Dim step1 As Integer = CInt(path.Count / maxPoints)
+		' The stride is rounded up so no more than maxPoints are kept. For example, 2500 points
+		' with maxPoints 1000 gives 2.5, which rounds up to a stride of 3 and keeps 834 points.
+		Dim step1 As Integer = CInt(Math.Ceiling(path.Count / maxPoints))
 		For i As Integer = 0 To path.Count - 1 Step step1
 			result.Add(path.Item(i))
 		Next
@@ -184,14 +184,13 @@ Public Class gpxTrack
 			Return Me
 		End If
 		Dim result As New gpxTrack(name)
-		' For example, 3000 points with maxPoints 1000 gives a stride of 3, which keeps indices 0,
-		' 3 and so on up to 2997.
-		Dim step1 As Integer = CInt(path.Count / maxPoints)
-		For i As Integer = 0 To path.Count - 1 Step step1
+		' For example, 3000 points with maxPoints 1000 gives a stride of 4, which keeps indices 0,
+		' 4 and so on up to 2996.
+		Dim step1 As Integer = CInt(Math.Ceiling((path.Count - 1) / Math.Max(maxPoints - 1, 1)))
+		For i As Integer = 0 To path.Count - 2 Step step1
 			result.addCoordinate(path.Item(i))
 		Next
-		' The final point is always added so the thinned track ends where the real one does. If
-		' the stride already reached the last index, that point appears twice.
+		' The final point is always added once so the thinned track ends where the real one does.
 		result.addCoordinate(path.Item(path.Count - 1))
 		Return result
 	End Function
