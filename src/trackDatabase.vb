@@ -140,11 +140,11 @@ Public Class TrackDatabase
                 ' searchRadius wide.
                 Dim vert As Double = options.fromCoordinate.calc_vertical_movement(options.searchRadius / 2)
                 Dim horz = options.fromCoordinate.calc_horizontal_movement(options.searchRadius / 2)
-                sqSelect.Append(" AND (T.STARTX BETWEEN @MINSTARTX AND @MAXSTARTX) AND (T.STARTY BETWEEN @MINSTARTY AND @MAXSTARTY) ")
-                sqCmd.Parameters.AddWithValue("@MINSTARTX", options.fromCoordinate.longitude - horz)
-                sqCmd.Parameters.AddWithValue("@MAXSTARTX", options.fromCoordinate.longitude + horz)
-                sqCmd.Parameters.AddWithValue("@MINSTARTY", options.fromCoordinate.latitude - vert)
-                sqCmd.Parameters.AddWithValue("@MAXSTARTY", options.fromCoordinate.latitude + vert)
+                sqSelect.Append(" AND (T.STARTX BETWEEN @MINFROMX AND @MAXFROMX) AND (T.STARTY BETWEEN @MINFROMY AND @MAXFROMY) ")
+                sqCmd.Parameters.AddWithValue("@MINFROMX", options.fromCoordinate.longitude - horz)
+                sqCmd.Parameters.AddWithValue("@MAXFROMX", options.fromCoordinate.longitude + horz)
+                sqCmd.Parameters.AddWithValue("@MINFROMY", options.fromCoordinate.latitude - vert)
+                sqCmd.Parameters.AddWithValue("@MAXFROMY", options.fromCoordinate.latitude + vert)
             End If
 
             If options.checkTo Then
@@ -183,18 +183,18 @@ Public Class TrackDatabase
                         sqCmd.Parameters.AddWithValue("@LNG_MIN", options.routeBounds.getMinLon)
                         sqCmd.Parameters.AddWithValue("@LNG_MAX", options.routeBounds.getMaxLon)
                     Case SearchParameters.routeBoundMethod.START_ONLY
-                        sqSelect.Append(" AND (T.STARTX BETWEEN @MINSTARTX AND @MAXSTARTX) AND (T.STARTY BETWEEN @MINSTARTY AND @MAXSTARTY) ")
+                        sqSelect.Append(" AND (T.STARTX BETWEEN @MINBOUNDSTARTX AND @MAXBOUNDSTARTX) AND (T.STARTY BETWEEN @MINBOUNDSTARTY AND @MAXBOUNDSTARTY) ")
                         ' Y columns hold latitude and X columns hold longitude.
-                        sqCmd.Parameters.AddWithValue("@MINSTARTY", options.routeBounds.getMinLat)
-                        sqCmd.Parameters.AddWithValue("@MAXSTARTY", options.routeBounds.getMaxLat)
-                        sqCmd.Parameters.AddWithValue("@MINSTARTX", options.routeBounds.getMinLon)
-                        sqCmd.Parameters.AddWithValue("@MAXSTARTX", options.routeBounds.getMaxLon)
+                        sqCmd.Parameters.AddWithValue("@MINBOUNDSTARTY", options.routeBounds.getMinLat)
+                        sqCmd.Parameters.AddWithValue("@MAXBOUNDSTARTY", options.routeBounds.getMaxLat)
+                        sqCmd.Parameters.AddWithValue("@MINBOUNDSTARTX", options.routeBounds.getMinLon)
+                        sqCmd.Parameters.AddWithValue("@MAXBOUNDSTARTX", options.routeBounds.getMaxLon)
                     Case SearchParameters.routeBoundMethod.END_ONLY
-                        sqSelect.Append(" AND (T.STOPX BETWEEN @MINSTOPX AND @MAXSTOPX) AND (T.STOPY BETWEEN @MINSTOPY AND @MAXSTOPY) ")
-                        sqCmd.Parameters.AddWithValue("@MINSTOPY", options.routeBounds.getMinLat)
-                        sqCmd.Parameters.AddWithValue("@MAXSTOPY", options.routeBounds.getMaxLat)
-                        sqCmd.Parameters.AddWithValue("@MINSTOPX", options.routeBounds.getMinLon)
-                        sqCmd.Parameters.AddWithValue("@MAXSTOPX", options.routeBounds.getMaxLon)
+                        sqSelect.Append(" AND (T.STOPX BETWEEN @MINBOUNDSTOPX AND @MAXBOUNDSTOPX) AND (T.STOPY BETWEEN @MINBOUNDSTOPY AND @MAXBOUNDSTOPY) ")
+                        sqCmd.Parameters.AddWithValue("@MINBOUNDSTOPY", options.routeBounds.getMinLat)
+                        sqCmd.Parameters.AddWithValue("@MAXBOUNDSTOPY", options.routeBounds.getMaxLat)
+                        sqCmd.Parameters.AddWithValue("@MINBOUNDSTOPX", options.routeBounds.getMinLon)
+                        sqCmd.Parameters.AddWithValue("@MAXBOUNDSTOPX", options.routeBounds.getMaxLon)
 
                     Case SearchParameters.routeBoundMethod.ANY
 
