@@ -41,7 +41,7 @@ Public Class updateChecker
     Private Function getCurrentVersion() As Double
         ' The version is packed into one number, e.g. Major 6, Minor 2, Revision 3 gives 6 + 0.2 +
         ' 0.03 = 6.23.
-        Return Reflection.Assembly.GetExecutingAssembly.GetName().Version.Major + 0.1 * Reflection.Assembly.GetExecutingAssembly.GetName().Version.Minor + 0.01 * Reflection.Assembly.GetEntryAssembly.GetName().Version.Revision
+        Return Reflection.Assembly.GetExecutingAssembly.GetName().Version.Major + 0.1 * Reflection.Assembly.GetExecutingAssembly.GetName().Version.Minor + 0.01 * Reflection.Assembly.GetExecutingAssembly.GetName().Version.Revision
     End Function
 
     Private Sub bgDownloader_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgDownloader.RunWorkerCompleted
