@@ -138,13 +138,13 @@ Partial Public Class frmPhysicalmeasuring
                 ' Convert the relative distance to a relative percentage
                 ' Get the angle that represents the imaged width
                 If optHorizontal.Checked Then
-                    Dim fovX As Double = getValue(inpHorizontalFOV)
+                    Dim fovX As Double = getFovX()
                     ' This is the real-world width or height the photo covers at the given
                     ' distance: crop/100 × 2 × tan(FOV/2) × distance. With a 60° FOV, 100% crop
                     ' and 10 m, that is 2 × tan(30°) × 10 ≈ 11.55 m.
                     angleToMove = horCrop / 100 * Math.Tan(((fovX / 2) * Math.PI) / 180) * distanceM * 2
                 Else
-                    Dim fovY As Double = getValue(inpVerticalFOV)
+                    Dim fovY As Double = getFovY()
                     angleToMove = verCrop / 100 * Math.Tan(((fovY / 2) * Math.PI) / 180) * distanceM * 2
                 End If
 
