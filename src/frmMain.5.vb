@@ -417,9 +417,10 @@ Partial Public Class frmMain
         ' to whole pixels.
         Dim stringSizeRectangle As Rectangle = New Rectangle(0, 0, strSize.Width, strSize.Height)
         ' Draw rectangle behind text
-        e.Graphics.FillRectangle(New SolidBrush(Color.Black), stringSizeRectangle)
+        e.Graphics.FillRectangle(Brushes.Black, stringSizeRectangle)
         ' Draw text
         e.Graphics.DrawString(message, font, Brushes.Yellow, New Point(0, 0))
+        font.Dispose()
     End Sub
 
     Private Sub boxPreview_Paint(sender As Object, e As PaintEventArgs) Handles boxPreview.Paint
