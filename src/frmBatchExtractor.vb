@@ -390,10 +390,11 @@ Public Class frmBatchExtractor
                         ' The map file is loadedPhotos serialized as XML in UTF-8. loadMapXML
                         ' reads it back with the same type, so changing the public members of
                         ' PhotoInfo changes the file format.
-                        Dim writer As New System.IO.StreamWriter(.FileName, False, System.Text.Encoding.UTF8)
-                        Dim serializer As New System.Xml.Serialization.XmlSerializer(Me.loadedPhotos.GetType)
-                        serializer.Serialize(writer, Me.loadedPhotos)
-                        writer.Close()
+                        Using writer As New System.IO.StreamWriter(.FileName, False, System.Text.Encoding.UTF8)
+                            Dim serializer As New System.Xml.Serialization.XmlSerializer(Me.loadedPhotos.GetType)
+                            serializer.Serialize(writer, Me.loadedPhotos)
+                            writer.Close()
+                        End Using
                         MsgBox("The file has been saved", MsgBoxStyle.Information, "Mapfile saved")
                     End If
                 End With
@@ -405,14 +406,15 @@ Public Class frmBatchExtractor
 
     Private Function loadMapXML(ByVal filename As String) As List(Of PhotoInfo)
         Try
-            Dim reader As New System.IO.StreamReader(filename, System.Text.Encoding.UTF8)
-            Dim results As New List(Of PhotoInfo)
-            ' Must use the same type as the serializer in cmdSaveMap_Click, or saved map files no
-            ' longer parse.
-            Dim deserializer As New System.Xml.Serialization.XmlSerializer(Me.loadedPhotos.GetType)
-            results = DirectCast(deserializer.Deserialize(reader), List(Of PhotoInfo))
-            reader.Close()
-            Return results
+            Using reader As New System.IO.StreamReader(filename, System.Text.Encoding.UTF8)
+                Dim results As New List(Of PhotoInfo)
+                ' Must use the same type as the serializer in cmdSaveMap_Click, or saved map files no
+                ' longer parse.
+                Dim deserializer As New System.Xml.Serialization.XmlSerializer(Me.loadedPhotos.GetType)
+                results = DirectCast(deserializer.Deserialize(reader), List(Of PhotoInfo))
+                reader.Close()
+                Return results
+            End Using
         Catch ex As Exception
             MsgBox("Error! Unable to parse the map file: " & ex.Message, MsgBoxStyle.Critical, ".PGE9 Parsing error")
             ' Nothing tells the caller that parsing failed. cmdMap_Click then treats the result as
