@@ -41,6 +41,15 @@ Public Class PhotoReadingTests
         Assert.Null(photo.direction)
         Assert.Equal(New Date(2020, 1, 2, 3, 4, 5), photo.exifDate)
 
+        ' with decoding of DJI drone directions on, a photo without any direction still has none
+        Dim decodeDIJ As Boolean = Global.PGE.My.Settings.decodeDIJ
+        Try
+            Global.PGE.My.Settings.decodeDIJ = True
+            Assert.Null(PhotoInfo.readFromFile(dataFile("no_gps.jpg"), PhotoInfo.exceptionHandler.RETHROW).direction)
+        Finally
+            Global.PGE.My.Settings.decodeDIJ = decodeDIJ
+        End Try
+
         Dim notAPhoto As String = Path.GetTempFileName()
         Try
             File.WriteAllText(notAPhoto, "not a jpeg")

@@ -118,4 +118,18 @@ Public Class RenamerTests
         Assert.All(photos, Sub(p) Assert.True(File.Exists(p.FileName)))
     End Sub
 
+    <Fact>
+    Public Sub CounterMask_ASingleOtherBraceIsRefused_DoubledBracesPreviewAsTheRenamerNames()
+        Using frm As New frmConfigCounter
+            frm.Show()
+            frm.inpMask.Text = "N{SEQ}_{"
+            Assert.False(frm.cmdOk.Enabled)
+            Assert.NotEmpty(frm.EP.GetError(frm.inpMask))
+
+            frm.inpMask.Text = "N{SEQ}_{{x}}"
+            Assert.True(frm.cmdOk.Enabled)
+            Assert.Equal("N010_{x}", frm.lstPreview.Items(0).SubItems(1).Text) ' as String.Format makes it for the renamer
+        End Using
+    End Sub
+
 End Class

@@ -118,6 +118,48 @@ Public Class TrackDatabaseTests
         Assert.Empty(search(onLine))
     End Sub
 
+    <Fact>
+    Public Sub TwoTracksOfOneDay_ListShowsHoursBeyondADay_StatisticsCountBoth()
+        ' a second file with two walks of one day, the second lasting 25 h; indexed, then removed again
+        Dim extra As String = Path.Combine(data.folder, "extra")
+        write(Path.Combine(extra, "2022.03.01.gpx"), line("Day Walk", IndexedFolder.start, 180, 100, 11, New Date(2022, 3, 1, 10, 0, 0), 60),
+              line("Day Walk Long", IndexedFolder.start, 180, 100, 26, New Date(2022, 3, 1, 12, 0, 0), 3600))
+        IndexedFolder.runImporter(data.folder)
+        Try
+            Using frm As New frmTrackDatabase With {.getBounds = Function() (New coordinate(80, -170), New coordinate(-80, 170))}
+                frm.chkSynMainScreen.Checked = False
+                frm.Show()
+                frm.lstFilterOptions.SetItemChecked(5, True)
+                frm.inpTrackName.Text = "Day Walk"
+                frm.cmdSearch.PerformClick()
+                Dim deadline As Date = Now.AddSeconds(20)
+                Do Until frm.lblStatus.Text.EndsWith("results found") OrElse Now > deadline
+                    Application.DoEvents()
+                Loop
+                Dim rows = Enumerable.Range(0, frm.lstTracks.VirtualListSize).Select(Function(i) frm.lstTracks.Items(i)).OrderBy(Function(r) r.SubItems(4).Text)
+                Assert.Equal({"00:10:00", "25:00:00"}, rows.Select(Function(r) r.SubItems(2).Text))
+
+                ' Statistics (GPX mode) counts every track, not every start day
+                Dim summary As String = Nothing
+                Using tmr As New Timer With {.Interval = 100}
+                    AddHandler tmr.Tick, Sub()
+                                             For Each stats In Application.OpenForms.OfType(Of frmPhotoStatistics).ToList
+                                                 summary = stats.lblSummary.Text
+                                                 stats.Close()
+                                             Next
+                                         End Sub
+                    tmr.Start()
+                    frm.mnuStatistics.PerformClick()
+                End Using
+                Assert.Equal("total: 2", summary)
+                frm.Close()
+            End Using
+        Finally
+            Directory.Delete(extra, True)
+            IndexedFolder.runImporter(data.folder)
+        End Try
+    End Sub
+
     ' Settings > GPX Database enabled on a folder, then Ok, while the photo-track folder of the
     ' GPX Tracks page does not exist; message boxes are closed and counted.
     Private Shared Function pressOk(folder As String) As (result As DialogResult, messages As Integer, marker As String)
