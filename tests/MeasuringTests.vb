@@ -145,9 +145,71 @@ Public Class MeasuringTests
             Next
             Assert.Equal({4.5 & " x " & 1.5, 0.5 & " x " & 1.75}, sizes)
 
+            ' The size unit menu opens as a click on the unit label opens it; cm and back to m keeps the size.
+            For Each unit In {"Centimeter (cm)", "&Meter (m)"}
+                GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm.lblLinkObjectSize, {New LinkLabelLinkClickedEventArgs(frm.lblLinkObjectSize.Links(0))})
+                frm.conDistanceOptions.Items.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = unit).PerformClick()
+            Next
+            frm.conDistanceOptions.Close()
+            Assert.Equal(0.5 & " x " & 1.75, frm.inpReferenceWidth.Text & " x " & frm.inpReferenceHeight.Text)
+
             frm.conDistanceHorizon.Tag = frm.inpReferenceDistance
             frm.mnuDistanceToHorizon.PerformClick()
-            Assert.Equal(Math.Round(Math.Sqrt((6378137 + 120.0) ^ 2 - 6378137.0 ^ 2) / 1000, 2).ToString, frm.inpReferenceDistance.Text)
+            Dim horizon As Double = Math.Round(Math.Sqrt((6378137 + 120.0) ^ 2 - 6378137.0 ^ 2) / 1000, 2)
+            Assert.Equal(horizon.ToString, frm.inpReferenceDistance.Text)
+            ' "Increase distance > 50 m" adds 50 m, here in km.
+            frm.IncreaseDistanceToolStripMenuItem.DropDownItems(0).PerformClick()
+            Assert.Equal(Math.Round(horizon + 0.05, 2).ToString, frm.inpReferenceDistance.Text)
+            frm.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheToolOpenedWithoutAPhotoOpensTheSensorDatabaseAndLoadsADroppedPhotoAfterAFailedOne()
+        Dim broken As String = Path.Combine(Path.GetTempPath(), "broken_" & Guid.NewGuid.ToString("N") & ".jpg")
+        File.WriteAllText(broken, "not an image")
+        Dim closed As New List(Of String)
+        Try
+            Using frm As New frmPhysicalmeasuring, tmr As New Timer With {.Interval = 100}
+                AddHandler tmr.Tick, Sub()
+                                         For Each box In Application.OpenForms.OfType(Of Form).Where(Function(f) f IsNot frm AndAlso f.Visible).ToList
+                                             closed.Add(box.Text)
+                                             box.Close()
+                                         Next
+                                     End Sub
+                frm.Show()
+                tmr.Start()
+                ' The sensor database opens although no photo is loaded.
+                frm.mnuSensorDatabase.PerformClick()
+                Dim drop = Sub(file As String) GetType(Form).GetMethod("OnDragDrop", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm,
+                    {New DragEventArgs(New DataObject(DataFormats.FileDrop, {file}), 0, 0, 0, DragDropEffects.All, DragDropEffects.All)})
+                drop(broken)
+                waitFor(Function() closed.Count = 2)
+                drop(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "PhotoDatabase", "near.jpg"))
+                waitFor(Function() frm.imgPreview.Image IsNot Nothing OrElse closed.Count > 2)
+                Assert.Equal({"Camera Database", "Error while loading image"}, closed)
+                Assert.NotNull(frm.imgPreview.Image)
+                frm.Close()
+            End Using
+        Finally
+            File.Delete(broken)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheSpeedCalculatorLeavesItsResultWhenTheFrameRateOrSpeedIsMissing()
+        ' As the measuring tool opens it: distance unit m, 10 km/h; distance is calculated from 1 hour.
+        Using frm As New frmCalculateSpeed With {.defaultUnit = "m", .defaultSpeed = "10", .isMetric = True}
+            frm.Show()
+            Assert.Equal("10000", frm.inpDistance.Text)
+            ' Frames without a frame rate give no time.
+            frm.cmbTimeUnits.Text = "frames"
+            Assert.Equal("10000", frm.inpDistance.Text)
+            ' Time from a speed of 0.
+            frm.cmbTimeUnits.Text = "seconds"
+            frm.optTime.Checked = True
+            frm.inpSpeed.Text = "0"
+            Assert.Equal("1", frm.inpTime.Text)
             frm.Close()
         End Using
     End Sub
