@@ -214,4 +214,117 @@ Public Class MainWindowTests
         Assert.False(main.mnuPreviewImage.Checked)
         Assert.False(Global.PGE.My.Settings.showPicture)
     End Sub
+
+    <Fact>
+    Public Sub ThePreviewShowsThePhotoSelectedWhileTheLastPreviewWasLoading()
+        useWindowsFormsContext()
+        Dim showPicture As Boolean = Global.PGE.My.Settings.showPicture
+        Global.PGE.My.Settings.showPicture = True
+        Dim wide As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "Photo", "gps_south_east.jpg") ' 64x48
+        main.externalLoader(wide)
+        pumpUntil(Function() photos.Count = 1)
+        main.externalLoader(near) ' 8x8
+        pumpUntil(Function() photos.Count = 2)
+        Dim loader = field(Of ComponentModel.BackgroundWorker)("bgImageLoader")
+        pumpUntil(Function() Not loader.IsBusy)
+
+        ' A click on the wide photo, then on the square one before the first preview has come back.
+        For Each index In {photos.FindIndex(Function(p) p.FileName = wide), photos.FindIndex(Function(p) p.FileName = near)}
+            main.lstPhotoExplorer.SelectedIndices.Clear()
+            main.lstPhotoExplorer.SelectedIndices.Add(index)
+            call_("tmrListSelectionActions_Tick", Nothing, EventArgs.Empty)
+        Next
+        pumpUntil(Function() Not loader.IsBusy)
+
+        Assert.Equal(near, main.passSelectedPhoto.FileName)
+        Global.PGE.My.Settings.showPicture = showPicture
+        Assert.Equal(1.0, main.boxPreview.Image.Width / main.boxPreview.Image.Height, 2) ' square near.jpg, not the 4:3 one
+    End Sub
+
+    <Fact>
+    Public Sub APhotoRefusedAt5000OpenPhotosLeavesTheMapLoaderAvailable()
+        useWindowsFormsContext()
+        Dim open As Photo_Collection = field(Of Photo_Collection)("mapData")
+        open.mapData.AddRange(Enumerable.Repeat(PhotoInfo.readFromFile(near, PhotoInfo.exceptionHandler.RETHROW), 5000))
+
+        ' The refusal is reported in a message box; then a new Batch Extractor asks the map whether it may load.
+        Dim boxes As Integer = 0, canLoad As Boolean? = Nothing
+        Using closer As New Timer With {.Interval = 200}
+            AddHandler closer.Tick, Sub()
+                                        For Each box In Application.OpenForms.OfType(Of Form).Where(Function(f) f IsNot main).ToList
+                                            If TypeOf box Is frmBatchExtractor Then canLoad = CType(box, frmBatchExtractor).MapCanLoadItems()
+                                            boxes += 1
+                                            box.Close()
+                                        Next
+                                    End Sub
+            closer.Start()
+            main.externalLoader(far)
+            pumpUntil(Function() boxes = 1)
+            call_("mnuBatchExtractor_Click", Nothing, EventArgs.Empty) ' "view the opened photos?" is closed: a new batch
+        End Using
+
+        Assert.Equal(5000, photos.Count)
+        Assert.True(canLoad)
+        open.mapData.Clear()
+    End Sub
+
+    <Fact>
+    Public Sub TheElevationPlotIsLabelledInTheUnitItsHeightsArePlottedIn()
+        useWindowsFormsContext()
+        Dim settings = Global.PGE.My.Settings
+        Dim metric As Boolean = settings.unit_metric, inMeter As Boolean = settings.elevationInMeter
+        settings.unit_metric = True       ' distances in km
+        settings.elevationInMeter = False ' elevations in ft
+        main.externalLoader(near) ' 120 m
+        pumpUntil(Function() photos.Count = 1)
+
+        Dim height As Double, title As String = Nothing
+        Using closer As New Timer With {.Interval = 200}
+            AddHandler closer.Tick, Sub()
+                                        For Each plot In Application.OpenForms.OfType(Of frmElevationPlot).ToList
+                                            height = plot.graph.Series.Single.Points.Single.YValues(0)
+                                            title = plot.graph.ChartAreas("ChartArea1").AxisY.Title
+                                            plot.Close()
+                                        Next
+                                    End Sub
+            closer.Start()
+            main.mnuAltitudeGraph.PerformClick()
+        End Using
+        settings.unit_metric = metric
+        settings.elevationInMeter = inMeter
+
+        Assert.Equal("Elevation (ft)", title)
+        Assert.Equal(393.7, height, 2)
+    End Sub
+
+    <Fact>
+    Public Sub TheFullScreenViewerZoomsALargePhotoShownAfterASmallOne()
+        useWindowsFormsContext()
+        Dim large As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".jpg")
+        Using bitmap As New Bitmap(2400, 1800)
+            bitmap.Save(large, Imaging.ImageFormat.Jpeg)
+        End Using
+        main.externalLoader(near) ' 8x8
+        pumpUntil(Function() photos.Count = 1)
+        field(Of Photo_Collection)("mapData").addPhoto(PhotoInfo.readFromFile(large, PhotoInfo.exceptionHandler.IGNORE))
+
+        ' Once the small photo is shown and the large one prefetched, Right browses to it.
+        Dim shownAs As String = Nothing
+        Using browser As New Timer With {.Interval = 100}
+            AddHandler browser.Tick, Sub()
+                                         For Each viewer In Application.OpenForms.OfType(Of frmFullScreenViewer).ToList
+                                             If viewer.picBox.Image?.Width = 8 AndAlso Not viewer.backgroundFetcher.IsBusy Then
+                                                 GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(viewer, {New KeyEventArgs(Keys.Right)})
+                                                 If viewer.picBox.Image.Width = 2400 Then shownAs = viewer.picBox.SizeMode.ToString
+                                                 viewer.Close()
+                                             End If
+                                         Next
+                                     End Sub
+            browser.Start()
+            main.mnuFullScreenViewer.PerformClick()
+        End Using
+
+        Assert.Equal("Zoom", shownAs) ' not cropped at natural size
+        File.Delete(large)
+    End Sub
 End Class
