@@ -739,7 +739,7 @@ Public Class MapControl
     ''' <summary>
     ''' Returns the larger of the visible width and height, in km.
     ''' </summary>
-    Public Function getSmallestMapSize() As Double
+    Public Function getLargestMapSize() As Double
         Dim mWidth As Double = getMapWidth
         Dim mHight As Double = getMapHight
 

@@ -115,7 +115,7 @@ Partial Public Class frmMain
         Using mSearchWindow As frmDatabase = New frmDatabase
             mSearchWindow.MapCanLoadItems = Function() mapLoaderIsAvaiable
             With mSearchWindow
-                Dim originalMapSize As Double = OSM.getSmallestMapSize()
+                Dim originalMapSize As Double = OSM.getLargestMapSize()
                 .activateClutterMap = AddressOf OSM.activateClutterMap
                 .getMapWidth = AddressOf OSM.getMapWidth
                 .usePolygonMode = True
@@ -156,7 +156,7 @@ Partial Public Class frmMain
                 ' A lambda, so map loader availability is read on each call from the search
                 ' window, not once when the window opens.
                 .MapCanLoadItems = Function() mapLoaderIsAvaiable
-                Dim originalMapSize As Double = OSM.getSmallestMapSize()
+                Dim originalMapSize As Double = OSM.getLargestMapSize()
                 Debug.print("Smallest size of the map is {0} km. We resize it to {1}", originalMapSize, originalMapSize * 0.7)
                 .activateClutterMap = AddressOf OSM.activateClutterMap
                 .getMapWidth = AddressOf OSM.getMapWidth
@@ -164,7 +164,7 @@ Partial Public Class frmMain
                     ' A fixed 0.05 km radius is used when the caller asked for the exact spot.
                     .defaultZoomKM = 0.05
                 Else
-                    ' Search radius is half of 70% of the smallest map dimension, rounded to 0.1
+                    ' Search radius is half of 70% of the larger map dimension, rounded to 0.1
                     ' km. For example, a 10 km map gives 0.5 * 10 * 0.7 = 3.5 km.
                     .defaultZoomKM = Math.Round(0.5 * originalMapSize * 0.7, 1)
                 End If
