@@ -838,17 +838,16 @@ Public Class MapControl
             ' Metres divided by metres per pixel at the centre latitude. It uses the OpenStreetMap
             ' (Web Mercator) projection whatever provider is active.
             Dim radiusInPixels As Double = (minRadiusKm * 1000) / GMapProviders.OpenStreetMap.Projection.GetGroundResolution(zoomLevel, myMap.Position.Lat)
-            ' Despite their names, these two hold the view height and width in km.
-            Dim Dimension1_InPixels As Double = myMap.Height * GMapProviders.OpenStreetMap.Projection.GetGroundResolution(zoomLevel, myMap.Position.Lat) / 1000
-            Dim Dimension2_InPixels As Double = myMap.Width * GMapProviders.OpenStreetMap.Projection.GetGroundResolution(zoomLevel, myMap.Position.Lat) / 1000
+            Dim viewHeightKm As Double = myMap.Height * GMapProviders.OpenStreetMap.Projection.GetGroundResolution(zoomLevel, myMap.Position.Lat) / 1000
+            Dim viewWidthKm As Double = myMap.Width * GMapProviders.OpenStreetMap.Projection.GetGroundResolution(zoomLevel, myMap.Position.Lat) / 1000
 
             ' Zooms out while the diameter exceeds the smaller view side, zooms in while it is
             ' under half of it, and stops in between. Example: a 1 km radius at latitude 52 and
             ' zoom 15 is about 1000 / 2.94 ≈ 340 px. The 680 px diameter fits a 600×800 view only
             ' after one step out, to zoom 14.
-            If radiusInPixels * 2 > Math.Min(myMap.Height, myMap.Width) OrElse minRadiusKm * 2 > Math.Min(Dimension1_InPixels, Dimension2_InPixels) Then ' Check if the radius fits in both dimensions
+            If radiusInPixels * 2 > Math.Min(myMap.Height, myMap.Width) OrElse minRadiusKm * 2 > Math.Min(viewHeightKm, viewWidthKm) Then ' Check if the radius fits in both dimensions
                 zoomLevel -= 1
-            ElseIf radiusInPixels * 2 < Math.Min(myMap.Height, myMap.Width) / 2 AndAlso minRadiusKm * 2 < Math.Min(Dimension1_InPixels, Dimension2_InPixels) / 2 Then ' Optionally, adjust zoom in for better visualization if too small
+            ElseIf radiusInPixels * 2 < Math.Min(myMap.Height, myMap.Width) / 2 AndAlso minRadiusKm * 2 < Math.Min(viewHeightKm, viewWidthKm) / 2 Then ' Optionally, adjust zoom in for better visualization if too small
                 zoomLevel += 1
             Else
                 Exit Do
