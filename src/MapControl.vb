@@ -975,13 +975,13 @@ Public Class MapControl
     ' Function to calculate the endpoint of the sun path
     Private Function CalculateEndPoint(startPoint As PointLatLng, bearing As Double, distanceKm As Double) As PointLatLng
         Dim radiusEarthKm As Double = 6371.01 ' Average radius of the Earth in Kilometers
-        Dim dRad As Double = DegreesToRadians(bearing)
+        Dim bearingRad As Double = DegreesToRadians(bearing)
         Dim lat1Rad As Double = DegreesToRadians(startPoint.Lat)
         Dim lon1Rad As Double = DegreesToRadians(startPoint.Lng)
 
         Dim lat2Rad As Double = Math.Asin(Math.Sin(lat1Rad) * Math.Cos(distanceKm / radiusEarthKm) +
-                                   Math.Cos(lat1Rad) * Math.Sin(distanceKm / radiusEarthKm) * Math.Cos(dRad))
-        Dim lon2Rad As Double = lon1Rad + Math.Atan2(Math.Sin(dRad) * Math.Sin(distanceKm / radiusEarthKm) * Math.Cos(lat1Rad),
+                                   Math.Cos(lat1Rad) * Math.Sin(distanceKm / radiusEarthKm) * Math.Cos(bearingRad))
+        Dim lon2Rad As Double = lon1Rad + Math.Atan2(Math.Sin(bearingRad) * Math.Sin(distanceKm / radiusEarthKm) * Math.Cos(lat1Rad),
                                               Math.Cos(distanceKm / radiusEarthKm) - Math.Sin(lat1Rad) * Math.Sin(lat2Rad))
 
         Dim lat2 As Double = RadiansToDegrees(lat2Rad)
