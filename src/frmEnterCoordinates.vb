@@ -117,9 +117,9 @@ Public Class frmEnterCoordinates
     End Function
 
     ''' <summary>
-    ''' Despite its name, this handles Navigate To. It raises the event and keeps the form open.
+    ''' Raises browseToCoordinates on valid input and keeps the form open.
     ''' </summary>
-    Private Sub cmdOk_Click(sender As Object, e As EventArgs) Handles cmdNavigateTo.Click
+    Private Sub cmdNavigateTo_Click(sender As Object, e As EventArgs) Handles cmdNavigateTo.Click
         If inputsAreValid() Then
             RaiseEvent browseToCoordinates(selectedLocation)
         End If
@@ -400,7 +400,7 @@ Public Class frmEnterCoordinates
     ''' <summary>
     ''' The form closes with OK only on valid input, leaving the result in selectedLocation.
     ''' </summary>
-    Private Sub cmdOk_Click_1(sender As Object, e As EventArgs) Handles cmdOk.Click
+    Private Sub cmdOk_Click(sender As Object, e As EventArgs) Handles cmdOk.Click
         If inputsAreValid() Then
             DialogResult = Windows.Forms.DialogResult.OK
         End If
