@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Sun position math. All angles are in radians, and day counts are days from the J2000 epoch as
-''' returned by toJulian.
+''' returned by toDays.
 ''' </summary>
 Public Class SunCalc
     Private rad As Double = Math.PI / 180
@@ -92,10 +92,9 @@ Public Class SunCalc
     End Sub
 
     ''' <summary>
-    ''' OADate 0 falls at Julian day 2415018.5, so this returns days from J2000 rather than a Julian
-    ''' day. An OADate of 36526.5 gives 0.
+    ''' Days from J2000. OADate 0 falls at Julian day 2415018.5, so an OADate of 36526.5 gives 0.
     ''' </summary>
-    Public Function toJulian(curDate As DateTime) As Double
+    Public Function toDays(curDate As DateTime) As Double
         Return curDate.ToOADate + 2415018.5 - J2000
     End Function
 

@@ -494,12 +494,12 @@ Partial Public Class frmMain
             utcTime = convertToUTC(exifTime, timezone)
             Dim mySunCalc As SunCalc
             mySunCalc = New SunCalc
-            Dim julianday As Double
+            Dim days As Double
             Dim azimuth As Double
             Dim altitude As Double
-            julianday = mySunCalc.toJulian(utcTime)
+            days = mySunCalc.toDays(utcTime)
             ' A missing latitude or longitude is taken as 0.
-            mySunCalc.getPosition(julianday, selectedPhoto.latitude.GetValueOrDefault(), selectedPhoto.longitude.GetValueOrDefault(), azimuth, altitude)
+            mySunCalc.getPosition(days, selectedPhoto.latitude.GetValueOrDefault(), selectedPhoto.longitude.GetValueOrDefault(), azimuth, altitude)
             ' getPosition returns radians, the azimuth counted from the south; they are converted
             ' to degrees, the azimuth to a compass bearing, for display and for the beam.
             azimuth = azimuth*180/Math.PI + 180

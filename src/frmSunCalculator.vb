@@ -20,7 +20,7 @@ Public Class frmSunCalculator
     ''' </summary>
     Friend Shared Sub getSunPosition(utcTime As Date, latitude As Double, longitude As Double, ByRef azimuth As Double, ByRef altitude As Double)
         Dim mySunCalc As New SunCalc
-        mySunCalc.getPosition(mySunCalc.toJulian(utcTime), latitude, longitude, azimuth, altitude)
+        mySunCalc.getPosition(mySunCalc.toDays(utcTime), latitude, longitude, azimuth, altitude)
         azimuth = azimuth * 180 / Math.PI + 180
         altitude = altitude * 180 / Math.PI
     End Sub

@@ -6,7 +6,7 @@ Public Class SunCalcTests
     Private Shared Function position(utc As Date, lat As Double, lng As Double) As (azimuth As Double, altitude As Double)
         Dim calc As New SunCalc
         Dim az, alt As Double
-        calc.getPosition(calc.toJulian(utc), lat, lng, az, alt)
+        calc.getPosition(calc.toDays(utc), lat, lng, az, alt)
         Return (az * 180 / Math.PI, alt * 180 / Math.PI)
     End Function
 
