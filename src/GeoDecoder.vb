@@ -43,8 +43,8 @@ Public Class GeoDecoder
         ' Keys are fixed to six decimals with a dot, so 40.7142241 and 40.7142244 both become
         ' "40.714224" and share one entry. addToCache and the file must use this same format or
         ' lookups never match.
-        Dim latLatposition As String = String.Format(nfi, "{0:0.000000}", latitude)
-        Dim latLongposition As String = String.Format(nfi, "{0:0.000000}", longitude)
+        Dim latitudeKey As String = String.Format(nfi, "{0:0.000000}", latitude)
+        Dim longitudeKey As String = String.Format(nfi, "{0:0.000000}", longitude)
 
         ' check if cache is already loaded:
 
@@ -57,7 +57,7 @@ Public Class GeoDecoder
             End If
 
             For Each cacheEntry As GeoCache In cache
-                If cacheEntry.latitude = latLatposition And cacheEntry.longitude = latLongposition Then
+                If cacheEntry.latitude = latitudeKey And cacheEntry.longitude = longitudeKey Then
                     Return cacheEntry.address
                 End If
             Next
@@ -70,11 +70,11 @@ Public Class GeoDecoder
         ' convert latitude/longitude to string
         Dim nfi = New System.Globalization.NumberFormatInfo
         nfi.NumberDecimalSeparator = "."
-        Dim latLatposition As String = String.Format(nfi, "{0:0.000000}", latitude)
-        Dim latLongposition As String = String.Format(nfi, "{0:0.000000}", longitude)
+        Dim latitudeKey As String = String.Format(nfi, "{0:0.000000}", latitude)
+        Dim longitudeKey As String = String.Format(nfi, "{0:0.000000}", longitude)
 
         SyncLock GeoDecoder.cacheLock
-            GeoDecoder.cache.Add(New GeoCache(latLatposition, latLongposition, address))
+            GeoDecoder.cache.Add(New GeoCache(latitudeKey, longitudeKey, address))
             GeoDecoder.writeCache()
         End SyncLock
     End Sub
