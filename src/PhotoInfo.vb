@@ -582,20 +582,20 @@ Public Class PhotoInfo
             Dim directionSectionisFound = False
             Dim direction As Double
 
-            Dim machinaOffset As Integer = 2
+            Dim entriesOffset As Integer = 2
 
             ' The first Int16 of the makernote is the entry count, and entries follow from offset
             ' 2 at 12 bytes each: tag, type, byte count, then a 4-byte value field. A makernote
             ' shorter than 2 bytes reads as count 0, so the loop never runs.
             For x = 0 To PhotoInfo.getInt16(makernote, 0) - 1
 
-                Dim MarkerNumber As Int16 = PhotoInfo.getInt16(makernote, machinaOffset + (x * 12))
-                Dim MarkerDataType As Int16 = PhotoInfo.getInt16(makernote, machinaOffset + (x * 12) + 2)
-                Dim MarkerAmountOfBytesOFData As Int32 = getInt32(makernote, machinaOffset + (x * 12) + 4)
+                Dim MarkerNumber As Int16 = PhotoInfo.getInt16(makernote, entriesOffset + (x * 12))
+                Dim MarkerDataType As Int16 = PhotoInfo.getInt16(makernote, entriesOffset + (x * 12) + 2)
+                Dim MarkerAmountOfBytesOFData As Int32 = getInt32(makernote, entriesOffset + (x * 12) + 4)
                 ' Only values of at most 4 bytes sit inline in the value field, so longer entries
                 ' are skipped rather than followed as offsets.
                 If (MarkerAmountOfBytesOFData <= 4) Then
-                    Dim amount = PhotoInfo.getInt32(makernote, machinaOffset + (x * 12) + 8)
+                    Dim amount = PhotoInfo.getInt32(makernote, entriesOffset + (x * 12) + 8)
 
                     ' Type 2 is the TIFF ASCII type. Tag 1 must read "DJI" once NUL bytes are
                     ' stripped, otherwise the scan stops and no direction is returned.
@@ -603,7 +603,7 @@ Public Class PhotoInfo
                        MarkerNumber = 1 Then
                         ' This part of the code searches for the copyright-section. The ascii-code of "DJI" should be in the data, ending with a 0-value.
 
-                        Dim result() As Byte = PhotoInfo.getBytes(makernote, machinaOffset + (x * 12) + 8, 4, True)
+                        Dim result() As Byte = PhotoInfo.getBytes(makernote, entriesOffset + (x * 12) + 8, 4, True)
                         Dim resultString As String = System.Text.Encoding.ASCII.GetString(result).Replace(Chr(0), "")
                         If (resultString = "DJI") Then
                             copyrightSectionIsDJI = True
@@ -616,7 +616,7 @@ Public Class PhotoInfo
                     ElseIf MarkerDataType = 11 AndAlso
                            MarkerNumber = 7 Then
                         ' maybe this short holds the direction-data
-                        direction = getSingle(makernote, machinaOffset + (x * 12) + 8)
+                        direction = getSingle(makernote, entriesOffset + (x * 12) + 8)
                         ' Type 11 is the TIFF single-precision float. The fold maps -90 to 270 and
                         ' 370 to 10, but values below -360 stay negative.
                         direction = (direction + 360) Mod 360
