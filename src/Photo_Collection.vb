@@ -55,21 +55,21 @@ Public Class Photo_Collection
 
     Public Function getMinElevation() As String
         ' Double.MaxValue marks that no photo had an elevation. In that case the result is "N/A".
-        Dim mine As Double = Double.MaxValue
+        Dim minElevation As Double = Double.MaxValue
 
         For Each mPhoto In mapData
             If mPhoto.hasElevation Then
-                If mPhoto.elevation < mine Then
-                    mine = mPhoto.elevation
+                If mPhoto.elevation < minElevation Then
+                    minElevation = mPhoto.elevation
                 End If
             End If
         Next
 
-        If mine < Double.MaxValue Then
+        If minElevation < Double.MaxValue Then
             If My.Settings.elevationInMeter Then
-                Return Math.Round(mine, 3) & " m"
+                Return Math.Round(minElevation, 3) & " m"
             Else
-                Dim unit As PGE.Unit = New PGE.Unit(mine)
+                Dim unit As PGE.Unit = New PGE.Unit(minElevation)
                 Return unit.toFeet(3) & " ft"
             End If
         End If
@@ -79,21 +79,21 @@ Public Class Photo_Collection
 
     Public Function getMaxElevation() As String
         ' Double.MinValue marks that no photo had an elevation. In that case the result is "N/A".
-        Dim maxe As Double = Double.MinValue
+        Dim maxElevation As Double = Double.MinValue
 
         For Each mPhoto In mapData
             If mPhoto.hasElevation Then
-                If mPhoto.elevation > maxe Then
-                    maxe = mPhoto.elevation
+                If mPhoto.elevation > maxElevation Then
+                    maxElevation = mPhoto.elevation
                 End If
             End If
         Next
 
-        If maxe > Double.MinValue Then
+        If maxElevation > Double.MinValue Then
             If My.Settings.elevationInMeter Then
-                Return Math.Round(maxe, 3) & " m"
+                Return Math.Round(maxElevation, 3) & " m"
             Else
-                Dim unit As PGE.Unit = New PGE.Unit(maxe)
+                Dim unit As PGE.Unit = New PGE.Unit(maxElevation)
                 Return unit.toFeet(3) & " ft"
             End If
         End If
