@@ -598,10 +598,10 @@ Partial Public Class frmMain
                 maxPoints = ((trackPoints.getTrack(i).points/totalAmountOfPoints)*1000)
                 If maxPoints < 10 Then maxPoints = 10
 
-                Dim codedTrack As List(Of coordinate) = trackPoints.getTrack(i).filterTrack(maxPoints).getPathPoints
+                Dim trackPath As List(Of coordinate) = trackPoints.getTrack(i).filterTrack(maxPoints).getPathPoints
 
                 ' Keys are track positions 0..count-1 in the order the collection returns them.
-                result.Add(i, codedTrack)
+                result.Add(i, trackPath)
             Next
         End If
 
