@@ -211,7 +211,7 @@ Public Class frmCameraDatabaseSensor
         addToList("35 mm film", New DoublePoint(36, 24))
     End Sub
 
-    Private Sub frmManageSensor_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmCameraDatabaseSensor_Load(sender As Object, e As EventArgs) Handles Me.Load
         If sensor IsNot Nothing Then
             inpHeight.Text = sensor.sensorHeight.ToString
             inpWidth.Text = sensor.sensorWidth.ToString

@@ -124,7 +124,7 @@ Public Class frmDatabaseFilterElevation
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 
-    Private Sub frmSetElevation_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub frmDatabaseFilterElevation_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         formIsShown = True
     End Sub
 

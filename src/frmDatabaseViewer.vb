@@ -292,7 +292,7 @@ Public Class frmDatabaseViewer
     ''' <summary>
     ''' KeyPreview is on, so these shortcuts work whichever control has focus.
     ''' </summary>
-    Private Sub frmDatabaseLoader_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmDatabaseViewer_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         Select Case e.KeyCode
             Case Keys.Escape
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
@@ -320,7 +320,7 @@ Public Class frmDatabaseViewer
         Next
     End Sub
 
-    Private Sub frmDatabaseLoader_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmDatabaseViewer_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' Columns and virtual mode must exist, and the placeholder must be at index 0, before the
         ' first search fills the list.
         initializeList()
@@ -347,7 +347,7 @@ Public Class frmDatabaseViewer
         lblResults.Text = String.Format("{0} matches", dbResults.Count)
     End Sub
 
-    Private Sub frmDatabaseLoader_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub frmDatabaseViewer_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Me.inpSearch.Select()
     End Sub
 

@@ -250,13 +250,13 @@ Public Class frmEnterCoordinates
         inpLatitude.Select()
     End Sub
 
-    Private Sub frmMain_DragEnter(sender As Object, e As DragEventArgs) Handles Me.DragEnter
+    Private Sub frmEnterCoordinates_DragEnter(sender As Object, e As DragEventArgs) Handles Me.DragEnter
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
             e.Effect = DragDropEffects.All
         End If
     End Sub
 
-    Private Sub frmMain_DragDrop(sender As Object, e As DragEventArgs) Handles Me.DragDrop
+    Private Sub frmEnterCoordinates_DragDrop(sender As Object, e As DragEventArgs) Handles Me.DragDrop
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
             Dim FileList() As String = CType(e.Data.GetData(DataFormats.FileDrop), String())
             ' Dropping several files at once does nothing.

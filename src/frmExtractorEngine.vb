@@ -51,7 +51,7 @@ Public Class frmExtractorEngine
         Me.currentOperatingMode = operatingMode
     End Sub
 
-    Private Sub frmBatchExtractor2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmExtractorEngine_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.TopMost = True
         Me.prgbar.Minimum = 0
         Me.prgbar.Maximum = 100
@@ -195,7 +195,7 @@ Public Class frmExtractorEngine
 
     End Function
 
-    Private Sub frmBatchExtractor2_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub frmExtractorEngine_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
 
         ' Only a close started by the user while work still runs asks for confirmation. Closes
         ' from code skip the question (Mono reports them as UserClosing too).

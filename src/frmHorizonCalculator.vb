@@ -40,11 +40,11 @@ Public Class frmHorizonCalculator
         End If
     End Sub
 
-    Private Sub frmFOVcalculator_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmHorizonCalculator_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
     End Sub
 
-    Private Sub frmFOVcalculator_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmHorizonCalculator_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lblLat.Text = String.Format("Latitude: {0}", myPhoto.internalLatitude)
         lblLng.Text = String.Format("Longitude: {0}", myPhoto.internalLongitude)
         updateElevation()

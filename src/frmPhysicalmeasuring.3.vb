@@ -60,7 +60,7 @@ Partial Public Class frmPhysicalmeasuring
         End If
     End Sub
 
-    Private Sub frmPositionLocator_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub frmPhysicalmeasuring_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         calculateInitialFovFromPhoto(False)
         checkEnlarger()
     End Sub
