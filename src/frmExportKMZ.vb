@@ -105,7 +105,7 @@ Public Class frmExportKMZ
                 Me.appendMessage("Processing " + photo.FileName + " ...")
                 If File.Exists(photo.FileName) Then
                     Using baseimage As Image = Image.FromFile(photo.FileName)
-                        Using img As Image = iMageTools.ResizeImage(baseimage, thumbnailSize, True)
+                        Using img As Image = ImageTools.ResizeImage(baseimage, thumbnailSize, True)
                             img.Save(Path.Combine(exportDir, photo.guid & ".jpg"), Imaging.ImageFormat.Jpeg)
                             Me.appendMessage(" > OK")
                         End Using

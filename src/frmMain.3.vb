@@ -617,7 +617,7 @@ Partial Public Class frmMain
 
     Private Sub bgImageLoader_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgImageLoader.DoWork
         Dim mImage = Image.FromFile(CType(e.Argument, String))
-        Dim newPreview As Image = iMageTools.ResizeImage(mImage, boxPreviewDimensions, True)
+        Dim newPreview As Image = ImageTools.ResizeImage(mImage, boxPreviewDimensions, True)
         ' Disposing the full image releases the file, which Image.FromFile keeps open until then.
         mImage.Dispose()
 

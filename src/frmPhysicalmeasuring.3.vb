@@ -301,11 +301,11 @@ Partial Public Class frmPhysicalmeasuring
                 originalImageSize = originalImage.Size
                 'we should create a resized copy
                 If originalImage.Width < imgPreview.Width AndAlso originalImage.Height < imgPreview.Height Then
-                    resizedImage = iMageTools.ResizeImage(originalImage,
+                    resizedImage = ImageTools.ResizeImage(originalImage,
                                                      New Size(My.Computer.Screen.WorkingArea.Width,
                                                               My.Computer.Screen.WorkingArea.Height), True)
                 Else
-                    resizedImage = iMageTools.ResizeImage(originalImage, New Size(imgPreview.Width, imgPreview.Height), True)
+                    resizedImage = ImageTools.ResizeImage(originalImage, New Size(imgPreview.Width, imgPreview.Height), True)
                 End If
                 Dim ms As New System.IO.MemoryStream()
                 resizedImage.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
@@ -624,14 +624,14 @@ Partial Public Class frmPhysicalmeasuring
 
     Private Sub bgEnlagerProcessor(width As Integer, height As Integer, enlargeToFitScreen As Boolean)
         If enlargeToFitScreen Then
-            resizedImage = iMageTools.ResizeImage(originalImage, New Size(width, height), True)
+            resizedImage = ImageTools.ResizeImage(originalImage, New Size(width, height), True)
         Else
             ' Without fit-to-screen, an image smaller than the preview is shown at its original
             ' size.
             If originalImage.Width < imgPreview.Width AndAlso originalImage.Height < imgPreview.Height Then
                 resizedImage = originalImage
             Else
-                resizedImage = iMageTools.ResizeImage(originalImage, New Size(width, height), True)
+                resizedImage = ImageTools.ResizeImage(originalImage, New Size(width, height), True)
             End If
 
         End If

@@ -123,7 +123,7 @@ Public Class frmPositionLocator
     Private Sub fitImage()
         If originalImage IsNot Nothing AndAlso imgPhoto.Width > 0 AndAlso imgPhoto.Height > 0 Then
             Dim oldImage As Image = imgPhoto.Image
-            imgPhoto.Image = iMageTools.ResizeImage(originalImage, imgPhoto.ClientSize, True)
+            imgPhoto.Image = ImageTools.ResizeImage(originalImage, imgPhoto.ClientSize, True)
             If oldImage IsNot Nothing Then oldImage.Dispose()
         End If
     End Sub

@@ -3,7 +3,7 @@ Imports System.Drawing.Drawing2D
 ''' <summary>
 ''' Image helpers. Safe to call from worker threads: every call works on its own objects.
 ''' </summary>
-Public Class iMageTools
+Public Class ImageTools
 
     ''' <summary>
     ''' Returns a new image of the given size. With preserveAspectRatio the image fits inside the
