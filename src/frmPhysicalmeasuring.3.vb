@@ -21,7 +21,7 @@ Partial Public Class frmPhysicalmeasuring
 
     Private Sub clicked(ByVal sender As Object, ByVal e As EventArgs)
         Dim item As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
-        Dim value As New Unit(item.Text.ToString())
+        Dim value As New Unit(item.Text)
         ' One handler serves both submenus, so the direction comes from the dropdown that owns the
         ' clicked item.
         If Me.IncreaseDistanceToolStripMenuItem.DropDownItems.Contains(item) Then

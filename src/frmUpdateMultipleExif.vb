@@ -18,7 +18,7 @@ Public Class frmUpdateMultipleExif
 
     'method to update the progress bar
     Sub updateLabel()
-        txtOutput.Text = String.Format("Updating Exif from photo {0} of {1}", CType(currentProgress, Integer), CType(numberOfFiles, Integer))
+        txtOutput.Text = String.Format("Updating Exif from photo {0} of {1}", currentProgress, numberOfFiles)
         ' The guard keeps the value within the bar's range; with no files the maximum is 0 and the
         ' bar stays at 0.
         If currentProgress > 0 And currentProgress <= prgbar.Maximum Then prgbar.Value = currentProgress
