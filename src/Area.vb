@@ -125,9 +125,7 @@ Public Class Area
         Dim other As Area = CType(obj, Area)
 
         ' Compare the NE and SW corners
-        Dim result As Boolean = other.getNE().Equals(Me.getNE()) AndAlso other.getSW().Equals(Me.getSW())
-
-        Return result
+        Return other.getNE().Equals(Me.getNE()) AndAlso other.getSW().Equals(Me.getSW())
     End Function
 
     ''' <summary>

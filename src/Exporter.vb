@@ -316,8 +316,7 @@ Public Class Exporter
     Public Function getTimeStamp(localTime As Date) As String
         ' format YYYY-MM-DD T HH:mm:ss Z
 
-        Dim result As String = String.Format("{0:yyyy-MM-dd}T{0:HH:mm:ss}Z", localTime)
-        Return result
+        Return String.Format("{0:yyyy-MM-dd}T{0:HH:mm:ss}Z", localTime)
     End Function
 
     Public Function convertToUTC(localTime As Date, timezone As TimeZoneInfo) As Date

@@ -251,8 +251,7 @@ Public Class coordinate
     ''' even where that mark is a comma. Eight decimals resolve about a millimetre.
     ''' </summary>
     Public Function getXYstring() As String
-        Dim result As String = String.Format("{0:0.00000000};{1:0.00000000}", latitude, longitude)
-        Return result
+        Return String.Format("{0:0.00000000};{1:0.00000000}", latitude, longitude)
     End Function
 
     ''' <summary>
@@ -271,9 +270,7 @@ Public Class coordinate
         Dim y As Double = Math.Sin(dlon) * Math.Cos(lat2)
         Dim x As Double = Math.Cos(lat1) * Math.Sin(lat2) - Math.Sin(lat1) * Math.Cos(lat2) * Math.Cos(dlon)
 
-        Dim bearing As Double = (Math.Atan2(y, x) * 180 / Math.PI + 360) Mod 360
-
-        Return bearing
+        Return (Math.Atan2(y, x) * 180 / Math.PI + 360) Mod 360
     End Function
 
     ''' <summary>
@@ -337,8 +334,7 @@ Public Class coordinate
     ''' 0.05.
     ''' </summary>
     Public Function calc_vertical_movement(desiredDistance As Double) As Double
-        Dim result As Double = desiredDistance / 111.0
-        Return result
+        Return desiredDistance / 111.0
     End Function
 
     ''' <summary>

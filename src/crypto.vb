@@ -24,8 +24,7 @@ Public Class Crypto
             DES.Mode = Security.Cryptography.CipherMode.ECB
             di = Convert.FromBase64String(encryptedString)
 
-            Dim DesDencrypted As String = ASCIIEncoding.ASCII.GetString(DES.CreateDecryptor().TransformFinalBlock(di, 0, di.Length))
-            Return DesDencrypted
+            Return ASCIIEncoding.ASCII.GetString(DES.CreateDecryptor().TransformFinalBlock(di, 0, di.Length))
         Catch ex As Exception
             Return ""
         End Try

@@ -66,8 +66,7 @@ Public Class frmHorizonCalculator
     Private Function calcWidth(ByVal horizontalFOV As Double, ByVal horizonDistance As Double) As Double
         ' Width seen at a distance is 2*tan(FOV/2)*distance. For example, 60° at 10 km gives about
         ' 11.547 km.
-        Dim base As Double = 2 * Math.Tan(Math.PI / 180 * (horizontalFOV / 2)) * horizonDistance
-        Return base
+        Return 2 * Math.Tan(Math.PI / 180 * (horizontalFOV / 2)) * horizonDistance
     End Function
 
     Private Sub doCalculations()

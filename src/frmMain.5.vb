@@ -467,8 +467,7 @@ Partial Public Class frmMain
         ' the zone matched that kind. A time that falls in a daylight-saving gap also throws. For
         ' example, 12:00 in a zone at UTC+2 becomes 10:00 UTC.
         localTime = DateTime.SpecifyKind(localTime, DateTimeKind.Unspecified)
-        Dim utctime As DateTime = TimeZoneInfo.ConvertTimeToUtc(localTime, timezone)
-        Return utctime
+        Return TimeZoneInfo.ConvertTimeToUtc(localTime, timezone)
     End Function
 
 #End Region

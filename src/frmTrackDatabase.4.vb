@@ -268,8 +268,7 @@ Partial Public Class frmTrackDatabase
         ' Whole days are counted into the hours, so the hours may exceed 23. For
         ' example, 90000 s shows as 25:00:00.
         Dim totalHours As Long = CLng(Math.Truncate(timeSpan.TotalHours))
-        Dim hhmmss As String = $"{totalHours:00}:{timeSpan.Minutes:00}:{timeSpan.Seconds:00}"
-        Return hhmmss
+        Return $"{totalHours:00}:{timeSpan.Minutes:00}:{timeSpan.Seconds:00}"
     End Function
 
     Private Sub lstTracks_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles lstTracks.MouseDoubleClick

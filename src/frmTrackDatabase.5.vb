@@ -719,9 +719,7 @@ Partial Public Class frmTrackDatabase
         Dim speedInMeterPerSecond As Double = speed * (1000 / 3600)
 
         ' Calculate distance in meters
-        Dim distance As Double = speedInMeterPerSecond * time
-
-        Return distance
+        Return speedInMeterPerSecond * time
     End Function
 
     ''' <summary>
@@ -732,9 +730,7 @@ Partial Public Class frmTrackDatabase
         Dim speedInFeetPerSecond As Double = speed * (5280 / 3600)
 
         ' Calculate distance in feet
-        Dim distance As Double = speedInFeetPerSecond * time
-
-        Return distance
+        Return speedInFeetPerSecond * time
     End Function
 
     Private Sub cmdHelpMe_Click(sender As Object, e As EventArgs) Handles cmdHelpMe.Click

@@ -414,8 +414,7 @@ Public Class TrackDatabase
         Next
         ' Both radii are subtracted, because a track only needs to reach the near edge of each
         ' circle.
-        Dim distance As Double = FindFurthestCircles(circles) - 2.0 * allowedRadius
-        Return distance
+        Return FindFurthestCircles(circles) - 2.0 * allowedRadius
     End Function
 
     Public Function FindFurthestCircles(circles As List(Of Circle)) As Double
