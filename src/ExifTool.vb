@@ -440,8 +440,8 @@ Public Class ExifTool
         For Each p As Process In Process.GetProcesses()
 
             ' Matches process names made of eight digits followed by ExifToolProcessNameBase.
-            If p.ProcessName.Length = 8 + ExifToolProcessNameBase.Length AndAlso
-                IsAllDigits(p.ProcessName.Substring(0, 8)) AndAlso
+            If p.ProcessName.Length = NTimeChars + ExifToolProcessNameBase.Length AndAlso
+                IsAllDigits(p.ProcessName.Substring(0, NTimeChars)) AndAlso
                 p.ProcessName.EndsWith(ExifToolProcessNameBase) Then
                 files.Add(p.MainModule.FileName)
                 processes.Add(p)

@@ -169,7 +169,7 @@ Public Class MapControl
                         zoomAndCenterToMarkers()
                     Case 3 ' center and zoom to level 17
                         setCenterPosition(photo.getLocation)
-                        setZoom(17)
+                        setZoom(MARKER_ZOOM_LEVEL)
                     ' Unknown setting values behave like mode 0.
                     Case Else
                         Return

@@ -51,7 +51,7 @@ Public Class frmCopyFiles
                 Else
                     cnt += 1
                 End If
-            Loop Until cnt > 9999
+            Loop Until cnt > MAX_DUPLICATES
 
             If cnt = MAX_DUPLICATES Then
                 Return Nothing

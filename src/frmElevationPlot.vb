@@ -48,7 +48,7 @@ Public Class frmElevationPlot
                         graph.Series.Item(seriesName).Points.AddXY(photo.exifDate.ToOADate, photo.elevation)
                     Else
                         ' 3.2808399 ft per metre, e.g. 100 m plots as 328.08.
-                        graph.Series.Item(seriesName).Points.AddXY(photo.exifDate.ToOADate, photo.elevation * 3.2808399)
+                        graph.Series.Item(seriesName).Points.AddXY(photo.exifDate.ToOADate, photo.elevation * Unit.METER_TO_FEET)
                     End If
 
                     If photo.exifDate < startTime Then

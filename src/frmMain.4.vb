@@ -715,7 +715,7 @@ Partial Public Class frmMain
                 ' A file that is already open is not added twice; its existing entry becomes
                 ' current instead. New photos are refused once 5000 are open.
                 If mapData.containsFile(photoToAdd.FileName) = False Then
-                    If mapData.count < 5000 Then
+                    If mapData.count < MAX_LOADED_IMAGES Then
                         mapData.addPhoto(photoToAdd, False)
                     Else
                         Tools.showMessage("Unable to open this photo: you have reached the maximal number of opened photos")

@@ -67,7 +67,7 @@ Partial Public Class frmMain
         If My.Settings.monitorLastDatabaseScan Then
             ' dif.Days counts whole days, so 7 days 23 hours does not prompt and 8 days does.
             Dim dif As TimeSpan = New TimeSpan(Date.Now.Ticks - lastScan.Ticks)
-            If dif.Days > 7 Then
+            If dif.Days > MAX_DATABASE_AGE Then
                 Select Case MsgBox("Your photo database was not indexed in the last 7 days. Do you want to update the database now?", MsgBoxStyle.DefaultButton3 Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question Or MsgBoxStyle.OkCancel, "Indexing required")
                     ' Only Cancel returns False. Any other answer lets the caller continue.
                     Case MsgBoxResult.Yes

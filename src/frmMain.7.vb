@@ -290,7 +290,7 @@ Partial Public Class frmMain
         ' old-database notice. A last scan time in the future gives a negative difference and
         ' counts as recent.
         Dim difference As TimeSpan = New TimeSpan(DateTime.Now.Ticks - lastScan.Ticks)
-        If difference.TotalDays < 7 Then
+        If difference.TotalDays < MAX_DATABASE_AGE Then
             mnuSearchDatabase.BackColor = SystemColors.Control
             mnuActivatePolygonSearch.BackColor = SystemColors.Control
             mnuHistoryViewer.BackColor = SystemColors.Control
