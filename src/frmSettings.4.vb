@@ -74,9 +74,9 @@ Partial Public Class frmSettings
                 .homeLongitude = Double.Parse(inpLongitude.Text)
                 .useTime = chkUseGPXtime.Checked
 
-                If optDeg1.Checked Then .GPS_Format = 0
-                If optDeg2.Checked Then .GPS_Format = 1
-                If optDeg3.Checked Then .GPS_Format = 2
+                If optDeg1.Checked Then .GPS_Format = enumFormatLatLng.decimals
+                If optDeg2.Checked Then .GPS_Format = enumFormatLatLng.degrees
+                If optDeg3.Checked Then .GPS_Format = enumFormatLatLng.minutes
 
                 If optFeet.Checked Then .elevationInMeter = False
                 If optMeter.Checked Then .elevationInMeter = True
