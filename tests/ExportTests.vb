@@ -51,10 +51,10 @@ Public Class ExportTests
                             timedOut = True
                             f.Close()
                         ElseIf f.Visible AndAlso Not handled.Contains(f) Then
-                            Dim todo As Action = answer(f)
-                            If todo IsNot Nothing Then
+                            Dim answerDialog As Action = answer(f)
+                            If answerDialog IsNot Nothing Then
                                 handled.Add(f)
-                                f.BeginInvoke(todo)
+                                f.BeginInvoke(answerDialog)
                             End If
                         End If
                     Next
