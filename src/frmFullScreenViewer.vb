@@ -368,6 +368,7 @@ Public Class frmFullScreenViewer
                 Picbox.Image = nextImage
                 disposeIfUnused(shownBefore)
                 applySizeMode()
+                PositionLabelAtImageStart(Picbox, lblPhoto)
                 Debug.print("showLabel from refreshPhoto.  Not backgroundFetcher.IsBusy")
                 showLabel()
                 testLoopCompleted(desiredPhotoToLoad)
@@ -382,6 +383,7 @@ Public Class frmFullScreenViewer
                 Picbox.Image = prevImage
                 disposeIfUnused(shownBefore)
                 applySizeMode()
+                PositionLabelAtImageStart(Picbox, lblPhoto)
                 Debug.print("showLabel from refreshPhoto. desiredPhotoToLoad = prevImagePointer")
                 showLabel()
                 testLoopCompleted(desiredPhotoToLoad)
@@ -454,11 +456,7 @@ Public Class frmFullScreenViewer
     Private Sub runloadCompleted()
 
         If Picbox.Image IsNot Nothing Then
-            If picBox.Image.Width > picbox.Width OrElse Picbox.Image.Height > Picbox.Height Then
-                Picbox.SizeMode = PictureBoxSizeMode.Zoom
-            Else
-                picBox.SizeMode = PictureBoxSizeMode.Normal
-            End If
+            applySizeMode()
 
             showLabel()
         Else
@@ -480,7 +478,6 @@ Public Class frmFullScreenViewer
                 Picbox.SizeMode = PictureBoxSizeMode.Normal
             End If
         End If
-        PositionLabelAtImageStart(Picbox, lblPhoto)
     End Sub
 
     Private Sub disposeIfUnused(ByVal img As Image)
