@@ -218,12 +218,13 @@ Public Class GeoDecoder
     ''' </summary>
     Private Sub bgw_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgw.DoWork
         ' check if in cache
-        If GeoDecoder.getFromCache(latitude, longitude) IsNot Nothing Then
+        Dim cachedAddress As String = GeoDecoder.getFromCache(latitude, longitude)
+        If cachedAddress IsNot Nothing Then
             Debug.print("is in cache", Nothing)
-            If GeoDecoder.getFromCache(latitude, longitude) = String.Empty Then
+            If cachedAddress = String.Empty Then
                 RaiseEvent traceError(latitude, longitude, "NO RESULTS")
             Else
-                RaiseEvent traceReceived(latitude, longitude, GeoDecoder.getFromCache(latitude, longitude))
+                RaiseEvent traceReceived(latitude, longitude, cachedAddress)
             End If
             GoTo nextPhotoAddress
         Else

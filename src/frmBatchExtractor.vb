@@ -393,7 +393,6 @@ Public Class frmBatchExtractor
                         Using writer As New System.IO.StreamWriter(.FileName, False, System.Text.Encoding.UTF8)
                             Dim serializer As New System.Xml.Serialization.XmlSerializer(Me.loadedPhotos.GetType)
                             serializer.Serialize(writer, Me.loadedPhotos)
-                            writer.Close()
                         End Using
                         MsgBox("The file has been saved", MsgBoxStyle.Information, "Mapfile saved")
                     End If
@@ -412,7 +411,6 @@ Public Class frmBatchExtractor
                 ' longer parse.
                 Dim deserializer As New System.Xml.Serialization.XmlSerializer(Me.loadedPhotos.GetType)
                 results = DirectCast(deserializer.Deserialize(reader), List(Of PhotoInfo))
-                reader.Close()
                 Return results
             End Using
         Catch ex As Exception

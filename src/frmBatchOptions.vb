@@ -1225,12 +1225,8 @@ Public Class frmBatchOptions
             ' Request response:
             Using _WebResponse As WebResponse = _HttpWebRequest.GetResponse()
 
-            ' Open data stream:
-            _tmpImage = Image.FromStream(_WebResponse.GetResponseStream())
-
-            ' cleanup
-            _WebResponse.Close()
-            _WebResponse.Close()
+                ' Open data stream:
+                _tmpImage = Image.FromStream(_WebResponse.GetResponseStream())
             End Using
 
         Catch _Exception As Exception

@@ -145,20 +145,15 @@ Public Class frmHorizonCalculator
     ''' RunWorkerCompleted reads on the UI thread; errors reach it through e.Error.
     ''' </summary>
     Private Sub bgElevationDownloader_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgElevationDownloader.DoWork
-        Try
-            'init web client
-            Using wc As New WebClient()
+        'init web client
+        Using wc As New WebClient()
 
             'get URL
             Dim fetchURL As String = String.Format(ELEVATION_URL, myPhoto.internalLatitude, myPhoto.internalLongitude)
 
             'get the document into a string
             XMLresponse = wc.DownloadString(fetchURL)
-            End Using
-
-        Catch
-            Throw
-        End Try
+        End Using
     End Sub
 
 

@@ -164,7 +164,6 @@ Partial Public Class frmMain
                             ' step.
                             Dim xmlFormatter As New XmlSerializer(mapData.getPhotos.GetType)
                             xmlFormatter.Serialize(reader, mapData.getPhotos)
-                            reader.Close()
                         End Using
                         MsgBox("The file has been saved", MsgBoxStyle.Information, "Mapfile saved")
                     End If
@@ -190,7 +189,6 @@ Partial Public Class frmMain
                 loadedPhotoList = New List(Of PhotoInfo)
                 Dim xmlFormatter As New XmlSerializer(mapData.getPhotos.GetType)
                 loadedPhotoList = xmlFormatter.Deserialize(xmlreader)
-                xmlreader.Close()
             End Using
             photoList = loadedPhotoList
         Catch ex As Exception
