@@ -388,9 +388,9 @@ Public Class Exporter
             End If
 
             If My.Settings.exportGPXasWayPoints Then
-                buff.AppendLine(String.Format("<wpt lat=""{0}"" lon=""{1}"">{3}<name>{2}</name></wpt>", photoLat, photoLng, filename, timeData))
+                buff.AppendLine(String.Format("<wpt lat=""{0}"" lon=""{1}"">{3}<name>{2}</name></wpt>", photoLat, photoLng, System.Security.SecurityElement.Escape(filename), timeData))
             Else
-                buff.AppendLine(String.Format("<trkpt lat=""{0}"" lon=""{1}"">{3}<name>{2}</name></trkpt>", photoLat, photoLng, filename, timeData))
+                buff.AppendLine(String.Format("<trkpt lat=""{0}"" lon=""{1}"">{3}<name>{2}</name></trkpt>", photoLat, photoLng, System.Security.SecurityElement.Escape(filename), timeData))
             End If
 
         Next
@@ -413,7 +413,7 @@ Public Class Exporter
             ' gets the same separator and quoting as a saved CSV.
             tempFile = System.IO.Path.GetTempFileName
             If exportToCSV(tempFile) Then
-                Using srcFile As New StreamReader(tempFile)
+                Using srcFile As New StreamReader(tempFile, getEncodingForText(My.Settings.encodingCsv))
                     While Not srcFile.EndOfStream
                         data.AppendLine(srcFile.ReadLine)
                     End While
@@ -424,6 +424,9 @@ Public Class Exporter
                     srcFile.Close()
                 End Using
                 If File.Exists(tempFile) Then File.Delete(tempFile)
+            Else
+                File.Delete(tempFile)
+                Return False
             End If
 
             Return True
@@ -586,6 +589,7 @@ Public Class Exporter
             Return True
 
         Catch ex As Exception
+            MsgBox("An error occured while generating the CSV file: " & ex.Message, MsgBoxStyle.Exclamation, "Error")
             Return False
         End Try
 
@@ -1056,6 +1060,7 @@ Public Class Exporter
 
             Return True
         Catch ex As Exception
+            MsgBox("An error occured while generating a KML file: " & ex.Message, MsgBoxStyle.Exclamation, "Error")
             Return False
         End Try
     End Function

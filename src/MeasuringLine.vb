@@ -55,10 +55,10 @@ Public Class MeasuringLine
     Private Sub owner_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles owner.MouseUp
         If (clickLocked IsNot Nothing AndAlso Object.ReferenceEquals(clickLocked, Me)) Then
             RaiseEvent lineMovingEnd(Me, percentage)
+            ' Only the line that holds the lock clears it, so a line handled before it still lets
+            ' it end its drag.
+            clickLocked = Nothing
         End If
-        ' Every line's MouseUp handler clears the lock, not just the handler of the line that
-        ' holds it.
-        clickLocked = Nothing
         RaiseEvent mouseUp(Me, e)
     End Sub
     Private Sub picbox_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles owner.MouseMove

@@ -204,6 +204,11 @@ Public Class frmDatabaseViewer
     End Sub
 
     Private Sub bgSearcher_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bgSearcher.RunWorkerCompleted
+        ' An invalid regular expression ends the search with an error and no result.
+        If e.Error IsNot Nothing Then
+            MsgBox("Unable to search: " & e.Error.Message, MsgBoxStyle.Exclamation, "Search failed")
+            Return
+        End If
         loadResults(e.Result)
     End Sub
 

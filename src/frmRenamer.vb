@@ -618,6 +618,8 @@ Public Class frmRenamer
             ' Ziel- und Quell-File festsetzen:
 
             Dim tmpFile As PhotoInfo = sourceData(i)
+            ' A file renamed or copied in an earlier run keeps its command and state.
+            If tmpFile.getRenameObject.operationSucceeded Then Continue For
             Dim pattern As String = inpPattern.Text.Trim
             Dim src As String = tmpFile.FileName
             ' Uses the same counter offset as the preview in createListViewItem.

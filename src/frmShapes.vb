@@ -37,7 +37,8 @@ Public Class frmShapes
         ' unselected.
         lblUnselectedPhotos.Text = String.Format("Unselected photos: {0}", mapData.count - 0)
 
-        loadWebPage(String.Format("http://maps.example/interface/shapes20150824.htm?ne_lat={0}&ne_lng={1}&sw_lat={2}&sw_lng={3}", defaultArea.getNE.latitude, defaultArea.getNE.longitude, defaultArea.getSW.latitude, defaultArea.getSW.longitude))
+        ' The page reads its coordinates with a dot as the decimal mark, whatever the culture.
+        loadWebPage(String.Format(Globalization.CultureInfo.InvariantCulture, "http://maps.example/interface/shapes20150824.htm?ne_lat={0}&ne_lng={1}&sw_lat={2}&sw_lng={3}", defaultArea.getNE.latitude, defaultArea.getNE.longitude, defaultArea.getSW.latitude, defaultArea.getSW.longitude))
 
     End Sub
 
@@ -195,13 +196,13 @@ Public Class frmShapes
     Private Function decodeCircle(shapeLine() As String) As Circle
         Dim result As Circle = Nothing
         Dim centerLatitude, centerLongitude, radius As Decimal
-        ' AndAlso checks the field count before any index is read. TryParse uses the current
-        ' culture's number format. Any mismatch returns Nothing.
+        ' AndAlso checks the field count before any index is read. The page writes its numbers
+        ' with a dot, so they are read in the invariant culture. Any mismatch returns Nothing.
         If shapeLine.Count > 0 AndAlso (shapeLine(0) = "CIRCLE" And
             shapeLine.Count = 4) AndAlso
-            (Decimal.TryParse(shapeLine(1), centerLatitude) And
-            Decimal.TryParse(shapeLine(2), centerLongitude) And
-            Decimal.TryParse(shapeLine(3), radius)) Then
+            (Decimal.TryParse(shapeLine(1), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, centerLatitude) And
+            Decimal.TryParse(shapeLine(2), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, centerLongitude) And
+            Decimal.TryParse(shapeLine(3), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, radius)) Then
             Dim newShape As New Circle
             newShape.center = New coordinate(centerLatitude, centerLongitude)
             newShape.radius = radius
@@ -216,10 +217,10 @@ Public Class frmShapes
         ' Same rules as decodeCircle, with five fields.
         If shapeLine.Count > 0 AndAlso (shapeLine(0) = "RECTANGLE" And
             shapeLine.Count = 5) AndAlso
-            (Decimal.TryParse(shapeLine(1), neLatitude) And
-            Decimal.TryParse(shapeLine(2), neLongitude) And
-            Decimal.TryParse(shapeLine(3), swLatitude) And
-            Decimal.TryParse(shapeLine(4), swLongitude)) Then
+            (Decimal.TryParse(shapeLine(1), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, neLatitude) And
+            Decimal.TryParse(shapeLine(2), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, neLongitude) And
+            Decimal.TryParse(shapeLine(3), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, swLatitude) And
+            Decimal.TryParse(shapeLine(4), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, swLongitude)) Then
             Dim newShape As New RectangleLocation
             newShape.NE = New coordinate(neLatitude, neLongitude)
             newShape.SW = New coordinate(swLatitude, swLongitude)
@@ -251,9 +252,9 @@ Public Class frmShapes
         Dim params() As String = mapProperties.Split(";")
         Dim value(numParams) As Decimal
         If params.Count = numParams AndAlso
-            (Decimal.TryParse(params(0), value(0)) And
-            Decimal.TryParse(params(1), value(1)) And
-            Decimal.TryParse(params(2), value(2))) Then
+            (Decimal.TryParse(params(0), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, value(0)) And
+            Decimal.TryParse(params(1), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, value(1)) And
+            Decimal.TryParse(params(2), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, value(2))) Then
             defaultLatitude = value(0)
             defaultLongitude = value(1)
             defaultZoom = value(2)

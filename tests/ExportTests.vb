@@ -19,6 +19,7 @@ Public Class ExportTests
         settings.useTime = False
         settings.kmlBugFix = False
         settings.useBatchDirection = False
+        settings.encodingCsv = "UTF-8"
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -82,6 +83,17 @@ Public Class ExportTests
         ' a field holding the separator is quoted; photos without a location keep their row
         Dim lines = IO.File.ReadAllLines(file)
         Assert.Equal({"Filename,Latitude,Longitude", """a,b.jpg"",50.8503,4.3517", "c.jpg,-33.8688,-70.5", "none.jpg,,"}, lines)
+
+        ' a file that can't be written is reported
+        Dim reported As Boolean, written As Boolean = True
+        drive(Function(f) As Action
+                  If f.Text <> "Error" Then Return Nothing
+                  reported = True
+                  Return Sub() f.DialogResult = DialogResult.OK
+              End Function,
+              Sub() written = New Exporter(photos).exportToCSV(Path.Combine(dir, "missing", "out.csv")))
+        Assert.False(written)
+        Assert.True(reported)
     End Sub
 
     <Fact>
@@ -119,6 +131,19 @@ Public Class ExportTests
         Assert.Equal({"4.3517,50.8503,0", "-43.1729,-22.9068,0"}, marks.Select(Function(m) m.Descendants(kml + "coordinates").Single.Value))
         ' capture times read in the chosen zone (UTC-5 in June), written in UTC
         Assert.Equal({"2023-06-15T19:30:00Z", "2023-06-16T14:15:00Z"}, marks.Select(Function(m) m.Descendants(kml + "when").Single.Value))
+
+        ' a file that can't be written is reported
+        Dim reported As Boolean
+        drive(Function(f) As Action
+                  If TypeOf f Is frmBatchOptions Then Return Sub() DirectCast(f, frmBatchOptions).cmdOk.PerformClick()
+                  If TypeOf f Is frmSetTimeZone Then Return Sub() DirectCast(f, frmSetTimeZone).cmdOk.PerformClick()
+                  If f.Text <> "Error" Then Return Nothing
+                  reported = True
+                  Return Sub() f.DialogResult = DialogResult.OK
+              End Function,
+              Sub() result = New Exporter(photos).exportToKML(Path.Combine(dir, "missing", "out.kml")))
+        Assert.False(result)
+        Assert.True(reported)
     End Sub
 
     <Fact>
@@ -167,7 +192,7 @@ Public Class ExportTests
         settings.useWindowsTimeZone = False
         ' a zone whose display name other zones share under Mono ("CST")
         settings.selectedTimeZone = TimeZoneInfo.GetSystemTimeZones().First(Function(z) z.Id = "America/Chicago" OrElse z.Id = "Central Standard Time").Id
-        Dim photos As New List(Of PhotoInfo) From {photo("first.jpg", 50.8503, 4.3517, #6/15/2023 2:30:00 PM#), photo("second.jpg", -33.8688, 151.2093, #6/16/2023 9:15:00 AM#)}
+        Dim photos As New List(Of PhotoInfo) From {photo("first.jpg", 50.8503, 4.3517, #6/15/2023 2:30:00 PM#), photo("fish & chips.jpg", -33.8688, 151.2093, #6/16/2023 9:15:00 AM#)}
 
         ' exportToGPX reads the template beside the running program, which in a test run is the test
         ' host; so the body it writes is spliced into the shipped template here as exportToGPX does.
@@ -181,7 +206,7 @@ Public Class ExportTests
             Assert.Equal("1.1", doc.Root.Attribute("version").Value)
             Dim points = If(wayPoints, doc.Root.Elements(gpx + "wpt"), doc.Root.Element(gpx + "trk").Element(gpx + "trkseg").Elements(gpx + "trkpt")).ToList
             Assert.Equal({"50.8503 4.3517", "-33.8688 151.2093"}, points.Select(Function(p) p.Attribute("lat").Value & " " & p.Attribute("lon").Value))
-            Assert.Equal({"first.jpg", "second.jpg"}, points.Select(Function(p) p.Element(gpx + "name").Value))
+            Assert.Equal({"first.jpg", "fish & chips.jpg"}, points.Select(Function(p) p.Element(gpx + "name").Value))
             Assert.Equal({"2023-06-15T19:30:00Z", "2023-06-16T14:15:00Z"}, points.Select(Function(p) p.Element(gpx + "time").Value))
         Next
     End Sub

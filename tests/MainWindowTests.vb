@@ -184,7 +184,7 @@ Public Class MainWindowTests
     ''' hand over): a path as text, then a file manager's file URI.
     ''' </summary>
     <Fact>
-    Public Sub APathCopiedByAnotherProgramIsLoadedFromTheClipboard()
+    Public Sub APathCopiedByAnotherProgramIsLoadedFromTheClipboard_ThePhotosCopyBackAsCsv()
         useWindowsFormsContext()
         For Each copied In {({near, ""}), ({New Uri(far).AbsoluteUri & vbCrLf, "-t text/uri-list"})}
             Using xclip As Process = Process.Start(New ProcessStartInfo("xclip", "-selection clipboard " & copied(1)) With {.UseShellExecute = False, .RedirectStandardInput = True})
@@ -203,6 +203,21 @@ Public Class MainWindowTests
         Next
 
         Assert.Equal({far, near}, photos.Select(Function(p) p.FileName).OrderBy(Function(f) f))
+
+        ' Last, because once the program itself has copied, Mono reads what xclip offers in a form
+        ' it can't decode: copied as CSV in an encoding other than UTF-8, a name keeps its accent.
+        Dim accented As String = Path.Combine(Path.GetTempPath(), "café " & Guid.NewGuid.ToString("N") & ".jpg")
+        File.Copy(near, accented)
+        main.externalLoader(accented)
+        pumpUntil(Function() photos.Count = 3)
+        Global.PGE.My.Settings.encodingCsv = "UTF-7"
+        Using closer As New Timer With {.Interval = 500}
+            AddHandler closer.Tick, Sub() Application.OpenForms.OfType(Of Form).Where(Function(f) f IsNot main).ToList.ForEach(Sub(f) f.Close())
+            closer.Start()
+            main.mnuCopyAsCSV.PerformClick()
+        End Using
+        File.Delete(accented)
+        Assert.Contains(Path.GetFileName(accented), Clipboard.GetText)
     End Sub
 
     <Fact>

@@ -42,7 +42,9 @@ Public Class MeasuringTests
             mouse(box, "MouseMove", MouseButtons.Left, 100, 50)
             mouse(box, "MouseUp", MouseButtons.Left, 100, 50)
 
-            Assert.NotEmpty(moves)
+            ' one move while dragging, one when the line is let go
+            Assert.Equal(2, moves.Count)
+            Assert.Null(MeasuringLine.clickLocked)
             Assert.Same(lines.lines(2), moves(0).Item1)
             Assert.Equal(2, moves(0).Item2)
             Assert.Equal(0.5, moves(0).Item3, 6)

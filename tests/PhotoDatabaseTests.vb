@@ -155,6 +155,38 @@ Public Class PhotoDatabaseTests
     End Sub
 
     <Fact>
+    Public Sub ViewerListsThePhotosWhoseNameMatches_ABadExpressionIsReported()
+        Dim db As PhotoDatabase = New PhotoDatabase
+        db.setPhotoRootDirectory(root)
+        scan(db)
+
+        Dim reported As String = Nothing
+        Using frm As New frmDatabaseViewer, answer As New Windows.Forms.Timer With {.Interval = 100}
+            AddHandler answer.Tick, Sub()
+                                        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(o) o IsNot frm).ToList
+                                            reported = f.Text
+                                            f.Close()
+                                        Next
+                                    End Sub
+            answer.Start()
+            frm.mDatabase = loadDatabase()
+            frm.Show()
+            waitFor(Function() frm.lblResults.Text = "3 matches")
+
+            frm.inpSearch.Text = "near"
+            frm.cmdSearch.PerformClick()
+            waitFor(Function() frm.lblResults.Text = "1 matches")
+            Assert.Equal(photo("near.jpg"), frm.lstResults.Items(0).Text)
+
+            frm.chkUseRegEx.Checked = True
+            frm.inpSearch.Text = "[near"
+            frm.cmdSearch.PerformClick()
+            waitFor(Function() reported IsNot Nothing)
+            Assert.Equal("Search failed", reported)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PolygonSearchListsThePhotosInsideThePolygon()
         Dim db As PhotoDatabase = New PhotoDatabase
         db.setPhotoRootDirectory(root)

@@ -28,8 +28,8 @@ Public Class RenamerTests
     End Sub
 
     ' Opens the tool, types the pattern, starts it, answers its questions with Yes/OK and closes it
-    ' after the closing message.
-    Private Sub runRenamer(pattern As String)
+    ' after the closing message; given a retry, that runs after the first message and starts again.
+    Private Sub runRenamer(pattern As String, Optional retry As Action = Nothing)
         Dim started As Date = Now
         Dim timedOut As Boolean = False
         Dim lastMessage As String = Nothing
@@ -51,9 +51,16 @@ Public Class RenamerTests
                                 f.BeginInvoke(Sub() f.DialogResult = DialogResult.Yes)
                             Else
                                 lastMessage = f.Text
+                                Dim retryNow As Action = retry
+                                retry = Nothing
                                 f.BeginInvoke(Sub()
                                                   f.DialogResult = DialogResult.OK
-                                                  renamer.BeginInvoke(Sub() renamer.Close())
+                                                  If retryNow Is Nothing Then
+                                                      renamer.BeginInvoke(Sub() renamer.Close())
+                                                  Else
+                                                      retryNow()
+                                                      renamer.BeginInvoke(Sub() renamer.cmdExecute.PerformClick())
+                                                  End If
                                               End Sub)
                             End If
                         End If
@@ -100,9 +107,12 @@ Public Class RenamerTests
 
     <Fact>
     Public Sub RenameInPlace_NewNamesOnDiskAndInThePhotoList()
-        runRenamer("{Year}-{Month}-{Day}_{Foldername}_{$COUNTER}")
-
         Dim expected = {Path.Combine(dir, "day1", "2018-08-21_day1_N010.jpg"), Path.Combine(dir, "day2", "2018-08-22_day2_N011.jpg")}
+        ' the second name is taken at first; once it is free, a second run renames that photo and
+        ' the first run's rename stays
+        File.WriteAllText(expected(1), "taken")
+        runRenamer("{Year}-{Month}-{Day}_{Foldername}_{$COUNTER}", Sub() File.Delete(expected(1)))
+
         Assert.Equal(expected, photos.Select(Function(p) p.FileName))
         Assert.All(expected, Sub(f) Assert.True(File.Exists(f), f))
         Assert.False(File.Exists(Path.Combine(dir, "day1", "IMG.jpg")))
