@@ -373,8 +373,8 @@ Public Class Exporter
             Dim photoLat As String = photo.internalLatitude
             Dim photoLng As String = photo.internalLongitude
             ' Dir returns only the file name, and an empty string when the file no longer exists
-            ' on disk.
-            Dim filename As String = Dir(photo.FileName)
+            ' on disk. The name is escaped for the XML it goes into.
+            Dim filename As String = System.Security.SecurityElement.Escape(Dir(photo.FileName))
 
             ' The time zone only matters here: exifDate is read as wall-clock time in that zone
             ' and written in UTC.
@@ -388,9 +388,9 @@ Public Class Exporter
             End If
 
             If My.Settings.exportGPXasWayPoints Then
-                buff.AppendLine(String.Format("<wpt lat=""{0}"" lon=""{1}"">{3}<name>{2}</name></wpt>", photoLat, photoLng, System.Security.SecurityElement.Escape(filename), timeData))
+                buff.AppendLine(String.Format("<wpt lat=""{0}"" lon=""{1}"">{3}<name>{2}</name></wpt>", photoLat, photoLng, filename, timeData))
             Else
-                buff.AppendLine(String.Format("<trkpt lat=""{0}"" lon=""{1}"">{3}<name>{2}</name></trkpt>", photoLat, photoLng, System.Security.SecurityElement.Escape(filename), timeData))
+                buff.AppendLine(String.Format("<trkpt lat=""{0}"" lon=""{1}"">{3}<name>{2}</name></trkpt>", photoLat, photoLng, filename, timeData))
             End If
 
         Next
@@ -412,7 +412,8 @@ Public Class Exporter
             ' GetTempFileName creates an empty file; exportToCSV overwrites it so the clipboard
             ' gets the same separator and quoting as a saved CSV.
             tempFile = System.IO.Path.GetTempFileName
-            If exportToCSV(tempFile) Then
+            Dim copied As Boolean = exportToCSV(tempFile)
+            If copied Then
                 Using srcFile As New StreamReader(tempFile, getEncodingForText(My.Settings.encodingCsv))
                     While Not srcFile.EndOfStream
                         data.AppendLine(srcFile.ReadLine)
@@ -423,13 +424,10 @@ Public Class Exporter
 
                     srcFile.Close()
                 End Using
-                If File.Exists(tempFile) Then File.Delete(tempFile)
-            Else
-                File.Delete(tempFile)
-                Return False
             End If
+            If File.Exists(tempFile) Then File.Delete(tempFile)
 
-            Return True
+            Return copied
 
         Catch ex As Exception
             MsgBox("An error occured while generating the CSV data: " & ex.Message, MsgBoxStyle.Exclamation, "Error")

@@ -38,7 +38,7 @@ Public Class frmShapes
         lblUnselectedPhotos.Text = String.Format("Unselected photos: {0}", mapData.count - 0)
 
         ' The page reads its coordinates with a dot as the decimal mark, whatever the culture.
-        loadWebPage(String.Format(Globalization.CultureInfo.InvariantCulture, "http://maps.example/interface/shapes20150824.htm?ne_lat={0}&ne_lng={1}&sw_lat={2}&sw_lng={3}", defaultArea.getNE.latitude, defaultArea.getNE.longitude, defaultArea.getSW.latitude, defaultArea.getSW.longitude))
+        loadWebPage(String.Format("http://maps.example/interface/shapes20150824.htm?ne_lat={0}&ne_lng={1}&sw_lat={2}&sw_lng={3}", defaultArea.getNE.getLatitudeS, defaultArea.getNE.getLongitudeS, defaultArea.getSW.getLatitudeS, defaultArea.getSW.getLongitudeS))
 
     End Sub
 
